@@ -1,0 +1,147 @@
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports Autodesk.AutoCAD.EditorInput
+Imports DotNetSupp
+
+Public Class EntDataProp
+    Private OidLst As List(Of ObjectId)
+    Private ObjKey As String = "EntDatPrp"
+
+    Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
+        ' With no mapping rows there is nothing to transfer, so the form stays open.
+        If WrkGrd.RowCount > 0 Then
+            Dim OidRep As Boolean = False
+
+            Using Tra As Transaction = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
+                ProgressInit(ActEdt, "Processing:", OidLst.Count)   'Initialize Inquiry Progress Meter
+
+                For Each Oid As ObjectId In OidLst
+                    Dim Ent As Entity = CType(Oid.GetObject(OpenMode.ForWrite), Entity)
+
+                    ProgressBump(ActEdt)    'Update Inquiry Progress Meter
+                Next
+
+                ProgressStop(ActEdt)    'Stop Inquiry Progress Meter
+
+                If OidRep Then Tra.Commit()
+            End Using
+
+            Close()
+        Else
+            MsgBox("Nothing to Do!", MsgBoxStyle.Exclamation, Text)
+        End If
+    End Sub
+
+    Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
+        Close()
+    End Sub
+
+    Private Sub FilLod_Click(sender As Object, e As EventArgs) Handles FilLod.Click
+        GenDataGrid.FileLoad(WrkGrd, "EntData Property Exchange (*.opx)", "")
+    End Sub
+
+    Private Sub FilSav_Click(sender As Object, e As EventArgs) Handles FilSav.Click
+        GenDataGrid.FileSave(WrkGrd, "EntData Property Exchange (*.opx)")
+    End Sub
+
+    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If DarkTheme(ActEdt) Then GenForms.SetDark(Me, AppUseBlu)
+
+        Using Tra As Transaction = ActDbs.TransactionManager.StartTransaction
+            Dim TblLst As List(Of String) = EntityData.TableList(ObjectId.Null)
+
+            TblNam.Items.AddRange(TblLst.ToArray)
+
+            Tra.Commit()
+        End Using
+
+        ' Selecting the first table raises SelectedIndexChanged, which fills both combo columns;
+        ' with no tables they stay empty.
+        If TblNam.Items.Count > 0 Then TblNam.SelectedIndex = 0
+
+        ' OK stays disabled until a selection succeeds, since OidLst is Nothing before then.
+        Accept.Enabled = False
+        KeyPreview = True
+    End Sub
+
+    Private Sub RowAdd_Click(sender As Object, e As EventArgs) Handles RowAdd.Click
+        GenDataGrid.RowAdd(WrkGrd)
+    End Sub
+
+    Private Sub RowDel_Click(sender As Object, e As EventArgs) Handles RowDel.Click
+        GenDataGrid.RowDelete(WrkGrd)
+    End Sub
+
+    Private Sub SelObj_Click(sender As Object, e As EventArgs) Handles SelObj.Click
+        FormHide(ActEdt, Me, False)
+
+        ActEdt.WriteMessage(vbLf & "DS> Select Objects ...")
+
+        Dim SckTyp As New List(Of TypedValue)
+
+        ' The wildcard start code lets any entity type through the filter.
+        SckTyp.Add(New TypedValue(DxfCode.Start, "*"))
+
+        Dim Selected As PromptSelectionResult = ActEdt.GetSelection(New SelectionFilter(SckTyp.ToArray))
+
+        If Selected.Status = PromptStatus.OK Then
+            ' A new selection replaces the previous list; a cancelled one keeps it.
+            OidLst = New List(Of ObjectId)(Selected.Value.GetObjectIds)
+
+            Accept.Enabled = True
+        End If
+
+        ' The form is shown again whether or not the selection succeeded.
+        FormShow(ActEdt, Me, False)
+    End Sub
+
+    Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
+        ShowHelp(ActEdt, ObjKey)
+    End Sub
+
+    Private Sub TblNam_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TblNam.SelectedIndexChanged
+        ' Rows name fields of the previous table, so they are dropped before the field list is
+        ' rebuilt.
+        WrkGrd.Rows.Clear()
+
+        Using Tra As Transaction = ActDbs.TransactionManager.StartTransaction
+            Dim FldLst As List(Of System.Data.DataColumn) = EntityData.FieldList(TblNam.Text)   'Collect Table Fields ...
+
+            Using TblCol As DataGridViewComboBoxColumn = WrkGrd.Columns("DatFld")
+                TblCol.Items.Clear()
+
+                For Each EntDatCol As System.Data.DataColumn In FldLst
+                    TblCol.Items.Add(EntDatCol.ColumnName)
+                Next
+
+                TblCol.Sorted = True
+            End Using
+
+            Tra.Commit()
+        End Using
+
+        Using FldCol As DataGridViewComboBoxColumn = WrkGrd.Columns("ObjPrp")
+            FldCol.Items.Clear()
+            FldCol.Items.AddRange(New String() {"Color", "Diameter", "Elevation", "EndPointZ", "Layer", "Length2D", "Length3D", "Linetype", "NodeZ", "Radius", "StartPointZ", "Thickness"})
+        End Using
+    End Sub
+
+    Private Sub TbrPrt_Click(sender As Object, e As EventArgs) Handles TbrPrt.Click
+        GenDataGrid.SendToBrowser(WrkGrd, "")
+    End Sub
+
+    Private Sub WrkGrd_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles WrkGrd.CurrentCellDirtyStateChanged
+        ' Combo box edits stay pending until the cell loses focus, so the pick is committed at
+        ' once to make the chosen value take effect immediately.
+        If WrkGrd.IsCurrentCellDirty Then WrkGrd.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
+    Private Sub WrkGrd_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles WrkGrd.RowsAdded
+        ' The table choice is locked while mapping rows exist, because changing tables clears the
+        ' grid and reloads the field list.
+        TblNam.Enabled = IIf(WrkGrd.RowCount = 0, True, False)
+    End Sub
+
+    Private Sub WrkGrd_RowsRemoved(sender As Object, e As DataGridViewRowsRemovedEventArgs) Handles WrkGrd.RowsRemoved
+        TblNam.Enabled = IIf(WrkGrd.RowCount = 0, True, False)
+    End Sub
+End Class

@@ -1,0 +1,4 @@
+Partial Class MapShapeMan
+    Inherits System.Windows.Forms.Form
+
+End Class

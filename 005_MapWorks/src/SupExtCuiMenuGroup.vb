@@ -1,0 +1,34 @@
+Imports DotNetSupp
+Imports DotNetSupp.GenStrings
+Imports DotNetSupp.GenSystem
+Imports Autodesk.AutoCAD.ApplicationServices.Core
+Imports Autodesk.AutoCAD.Customization
+Imports Autodesk.AutoCAD.Windows
+Imports Autodesk.Windows
+Public Module SupExtCuiMenuGroup
+    ''' <summary>
+    ''' Any failure while loading only beeps; the caller gets no error and no result.
+    ''' </summary>
+    Public Sub Load(ByVal MnuGrpFilNam As String)
+        If Not ToBool(MnuGrpFilNam) Then Exit Sub
+        Try
+            Dim LisStr As String = CuiLoad(MnuGrpFilNam)
+        Catch exs As Exception
+            Beep()
+            Exit Sub
+        End Try
+    End Sub
+    Public Sub Unload(ByVal MnuNam As String)
+        If Not ToBool(MnuNam) Then Exit Sub
+        Try
+            Dim CurDoc As Document = ActvDoc()
+            ' The menu name is placed in quotes inside a LISP command string that is sent to the
+            ' active document.
+            Dim CurCmd As String = "(command ""_.CUIUNLOAD"" """ & MnuNam & """ ) "
+            Call SendCommand(CurDoc, CurCmd)
+        Catch exs As Exception
+            Beep()
+            Exit Sub
+        End Try
+    End Sub
+End Module
