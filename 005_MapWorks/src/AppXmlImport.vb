@@ -345,8 +345,8 @@ Public Class AppXmlImport
                             Dim t3p As New Dictionary(Of String, ObjectId)
                             For Each kvp As KeyValuePair(Of String, NetStructure) In sct
                                 Dim str As NetStructure = kvp.Value
-                                ComPipes.StructureAdd2D(plo, str, ObjectId.Null)
-                                Dim s3 As Entity = s3d.GetObject(OpenMode.ForWrite)
+                                Dim sid As ObjectId = ComPipes.StructureAdd2D(plo, str, ObjectId.Null)
+                                Dim s3 As Entity = sid.GetObject(OpenMode.ForWrite)
                                 s3.LayerId = s3d
                                 str.StrOid = s3.ObjectId
                                 t2s.Add(str.StrNam, s3.ObjectId)

@@ -387,6 +387,31 @@ Namespace General
             Assert.Contains("LWPOLYLINE  handle", Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub PipDrwSolDrawsSolidsForAnImportedNetworkAndReplacesThem()
+            Dim Dir As String = Run.TempDir()
+            Dim Xml As String = Path.Combine(Dir, "net.xml")
+            ' Two manholes (northing first) and one circular pipe between them, from MH1's outlet invert to MH2's inlet.
+            File.WriteAllText(Xml, "<?xml version=""1.0""?><LandXML xmlns=""http://www.landxml.org/schema/LandXML-1.2"" version=""1.2"">" &
+                "<Units><Imperial linearUnit=""foot"" diameterUnit=""foot""/></Units><Application name=""Test"" desc=""Test"" version=""1""/>" &
+                "<PipeNetworks><PipeNetwork name=""Storm""><Structs>" &
+                "<Struct name=""MH1"" desc=""Manhole"" elevRim=""100"" elevSump=""90""><Center>500 1000</Center><CircStruct diameter=""2"" thickness=""0.5""/><Invert elev=""92"" flowDir=""out""/></Struct>" &
+                "<Struct name=""MH2"" desc=""Manhole"" elevRim=""99"" elevSump=""88""><Center>500 1100</Center><CircStruct diameter=""2"" thickness=""0.5""/><Invert elev=""91"" flowDir=""in""/></Struct>" &
+                "</Structs><Pipes><Pipe name=""P1"" desc=""Pipe"" refStart=""MH1"" refEnd=""MH2""><CircPipe diameter=""1.5"" thickness=""0.1""/></Pipe></Pipes>" &
+                "</PipeNetwork></PipeNetworks></LandXML>")
+            ' The second run deletes the first run's solids before drawing its own.
+            Dim Res As Run.Result = Run.Acad(Script("DwgXmlImp", ">set FilNam " & Xml, ">click Accept",
+                                                    "PipDrwSol", "ALL", "Solids", "Yes", "PipDrwSol", "ALL", "Solids", "Yes", "LIST"), Dir)
+            Assert.Contains("block StructRound", Res.Output)
+            Assert.Contains("(1005,30) (1005,34) (1001,DSMW_XDATA) (1000,NAME¦P1)", Res.Output)
+            Assert.Equal(3, Res.Output.Split({"3DSOLID  handle"}, StringSplitOptions.None).Length - 1)
+            ' MH1 stands from its sump to its rim; the pipe runs square to its own axis from (1000,500,92) to (1100,500,91).
+            Assert.Contains("(1002,500,90);", Res.Output)
+            Assert.Contains("(1002,500,100);", Res.Output)
+            Assert.Contains("(1000,501.5,92);", Res.Output)
+            Assert.Contains("(1100,501.5,91);", Res.Output)
+        End Sub
+
         ''' <summary>A local server on 127.0.0.1 answering every address with the same file (a small PNG tile by default).</summary>
         Private Class TileServer
             Implements IDisposable

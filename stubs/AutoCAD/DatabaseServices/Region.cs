@@ -134,6 +134,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
         {
             var pts = segs.Select(s => s.P0).ToList(); var n = Curve.Normal3(pts.Concat(segs.Select(s => s.At(0.5))).ToList());
             if (n.IsZeroLength()) n = Vector3d.ZAxis; if (n.DotProduct(Vector3d.ZAxis) < 0) n = -n;
+            if (src is Circle ci) n = ci.Normal; // a circle's region keeps the circle's plane and side
             segs = Bulges.Halve(segs).ToList();
             var g = new Region { normal = n };
             g.loops.Add(segs.Select(s => new RV { p = s.P0, b = Bulges.BulgeOf(s) * (s is AS a && a.N.DotProduct(n) < 0 ? -1 : 1) }).ToList());
