@@ -388,6 +388,25 @@ Namespace General
         End Sub
 
         <Fact>
+        Public Sub PipNetImpDrawsTheManholesAndPipesOfAStormAndSanitaryDatabase()
+            Dim Dir As String = Run.TempDir()
+            Dim Sdb As String = Path.Combine(Dir, "storm.sdb")
+            Dim ManCol As String() = {"ID", "X", "Y", "RimElevation", "InvertIn", "InvertOut", "Material", "Thickness", "Length", "Width", "Angle", "Shape"}
+            Dim PipCol As String() = {"ID", "UpstreamID", "DownstreamID", "XBegin", "YBegin", "XEnd", "YEnd", "Material", "Thickness", "InvertIn", "InvertOut", "Height", "Width", "Shape"}
+            JetFile.Write(Sdb, JetFile.Table("Manholes", ManCol, {"MH1", 1000.0, 500.0, 100.0, 91.5, 92.0, "Concrete", 6.0, 4.0, 5.0, 0.0, "Circular"},
+                                             {"MH2", 1100.0, 500.0, 99.0, 91.0, 90.5, "Concrete", 6.0, 4.0, 4.0, 0.0, "Circular"}),
+                          JetFile.Table("Pipes", PipCol, {"P1", "MH1", "MH2", 1000.0, 500.0, 1100.0, 500.0, "RCP", 0.5, 92.0, 91.0, 12.0, 12.0, "Circular"}))
+            Dim Res As Run.Result = Run.Acad(Script("PipNetImp", ">file " & Sdb, "LIST"), Dir)
+            Assert.Contains("DS> Committing Transaction ... Done.", Res.Output)
+            ' A manhole's size is the mean of its length and width, its wall 6 in.
+            Assert.Contains("pos = (1000,500,0)" & vbLf & "  rot = 0" & vbLf & "  scale = (4.5,4.5,4.5)", Res.Output)
+            Assert.Contains("(1000,NAME¦MH2) (1000,DESC¦) (1000,INVINN¦91) (1000,INVOUT¦90.5) (1000,STRMAT¦Concrete) (1000,STRTHK¦0.5)", Res.Output)
+            ' The pipe runs between the two manholes, 12 in (1 ft) across, its inverts raised by half its wall.
+            Assert.Contains("pts = [(1000,500,0); (1100,500,0)]" & vbLf & "  scale = 1" & vbLf, Res.Output)
+            Assert.Contains("(1000,BEGELV¦92.25) (1000,ENDELV¦91.25) (1000,PIPMAT¦RCP)", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub PipDrwSolDrawsSolidsForAnImportedNetworkAndReplacesThem()
             Dim Dir As String = Run.TempDir()
             Dim Xml As String = Path.Combine(Dir, "net.xml")

@@ -69,6 +69,26 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub GeoBorImpReadsAGintDatabase()
+            Dim Dir As String = Run.TempDir()
+            Dim Gpj As String = Path.Combine(Dir, "site.gpj")
+            JetFile.Write(Gpj, JetFile.Table("POINT", {"PointID", "North", "East", "Elevation", "HoleDepth", "Driller"},
+                                             {"BH1", 1000.0, 500.0, 50.0, 3.0, "Acme"}, {"BH2", 1020.0, 540.0, 52.5, 4.0, "Acme"}),
+                          JetFile.Table("LITHOLOGY", {"PointID", "Depth", "Bottom", "USCS", "Description"},
+                                        {"BH1", 0.5, 3.0, "CL", "stiff"}, {"BH1", 0.0, 0.5, "TS", "dark loam"}, {"BH2", 0.0, 4.0, "SA", "medium"}))
+            ' Evaluate lists the tables and picks POINT and LITHOLOGY, whose fields take their gINT names.
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon gINT", ">set GinDbs " & Gpj, ">click GinEvl", ">click Accept", "LIST",
+                "GeoBorExp", ">check OptFil on", ">pick FmtLst #0", ">set FolVal " & Dir & "/", ">click HdrAll", ">click HolAll", ">click Accept"}), Dir)
+            Assert.Contains("DS> Total of (2) Boreholes Imported.", Res.Output)
+            Assert.Contains("pos = (540,1020,52.5)", Res.Output)
+            Assert.Contains("(1000,NAME¦BH1) (1000,COLLAR¦50.00) (1000,PointID¦BH1) (1000,Driller¦Acme)", Res.Output)
+            ' Layers go down from the top depth: BH1's topsoil, then its clay.
+            Dim Hol As String() = File.ReadAllLines(Path.Combine(Dir, "borehole.csv"))
+            Assert.Contains(Hol, Function(Lin) Lin.StartsWith("BH1,TS,NO DESCRIPTION,0.5,0.5,49.5,,,dark loam"))
+            Assert.Contains(Hol, Function(Lin) Lin.StartsWith("BH1,CL,NO DESCRIPTION,2.5,3,47,,,stiff"))
+        End Sub
+
+        <Fact>
         Public Sub GeoBorImpReadsAnAgsFileWithItsAbbreviations()
             Dim Dir As String = Run.TempDir()
             File.WriteAllText(Path.Combine(Dir, "bores.ags"), String.Join(vbLf, {

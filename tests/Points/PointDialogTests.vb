@@ -62,6 +62,17 @@ Namespace Points
         End Sub
 
         <Fact>
+        Public Sub PntFilImpReadsTheAccessPointTable()
+            Dim Dir As String = Run.TempDir()
+            Dim Mdb As String = Path.Combine(Dir, "pts.mdb")
+            JetFile.Write(Mdb, JetFile.Table("POINTS", {"PNO", "NTH", "EST", "ELV", "DSC"}, {101, 1000.0, 2000.0, 50.0, "IP"}, {102, 1010.0, 2010.0, 51.0, DBNull.Value}))
+            Dim Res As Run.Result = Run.Acad(Lines(Import(Mdb)) & vbLf & Lines("PntInqSta", "LIST"), Dir)
+            Assert.Contains("DS> Groups: pts (101-102)", Res.Output)
+            Assert.Contains("pos = (2000,1000,50) atts = [""101""; ""50.000000""; ""IP""]", PointList(Res.Output))
+            Assert.Contains("pos = (2010,1010,51) atts = [""102""; ""51.000000""; """"]", PointList(Res.Output))
+        End Sub
+
+        <Fact>
         Public Sub PntFilCnvConvertsAFileBesideItself()
             Dim Dir As String = Run.TempDir()
             Dim Csv As String = CsvFile(Dir)
