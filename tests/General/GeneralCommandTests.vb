@@ -407,6 +407,15 @@ Namespace General
         End Sub
 
         <Fact>
+        Public Sub PipConFeaPipSegPrpAndPipStrRenTakeNoPlainLinesForCivilParts()
+            ' Their pipes and structures are the civil host's objects; a line is neither, so each stops before its prompts.
+            Dim Res As Run.Result = Run.Acad(Script("LINE", "0,0", "10,0", "", "PipConFea", "ALL", "PipSegPrp", "ALL", "PipStrRen"))
+            Assert.Contains("DS> Insufficient number of pipes selected !!!", Res.Output)
+            Assert.DoesNotContain("pipes found", Res.Output)
+            Assert.Contains("DS> Insufficient number of structures selected !!!", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub PipDrwSolDrawsSolidsForAnImportedNetworkAndReplacesThem()
             Dim Dir As String = Run.TempDir()
             Dim Xml As String = Path.Combine(Dir, "net.xml")
