@@ -18,6 +18,11 @@ Namespace Maps
             Return Run.Acad(String.Join(vbLf, Pre.Concat(lines)), Dir)
         End Function
 
+        ''' <summary>GeoBorExp of every header and hole to CSV files in Folder.</summary>
+        Private Shared Function ExportCsv(Folder As String) As String()
+            Return {"GeoBorExp", ">check OptFil on", ">pick FmtLst #0", ">set FolVal " & Folder & "/", ">click HdrAll", ">click HolAll", ">click Accept"}
+        End Function
+
         <Fact>
         Public Sub GeoBorImpInsertsABoreholePerHeaderRow()
             Dim Res As Run.Result = WithBores("LIST")
@@ -48,7 +53,7 @@ Namespace Maps
         <Fact>
         Public Sub GeoBorExpWritesTheHeadersAndLayersAsCsv()
             Dim Out As String = Run.TempDir()
-            Dim Res As Run.Result = WithBores("GeoBorExp", ">check OptFil on", ">pick FmtLst #0", ">set FolVal " & Out & "/", ">click HdrAll", ">click HolAll", ">click Accept")
+            Dim Res As Run.Result = WithBores(ExportCsv(Out))
             Dim Hdr As String = File.ReadAllText(Path.Combine(Out, "header.csv"))
             Assert.Contains("BH2,1020,540,52.5,BH2,52.50,Acme", Hdr)
             Dim Hol As String = File.ReadAllText(Path.Combine(Out, "borehole.csv"))
@@ -77,8 +82,7 @@ Namespace Maps
                           JetFile.Table("LITHOLOGY", {"PointID", "Depth", "Bottom", "USCS", "Description"},
                                         {"BH1", 0.5, 3.0, "CL", "stiff"}, {"BH1", 0.0, 0.5, "TS", "dark loam"}, {"BH2", 0.0, 4.0, "SA", "medium"}))
             ' Evaluate lists the tables and picks POINT and LITHOLOGY, whose fields take their gINT names.
-            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon gINT", ">set GinDbs " & Gpj, ">click GinEvl", ">click Accept", "LIST",
-                "GeoBorExp", ">check OptFil on", ">pick FmtLst #0", ">set FolVal " & Dir & "/", ">click HdrAll", ">click HolAll", ">click Accept"}), Dir)
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon gINT", ">set GinDbs " & Gpj, ">click GinEvl", ">click Accept", "LIST"}.Concat(ExportCsv(Dir))), Dir)
             Assert.Contains("DS> Total of (2) Boreholes Imported.", Res.Output)
             Assert.Contains("pos = (540,1020,52.5)", Res.Output)
             Assert.Contains("(1000,NAME¦BH1) (1000,COLLAR¦50.00) (1000,PointID¦BH1) (1000,Driller¦Acme)", Res.Output)
@@ -98,8 +102,7 @@ Namespace Maps
                 """BH1"",""0"",""0.5"",""dark loam"",""TS"",""Topsoil""", """BH1"",""0.5"",""3"",""stiff"",""CL"",""Clay""",
                 """BH2"",""0"",""0.3"",""loam"",""TS"",""Topsoil""", "",
                 """**ABBR""", """*ABBR_HDNG"",""*ABBR_CODE"",""*ABBR_DESC""", """GEOL_LEG"",""TS"",""Top Soil"""}) & vbLf)
-            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon AGS", ">set AgsDbs " & Path.Combine(Dir, "bores.ags"), ">click Accept", "LIST",
-                "GeoBorExp", ">check OptFil on", ">pick FmtLst #0", ">set FolVal " & Dir & "/", ">click HdrAll", ">click HolAll", ">click Accept"}), Dir)
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon AGS", ">set AgsDbs " & Path.Combine(Dir, "bores.ags"), ">click Accept", "LIST"}.Concat(ExportCsv(Dir))), Dir)
             Assert.Contains("pos = (540,1020,52.5)", Res.Output)
             ' A legend code listed under ABBR takes its description from there.
             Dim Hol As String = File.ReadAllText(Path.Combine(Dir, "borehole.csv"))
