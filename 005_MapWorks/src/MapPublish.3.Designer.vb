@@ -187,23 +187,23 @@ Partial Class MapPublish
         Me.Label8.Name = "Label8"
         Me.Label8.AutoSize = True
         Me.HdrBak.Name = "HdrBak"
-        Me.HdrBak.BackColor = System.Drawing.Color.White : Me.HdrBak.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.HdrBak.Size = New System.Drawing.Size(40, 20)
+        Me.HdrBak.BackColor = System.Drawing.Color.White : Me.HdrBak.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.HdrBak.Size = New System.Drawing.Size(40, 20) : Me.HdrBak.Tag = "SKIP"
         Me.Label10.Name = "Label10"
         Me.Label10.AutoSize = True
         Me.HdrFor.Name = "HdrFor"
-        Me.HdrFor.BackColor = System.Drawing.Color.Black : Me.HdrFor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.HdrFor.Size = New System.Drawing.Size(40, 20)
+        Me.HdrFor.BackColor = System.Drawing.Color.Black : Me.HdrFor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.HdrFor.Size = New System.Drawing.Size(40, 20) : Me.HdrFor.Tag = "SKIP"
         Me.FtrLbl.Name = "FtrLbl"
         Me.FtrLbl.Text = "Footer"
         Me.FtrLbl.AutoSize = True
         Me.FtrFor.Name = "FtrFor"
-        Me.FtrFor.BackColor = System.Drawing.Color.Black : Me.FtrFor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.FtrFor.Size = New System.Drawing.Size(40, 20)
+        Me.FtrFor.BackColor = System.Drawing.Color.Black : Me.FtrFor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.FtrFor.Size = New System.Drawing.Size(40, 20) : Me.FtrFor.Tag = "SKIP"
         Me.FtrBak.Name = "FtrBak"
-        Me.FtrBak.BackColor = System.Drawing.Color.White : Me.FtrBak.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.FtrBak.Size = New System.Drawing.Size(40, 20)
+        Me.FtrBak.BackColor = System.Drawing.Color.White : Me.FtrBak.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.FtrBak.Size = New System.Drawing.Size(40, 20) : Me.FtrBak.Tag = "SKIP"
         Me.FtrTxt.Name = "FtrTxt"
         Me.IndFor.Name = "IndFor"
-        Me.IndFor.BackColor = System.Drawing.Color.Black : Me.IndFor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.IndFor.Size = New System.Drawing.Size(40, 20)
+        Me.IndFor.BackColor = System.Drawing.Color.Black : Me.IndFor.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.IndFor.Size = New System.Drawing.Size(40, 20) : Me.IndFor.Tag = "SKIP"
         Me.IndBak.Name = "IndBak"
-        Me.IndBak.BackColor = System.Drawing.Color.White : Me.IndBak.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.IndBak.Size = New System.Drawing.Size(40, 20)
+        Me.IndBak.BackColor = System.Drawing.Color.White : Me.IndBak.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle : Me.IndBak.Size = New System.Drawing.Size(40, 20) : Me.IndBak.Tag = "SKIP"
         Me.Label5.Name = "Label5"
         Me.Label5.AutoSize = True
         Me.Label12.Name = "Label12"
@@ -469,7 +469,7 @@ Partial Class MapPublish
         Me.AddTog.HeaderText = "*"
         Me.OvlNam.HeaderText = "Overlay"
         Me.OvlDes.HeaderText = "Description"
-        Me.KmlGrd.AllowUserToAddRows = False : Me.KmlGrd.Size = New System.Drawing.Size(360, 120)
+        Me.KmlGrd.AllowUserToAddRows = True : Me.KmlGrd.Size = New System.Drawing.Size(360, 120)
         Me.KmlGrd.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.BlkNam, Me.ImgFil, Me.ImgScl, Me.ImgCol})
         Me.BlkNam.HeaderText = "Block"
         Me.ImgFil.HeaderText = "Image"

@@ -231,8 +231,9 @@ Partial Public Class MapPublish
             If FilDlg.ShowDialog = DialogResult.OK Then
                 Using ObjWrite As New StreamWriter(FilDlg.FileName, False, System.Text.Encoding.Default)
                     ObjWrite.WriteLine(FilKey)
-                    ObjWrite.WriteLine(KmlGrd.RowCount)
+                    ObjWrite.WriteLine(KmlGrd.RowCount - 1)
                     For Each GrdRow As DataGridViewRow In KmlGrd.Rows
+                        If GrdRow.IsNewRow Then Continue For
                         ObjWrite.WriteLine(String.Join("�", GrdRow.Cells("BlkNam").Value, GrdRow.Cells("ImgFil").Value, GrdRow.Cells("ImgScl").Value, GrdRow.Cells("ImgCol").Value))
                     Next
                 End Using
@@ -279,8 +280,9 @@ Partial Public Class MapPublish
 
     ''' <summary>
     ''' Writes the Google Earth file named in FilNam: a folder a chosen layer, each curve on it a line
-    ''' (a polygon when closed and a fill is chosen), each MText its text; a .kmz holds it zipped as
-    ''' doc.kml.
+    ''' (a polygon when closed and a fill is chosen), each MText its text, each block whose name has
+    ''' an image row a point with that image as its icon; a .kmz holds it zipped as doc.kml, with the
+    ''' images under files/ when they are embedded (at the width and height given) and not linked.
     ''' </summary>
     Private Sub GenerateEarth()
         If FilNam.TextLength = 0 Then
@@ -288,6 +290,7 @@ Partial Public Class MapPublish
             Exit Sub
         End If
         Dim StrBld As New System.Text.StringBuilder
+        Dim ImgEmb As New Dictionary(Of String, String)
         StrBld.AppendLine("<?xml version='1.0' encoding='UTF-8'?>")
         StrBld.AppendLine("<kml xmlns='http://www.opengis.net/kml/2.2' xmlns:gx='http://www.google.com/kml/ext/2.2'>")
         StrBld.AppendLine(StrDup(1, vbTab) & "<Document>")
@@ -317,6 +320,19 @@ Partial Public Class MapPublish
                         Else
                             EarthAddPolyline(StrBld, GeoPts, DrwCol, 0, PrpDic)
                         End If
+                    ElseIf TypeOf DbEnt Is BlockReference Then
+                        Dim BlkRef As BlockReference = CType(DbEnt, BlockReference)
+                        For RowInd As Integer = 0 To KmlGrd.RowCount - 2
+                            If CStr(KmlGrd("BlkNam", RowInd).Value).Equals(BlkRef.Name, StringComparison.OrdinalIgnoreCase) Then
+                                Dim ImgRef As String = CStr(KmlGrd("ImgFil", RowInd).Value)
+                                If KmlZip.Checked AndAlso KmlEmb.Checked Then
+                                    ImgEmb(ImgRef) = "files/" & Path.GetFileName(ImgRef)
+                                    ImgRef = ImgEmb(ImgRef)
+                                End If
+                                EarthAddBlock(StrBld, BlkRef, PrjObj.ToLatLon(BlkRef.Position), ImgRef, KmlGrd.Rows(RowInd), PrpDic)
+                                Exit For
+                            End If
+                        Next
                     End If
                 Next
                 StrBld.AppendLine(StrDup(2, vbTab) & "</Folder>")
@@ -330,11 +346,39 @@ Partial Public Class MapPublish
                 Using DocWrt As New StreamWriter(ZipArc.CreateEntry("doc.kml").Open, New System.Text.UTF8Encoding(False))
                     DocWrt.Write(StrBld.ToString)
                 End Using
+                For Each ImgPar As KeyValuePair(Of String, String) In ImgEmb
+                    Using ImgBmp As Bitmap = GenImage.LoadByStream(ImgPar.Key), ImgStr As New MemoryStream, EntStr As Stream = ZipArc.CreateEntry(ImgPar.Value).Open,
+                          SizBmp As New Bitmap(ImgBmp, If(Val(KmlWid.Text) > 0, CInt(Val(KmlWid.Text)), ImgBmp.Width), If(Val(KmlHgt.Text) > 0, CInt(Val(KmlHgt.Text)), ImgBmp.Height))
+                        SizBmp.Save(ImgStr, GenImage.FormatByExt(Path.GetExtension(ImgPar.Key)))
+                        ImgStr.WriteTo(EntStr)
+                    End Using
+                Next
             End Using
         Else
             File.WriteAllText(FilNam.Text, StrBld.ToString, New System.Text.UTF8Encoding(False))
         End If
         If ShoNow.Checked Then GenSystem.FileLaunch(FilNam.Text)
+    End Sub
+
+    ''' <summary>
+    ''' A block as a point placemark whose icon is ImgRef (its image row's file, or the image's place
+    ''' in the .kmz) at the row's scale, turned as the block is (a KML heading runs clockwise) and
+    ''' tinted with the block's colour when the row's colour box is ticked.
+    ''' </summary>
+    Private Sub EarthAddBlock(ByRef StrBld As System.Text.StringBuilder, BlkRef As BlockReference, GeoPnt As Point3d, ImgRef As String,
+                              GrdRow As DataGridViewRow, PrpDic As Dictionary(Of String, String))
+        StrBld.AppendLine(StrDup(3, vbTab) & "<Placemark>")
+        StrBld.AppendLine(StrDup(4, vbTab) & "<name>" & PrpDic("Name") & "</name>")
+        StrBld.AppendLine(StrDup(4, vbTab) & "<Style>")
+        StrBld.AppendLine(StrDup(5, vbTab) & "<IconStyle>")
+        If CBool(GrdRow.Cells("ImgCol").Value) Then StrBld.AppendLine(StrDup(6, vbTab) & "<color>" & GenColor.ToEarthABGR(GenColor.Adjust(SupExtEntity.TrueColor(BlkRef), ColAdj.Value)) & "</color>")
+        StrBld.AppendLine(StrDup(6, vbTab) & "<scale>" & CSng(GrdRow.Cells("ImgScl").Value).ToString & "</scale>")
+        StrBld.AppendLine(StrDup(6, vbTab) & "<heading>" & (360 - GenMath.Rad2Deg(BlkRef.Rotation)).ToString & "</heading>")
+        StrBld.AppendLine(StrDup(6, vbTab) & "<Icon><href>" & ImgRef & "</href></Icon>")
+        StrBld.AppendLine(StrDup(5, vbTab) & "</IconStyle>")
+        StrBld.AppendLine(StrDup(4, vbTab) & "</Style>")
+        StrBld.AppendLine(StrDup(4, vbTab) & "<Point><coordinates>" & SupExtPoint3d.ToStringXY(GeoPnt, "") & "</coordinates></Point>")
+        StrBld.AppendLine(StrDup(3, vbTab) & "</Placemark>")
     End Sub
 
 #End Region

@@ -408,7 +408,7 @@ Public Module SupExtEntity
     ''' name. Types not listed keep the generic name.
     ''' </summary>
     Public Function GetClassName(ByVal ChkEnt As Entity) As String
-        GetClassName = ChkEnt.ObjectId.ObjectClass.Name
+        GetClassName = ChkEnt.GetRXClass.Name
         If GetClassName = "AcDbObject" Or GetClassName = "AcRxObject" Then
             Select Case ChkEnt.GetType.Name
                 Case "Arc" : Return "AcDbArc"
