@@ -143,7 +143,8 @@ class FileGDBEXP
     /// <summary>
     /// The feature class definition: an OID field, the shape field and one field per data column,
     /// leaving out the columns that start or end with "_" as FileGDBIMP's CopyDataFields does.
-    /// With no EPSG code the spatial reference is the unknown one, which has no WKID.
+    /// With no EPSG code the spatial reference is the unknown one, with WKID 0, which FileGDBIMP
+    /// reads as a feature class with no system.
     /// </summary>
     static string Definition(string TblNam, string ShpTyp, int EpsCod, DataTable InTable)
     {
@@ -190,7 +191,7 @@ class FileGDBEXP
         }
         else
         {
-            Def.Append("<SpatialReference xsi:type='esri:UnknownCoordinateSystem'></SpatialReference>");
+            Def.Append("<SpatialReference xsi:type='esri:UnknownCoordinateSystem'><WKID>0</WKID></SpatialReference>");
         }
         Def.Append("</esri:DataElement>");
         return Def.ToString();

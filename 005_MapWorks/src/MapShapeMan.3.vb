@@ -52,6 +52,7 @@ Partial Public Class MapShapeMan
                     Dim FldTbl = EntityData.SetDataInit(TblPre & ShpNam, ImportPropCodes(ShpDwg))
                     Dim ImpTable = ImpDat.Tables(ShpNam)
                     Dim ShpObj As New List(Of ObjectId)
+                    Dim FldLst As New List(Of String)
 
                     ' Establish XRecord Field Tables'
                     For Each Rcd As DataRow In ImpTable.Rows
@@ -70,6 +71,7 @@ Partial Public Class MapShapeMan
                             Dim SdsTyp As String = ShapeSupport.ShapeDataType(FldDef)
                             Dim DtsNam As String = "Added " & Now.ToString
                             EntityData.FieldAdd(FldTbl, FldDef.FldNam, SdsTyp, DtsNam)
+                            FldLst.Add(FldDef.FldNam)
                         End If
                     Next
 
@@ -305,7 +307,7 @@ Partial Public Class MapShapeMan
                                             Data.Add(Typ.Key, Typ.Value)
                                         Next
                                     End If
-                                    Call EntityData.SetDataDict(ObjId, FldTbl, Data)
+                                    Call EntityData.SetDataDict(ObjId, FldTbl, Data.Where(Function(Fld) FldLst.Contains(Fld.Key)).ToDictionary(Function(Fld) Fld.Key, Function(Fld) Fld.Value))
                                     ImportHyperCheck(Ent, Data)
                                 Next
                                 ShpObj.AddRange(O.ToArray)
