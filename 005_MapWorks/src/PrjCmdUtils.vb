@@ -552,6 +552,7 @@ Public Module PrjCmdUtils
                                                     Dim GeoDat As GeoLocationData = DwgDbs.GeoDataObject.GetObject(OpenMode.ForWrite)
                                                     GeoDat.EraseFromDb()
                                                 End If
+                                                SupExtDatabase.XRecordDelete(DwgDbs, "MapWorks", "ProjCode")
                                             Case "Set"
                                                 If PrjCod.Length > 0 Then
                                                     Dim GeoDat As GeoLocationData = DwgDbs.GeoDataObject.GetObject(OpenMode.ForWrite)
@@ -565,6 +566,7 @@ Public Module PrjCmdUtils
                                                     GeoDat.PostToDb()
                                                     GeoDat.CoordinateSystem = DwgCod
                                                 End Using
+                                                SupExtDatabase.XRecordSet(DwgDbs, "MapWorks", "ProjCode", New ResultBuffer(New TypedValue(DxfCode.Text, "7.0"), New TypedValue(DxfCode.Text, DwgCod)))
                                         End Select
 
                                         ' Save The Changes
