@@ -217,6 +217,8 @@ namespace Autodesk.AutoCAD.ApplicationServices
                     var names = Walk(f).Where(x => x is ButtonBase || x is ToolStripItem || x is MenuItem).Select(x => string.IsNullOrEmpty(NameOf(x)) ? TextOf(x)?.Replace("&", "") : NameOf(x));
                     Script.WriteLine("[dialog] no button named " + name + " (there are: " + string.Join(", ", names) + ")"); break;
                 case Control c when !c.Enabled: Script.WriteLine("[dialog] " + name + " is disabled"); break;
+                // A button on a tab page not picked, as for a user, can't be clicked: the run says so instead of doing nothing.
+                case Control c when c is IButtonControl && !c.Visible: Script.WriteLine("[dialog] " + name + " is not shown"); break;
                 case ToolStripItem t when !t.Enabled: Script.WriteLine("[dialog] " + name + " is disabled"); break;
                 case RadioButton rb: rb.PerformClick(); break;
                 case IButtonControl b: b.PerformClick(); break;

@@ -178,14 +178,24 @@ namespace Autodesk.AutoCAD.DatabaseServices
         internal Scale3d scale = new Scale3d(1, 1, 1); internal Vector3d normal = Vector3d.ZAxis;
         internal List<AttributeReference> atts = new List<AttributeReference>();
         internal Dictionary<string, object> dyn; // this reference's dynamic property values (a missing one keeps the default)
+        internal ObjectId anon; // the anonymous block a dynamic reference whose properties changed draws (none: its dynamic block)
         public BlockReference() { }
         public BlockReference(Point3d position, ObjectId blockTableRecord) { pos = position; btr = blockTableRecord; }
         internal List<AttributeReference> Atts => atts.Where(a => !a.erased).ToList();
         internal override void OnAdded(Database d) { foreach (var a in atts) if (a.db == null) d.Register(a, ObjectId); }
         public Point3d Position { get => pos; set { Touch(); var dv = value - pos; pos = value; foreach (var a in atts) a.Xf(Isect.Move(dv)); } }
-        public ObjectId BlockTableRecord { get => btr; set { Touch(); btr = value; } }
+        public ObjectId BlockTableRecord { get => anon.IsNull ? btr : anon; set { Touch(); btr = value; anon = ObjectId.Null; } }
         public ObjectId DynamicBlockTableRecord => btr;
-        public ObjectId AnonymousBlockTableRecord => ObjectId.Null;
+        public ObjectId AnonymousBlockTableRecord => anon;
+        // A dynamic reference whose property changes gets an anonymous block of its own (unless it has one no other reference
+        // shares), a copy of the dynamic block's contents, as in AutoCAD.
+        internal void OwnBlock()
+        {
+            if (db == null || !(btr.obj is BlockTableRecord b) || (!anon.IsNull && !db.objs.Values.Any(o => o != this && !o.erased && o is BlockReference r && r.anon == anon))) return;
+            var a = new BlockTableRecord { Name = "*U", Origin = b.Origin, Units = b.Units };
+            anon = ((BlockTable)db.BlockTableId.obj).Add(a);
+            foreach (var id in b) a.AppendEntity((Entity)id.obj.Clone());
+        }
         public string Name => (btr.obj as BlockTableRecord)?.Name ?? "";
         public double Rotation { get => rot; set { Touch(); rot = value; } }
         public Scale3d ScaleFactors { get => scale; set { Touch(); scale = value; } }
@@ -226,7 +236,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
         internal override void Xf(Matrix3d m) { var t = m * BlockTransform; Decompose(t); foreach (var a in atts) a.Xf(m); }
         internal IEnumerable<Entity> Parts()
         {
-            if (!(btr.obj is BlockTableRecord b)) yield break;
+            if (!(BlockTableRecord.obj is BlockTableRecord b)) yield break;
             var t = BlockTransform;
             foreach (var id in b) if (id.obj is Entity e && !(e is AttributeDefinition ad && !ad.constant)) { var c = (Entity)e.Clone(); try { c.Xf(t); } catch (Autodesk.AutoCAD.Runtime.Exception) { continue; } yield return c; }
         }
@@ -234,7 +244,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
         internal override IEnumerable<Seg> ISegs() => Parts().SelectMany(p => p.ISegs());
         internal override void ExplodeTo(DBObjectCollection c)
         {
-            if (!(btr.obj is BlockTableRecord b)) return;
+            if (!(BlockTableRecord.obj is BlockTableRecord b)) return;
             var t = BlockTransform;
             foreach (var id in b) if (id.obj is Entity e) { var x = (Entity)e.Clone(); x.Xf(t); if (x.layer == "0") x.layer = layer; c.Add(x); }
         }
@@ -273,7 +283,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
             {
                 val = val == null || value == null ? value : Convert.ChangeType(value, val.GetType(), System.Globalization.CultureInfo.InvariantCulture);
                 // A new table each time: copies of the reference (clones, a transaction's undo copy) share the old one.
-                if (br != null) { br.Touch(); br.dyn = new Dictionary<string, object>(br.dyn ?? new Dictionary<string, object>()) { [PropertyName] = val }; }
+                if (br != null) { br.Touch(); br.OwnBlock(); br.dyn = new Dictionary<string, object>(br.dyn ?? new Dictionary<string, object>()) { [PropertyName] = val }; }
             }
         }
         public bool ReadOnly { get; set; }

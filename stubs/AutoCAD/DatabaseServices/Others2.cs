@@ -166,7 +166,8 @@ namespace Autodesk.AutoCAD.DatabaseServices
         {
             Touch(); for (int k = 0; k < rows; k++) { cells.InsertRange(row * cols, Enumerable.Range(0, cols).Select(_ => new TCell())); rh.Insert(row, height); this.rows++; }
         }
-        public void InsertRowsAndInherit(int index, int inheritFrom, int numRows) => InsertRows(index, rh.Count > inheritFrom ? rh[inheritFrom] : 0.5, numRows);
+        // An index of -1 adds the rows after the last one.
+        public void InsertRowsAndInherit(int index, int inheritFrom, int numRows) => InsertRows(index < 0 ? rows : index, rh.Count > inheritFrom ? rh[inheritFrom] : 0.5, numRows);
         public void DeleteRows(int row, int rows) { Touch(); cells.RemoveRange(row * cols, rows * cols); rh.RemoveRange(row, rows); this.rows -= rows; }
         public void InsertColumns(int col, double width, int columns)
         {

@@ -41,7 +41,8 @@ namespace Autodesk.AutoCAD.Geometry
         public static Point3d operator *(double f, Point3d p) => p.MultiplyBy(f);
         public static Point3d operator /(Point3d p, double f) => p.DivideBy(f);
         public static Point3d operator *(Matrix3d m, Point3d p) => m.Apply(p);
-        public static bool operator ==(Point3d a, Point3d b) => a.Equals(b);
-        public static bool operator !=(Point3d a, Point3d b) => !a.Equals(b);
+        // As in AutoCAD, = and <> compare within the global tolerance (Equals stays exact, as the hash code needs).
+        public static bool operator ==(Point3d a, Point3d b) => a.IsEqualTo(b);
+        public static bool operator !=(Point3d a, Point3d b) => !a.IsEqualTo(b);
     }
 }
