@@ -142,8 +142,7 @@ Public Module EpaSwmmCmdUtils
                 InpTxt.AppendLine()
             End If
             If NodLst.Count > 0 Then
-                InpTxt.AppendLine("[COORDINATES]")
-                InpTxt.AppendLine(";;Node           X-Coord            Y-Coord")
+                Section(InpTxt, "COORDINATES", {"Node", "X-Coord", "Y-Coord"}, {16, 18, 18})
                 For NodIdx As Integer = 0 To NodLst.Count - 1
                     InpTxt.AppendLine(Row({NodeName(NodIdx, OutIdx), Num(NodLst(NodIdx).X), Num(NodLst(NodIdx).Y)}, {16, 18, 18}))
                 Next

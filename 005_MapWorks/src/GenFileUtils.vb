@@ -718,6 +718,11 @@ Public Module GenFileUtils
                     mTrans.Commit()
                 End Using
 
+                '*** Count the feature codes (keys) the file defines
+                For Each mKeyTag As String In {"PointFeatureDefinition", "LineFeatureDefinition", "PolygonFeatureDefinition"}
+                    mKeyIdx += mDocRot.GetElementsByTagName(mKeyTag).Count
+                Next
+
                 EchoString(ActEdt, $"DS> Imported {mLyrIdx} Layers, {mBlkIdx} Blocks, {mKeyIdx} Keys", True)
 
             End If
