@@ -53,12 +53,12 @@ Module ComPipes
 
       StructureNull()
 
-      ' A structure at each point (S1, S2 ...), one unit across, its inverts the highest and lowest
+      ' A round structure at each point (S1, S2 ...), one unit across, its inverts the highest and lowest
       ' pipe elevations there; the pipes meeting there name it at that end, so the loops below add
       ' it and join them to it.
       For Each PntEty In NetPnt
         Dim PntVal = PntEty.Value
-        Dim NewStr As New NetStructure("S" & (StrDic.Count + 1)) With {.RimLoc = PntEty.Key, .StrDia = 1.0, .RimElv = PntVal.Max, .InvInn = PntVal.Max, .InvOut = PntVal.Min, .SmpElv = PntVal.Min}
+        Dim NewStr As New NetStructure("S" & (StrDic.Count + 1)) With {.RimLoc = PntEty.Key, .TypNam = "Cylinder", .StrDia = 1.0, .RimElv = PntVal.Max, .InvInn = PntVal.Max, .InvOut = PntVal.Min, .SmpElv = PntVal.Min}
         StrDic.Add(NewStr.StrNam, NewStr)
         For Each PipKey In PipDic.Keys.ToList
           Dim PipInf = PipDic(PipKey)

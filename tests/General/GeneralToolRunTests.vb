@@ -40,7 +40,7 @@ Namespace General
         End Sub
 
         <Fact>
-        Public Sub PipNetCnvJoinsItsPipesToAStructureAtEachEndSoPipDrwSolRuns()
+        Public Sub PipNetCnvJoinsItsPipesToAStructureAtEachEndSoPipDrwSolDrawsThem()
             Dim Res As Run.Result = Run.Acad(Run.Lines("POINT", "0,0,100", "POINT", "100,0,100", "POINT", "100,60,100", "POINT", "0,60,100",
                                                        "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check StoEmb on", ">set EmbNam EG", ">click Accept",
                                                        "PLINE", "10,10", "50,10", "50,40", "",
@@ -50,6 +50,8 @@ Namespace General
             Assert.Equal(3, Res.Output.Split({"block StructRound"}, StringSplitOptions.None).Length - 1)
             ' Each pipe names a structure at both ends.
             Assert.DoesNotContain("(1005,0)", Res.Output)
+            ' PipDrwSol draws each round structure as a solid.
+            Assert.Equal(3, Res.Output.Split({"3DSOLID"}, StringSplitOptions.None).Length - 1)
         End Sub
 
     End Class
