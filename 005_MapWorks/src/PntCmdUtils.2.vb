@@ -142,7 +142,7 @@ Partial Public Module PntCmdUtils
                 ' it is text. A text on a layer shared by two roles goes to the first of number,
                 ' elevation, description that matches.
                 If TrEntity.Layer = PtLayer.Item2 Then
-                    ObjPtList.Add(SupExtEntity.Points(TrEntity, New PointParms())(0))
+                    ObjPtList.Add(SupExtEntity.Points(TrEntity, New PointParms(0))(0))
                 Else
                     Dim BoundParts As New List(Of Point3d)
                     If TypeOf TrEntity Is DBText Then

@@ -60,7 +60,7 @@ Public Class PntGroupMgr
                                 Dim ValO As Double = GenStrings.ToDouble(FldOne.Text)
                                 Dim ValT As Double = GenStrings.ToDouble(FldTwo.Text)
                                 For G As Integer = 0 To WrkGrd.RowCount - 1
-                                    If WrkGrd.Item(3, G).Value.Between(ValO, ValT) Then
+                                    If GenDouble.Between(CDbl(WrkGrd.Item(3, G).Value), ValO, ValT) Then
                                         WrkGrd.Rows(G).Selected = PntSel
                                     End If
                                 Next
@@ -138,7 +138,7 @@ Public Class PntGroupMgr
                                 Dim ValO As Integer = GenStrings.ToInteger(FldOne.Text)
                                 Dim ValT As Integer = GenStrings.ToInteger(FldTwo.Text)
                                 For G As Integer = 0 To WrkGrd.RowCount - 1
-                                    If WrkGrd.Item(0, G).Value.ToInteger.Between(ValO, ValT) Then
+                                    If GenInteger.Between(WrkGrd.Item(0, G).Value.ToString().ToInteger, ValO, ValT) Then
                                         WrkGrd.Rows(G).Selected = PntSel
                                     End If
                                 Next
