@@ -32,7 +32,7 @@ Public Class PntFileHarvest
             For Each ObjOid As ObjectId In ObjIds
                 Dim ObjEnt As Entity = ObjOid.GetObject(OpenMode.ForRead)
                 If Points.IsPoint(ObjEnt) Then Continue For
-                For Each EntPnt As Point3d In SupExtEntity.Points(ObjEnt, New PointParms)
+                For Each EntPnt As Point3d In SupExtEntity.Points(ObjEnt, New PointParms(0))
                     If Not UseLoc.Add(EntPnt) Then Continue For
                     Do While UseNam.Contains(NexNum.ToString)
                         NexNum += 1

@@ -498,7 +498,12 @@ Public Module SupExtEntity
                 Points.Add(BasePoint(LdrSel))
             Case "AcDbLine"
                 Dim LinSel As Line = ChkEnt
-                Points.AddRange(SupExtCurve.Points(LinSel, PntPrm))
+                If PntPrm.TarSeg = 0 Then
+                    Points.Add(LinSel.StartPoint)
+                    Points.Add(LinSel.EndPoint)
+                Else
+                    Points.AddRange(SupExtCurve.Points(LinSel, PntPrm))
+                End If
             Case "AcDbMLeader"
                 Dim LdrSel As MLeader = ChkEnt
                 Points.Add(TipPoint(LdrSel))

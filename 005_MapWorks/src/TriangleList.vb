@@ -23,11 +23,12 @@ Public NotInheritable Class TriangleList
 
     ''' <summary>
     ''' Gives each point the elevation of the first triangle that encloses it in plan; points on no
-    ''' triangle keep theirs.
+    ''' triangle get -9999, as TinSurface.ElevationAt gives outside the surface.
     ''' </summary>
     Public Shared Sub ElevatePoints(TriLst As List(Of Triangle), PntLst As List(Of Point3d))
         For Idx As Integer = 0 To PntLst.Count - 1
             Dim ChkPnt As Point3d = PntLst(Idx)
+            PntLst(Idx) = New Point3d(ChkPnt.X, ChkPnt.Y, -9999)
             For Each CurTri As Triangle In TriLst
                 If CurTri.Encloses(ChkPnt, True) Then
                     PntLst(Idx) = New Point3d(ChkPnt.X, ChkPnt.Y, CurTri.ElevationAt(ChkPnt))

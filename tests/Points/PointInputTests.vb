@@ -33,6 +33,25 @@ Namespace Points
             Assert.Contains("[dialog] GrpPts = 101-103" & vbLf, Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub PntFilHarTakesALinesTwoEnds()
+            Dim Dir As String = Run.TempDir()
+            Run.Acad(Lines("LINE", "0,0", "16,0", "", "PntFilHar", ">set BegNum 1", ">pick ExpFmt ASCII Text File (*.txt)",
+                           ">set FilNam " & Path.Combine(Dir, "har"), ">click Accept", "ALL"), Dir)
+            Assert.Equal({"1,0,0,0,0", "2,0,16,0,0"}, File.ReadAllLines(Path.Combine(Dir, "har.txt")).Skip(1))
+        End Sub
+
+        <Fact>
+        Public Sub PntAddDifSaysAPointLiesOutsideTheSurface()
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "out.csv")
+            File.WriteAllText(Csv, "60,100,100,10,OUT" & vbLf)
+            Dim Res As Run.Result = Run.Acad(Lines(PointCommandTests.Base) & vbLf & Lines("SurQuiMak", "ALL", "", "PntFilImp", ">click TbrOpn",
+                                             ">file " & Csv, ">pick FilFormatComBox P,N,E,Z,D", ">check GrpFil on", ">click Accept",
+                                             "PntAddDif", ">pick SurNam #0", ">pick GrpLst out", ">click CalGrd", ">click OK"), Dir)
+            Assert.Contains("DS> Error: 60 Point Outside Surface !!!", Res.Output)
+        End Sub
+
     End Class
 
 End Namespace
