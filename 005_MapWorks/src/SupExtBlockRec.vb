@@ -323,7 +323,7 @@ Public Module SupExtBlockRec
     Public Function AddImage(ByVal BlkRec As BlockTableRecord,
                                  ByVal ImgDef As RasterImageDef, ByVal WldLst As List(Of Double)) As RasterImage
 
-        Dim TraEd As Transaction = ActDbs.TransactionManager.TopTransaction
+        Dim TraEd As Transaction = BlkRec.Database.TransactionManager.TopTransaction
         Dim ScalX As Double = WldLst(0)
         Dim RotTB As Double = WldLst(1)
         Dim RotLR As Double = WldLst(2)
