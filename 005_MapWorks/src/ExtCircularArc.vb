@@ -244,9 +244,9 @@ Public Module ExtCircularArc
         ' This is R times the facet angle whose middle ordinate equals MidOrd, which is the arc
         ' length of one facet. For example, R 100 and MidOrd 0.1 give about 8.944.
         Dim LftSup As Double = 2 * CirArc.Radius * ArcCosine((CirArc.Radius - MidOrd) / CirArc.Radius)
-        ' Fix truncates, so facets are never longer than LftSup. For example, a quarter circle of
-        ' R 100 (157.08 long) gives 17 facets of about 0.0924 radians.
-        Dim IncAng As Double = CirArc.EndAngle / Fix(ArcLength3D(CirArc) / LftSup)
+        ' Ceiling rounds up, so facets are never longer than LftSup. For example, a quarter circle
+        ' of R 100 (157.08 long) gives 18 facets of about 0.0873 radians.
+        Dim IncAng As Double = CirArc.EndAngle / Math.Ceiling(ArcLength3D(CirArc) / LftSup)
 
         ' The loop starts one increment in and stops just short of EndAngle, so the start and end
         ' points are not in the list.

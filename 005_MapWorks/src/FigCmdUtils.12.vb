@@ -459,7 +459,7 @@ Partial Module FigCmdUtils
 									Dim pDblRes As PromptDoubleResult = ActEdt.GetDouble(pDblOpt)
 									If pDblRes.Status = PromptStatus.OK Then
 										GenRegistry.RegPutValue("MapWorks", "FigVtxEdt", "VerDis", pDblRes.Value)
-										If pDblRes.Value > 0 Then
+										If pDblRes.Value <> 0 Then
 											' Every vertex from the start pick to the end pick, both included, is raised by
 											' the distance.
 											Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction

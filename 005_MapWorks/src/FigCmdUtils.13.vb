@@ -100,7 +100,7 @@ Partial Module FigCmdUtils
                         '
                         Using Trans As Autodesk.AutoCAD.DatabaseServices.Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                             Dim TStep As Autodesk.AutoCAD.DatabaseServices.Entity = FigType.Key.GetObject(Autodesk.AutoCAD.DatabaseServices.OpenMode.ForRead)
-                            Dim TPoints As List(Of Autodesk.AutoCAD.Geometry.Point3d) = SupExtEntity.Points(TStep, New PointParms)
+                            Dim TPoints As List(Of Autodesk.AutoCAD.Geometry.Point3d) = SupExtEntity.Points(TStep, New PointParms(0))
                             ' A closed figure repeats its first point so the closing segment
                             ' becomes a line too; a closed four vertex figure gives five
                             ' points and four lines.
@@ -161,7 +161,8 @@ Partial Module FigCmdUtils
                             '
                             Dim VNewList As New List(Of Vertex3d)
                             For Each Line As Autodesk.AutoCAD.DatabaseServices.Line In Lines
-                                VNewList.Add(New Vertex3d(Line.StartPoint))
+                                ' A line's start is the end of the line or arc before it, except on the first.
+                                If VNewList.Count = 0 OrElse Not SupExtPoint3d.FuzzEquals(VNewList(VNewList.Count - 1).Point, Line.StartPoint, True) Then VNewList.Add(New Vertex3d(Line.StartPoint))
                                 VNewList.Add(New Vertex3d(Line.EndPoint))
                                 For Each Arc As Autodesk.AutoCAD.DatabaseServices.Arc In Arcs
                                     ' An arc belongs after the line whose trimmed end it

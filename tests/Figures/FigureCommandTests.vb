@@ -336,15 +336,15 @@ Namespace Figures
         <Fact>
         Public Sub FigRemArcReplacesTheArcByChords()
             ' FigSegJoi makes a line and a semicircle one polyline with bulge 1 (centre = chord middle);
-            ' middle ordinate 1 splits the arc in two chords through its middle, south of the chord; the end is kept once.
+            ' middle ordinate 1 splits the arc in three chords of 60 degrees, each within 1 of it; the end is kept once.
             Dim Res As Run.Result = Run.Acad(Lines("LINE", "990,1000", "1000,1000", "", "ARC", "1000,1000", "1005,995", "1010,1000",
                                                    "FigSegJoi", "ALL", "0.25", "Connect", "No", "FigRemArc", "ALL", "1", "LIST"))
-            Assert.Contains("v = [{p=(990,1000), b=0, sw=0, ew=0}; {p=(1000,1000), b=0, sw=0, ew=0}; {p=(1005,995), b=0, sw=0, ew=0}; {p=(1010,1000), b=0, sw=0, ew=0}]", Res.Output)
+            Assert.Contains("v = [{p=(990,1000), b=0, sw=0, ew=0}; {p=(1000,1000), b=0, sw=0, ew=0}; {p=(1002.5,995.669872981078), b=0, sw=0, ew=0}; {p=(1007.5,995.669872981078), b=0, sw=0, ew=0}; {p=(1010,1000), b=0, sw=0, ew=0}]", Res.Output)
         End Sub
 
         <Fact>
         Public Sub FigResArcRestoresTheArcOfADensifiedFigure()
-            ' FigRemArc turns the semicircle into 24 short chords after a long line; FigResArc fits the
+            ' FigRemArc turns the semicircle into 25 short chords after a long line; FigResArc fits the
             ' run back into one arc and keeps the figure's end.
             Dim Res As Run.Result = Run.Acad(Lines("LINE", "-10,0", "0,0", "", "ARC", "0,0", "5,5", "10,0",
                                                    "FigSegJoi", "ALL", "0.25", "Connect", "No", "FigRemArc", "ALL", "0.01", "FigResArc", "ALL", "LIST"))

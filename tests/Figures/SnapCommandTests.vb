@@ -57,7 +57,7 @@ Namespace Figures
             ' The 2D figure takes an arc (bulge tan 22.5°) between the tangent points 2 from the corner.
             Assert.Contains("v = [{p=(0,0), b=0, sw=0, ew=0}; {p=(98,0), b=0.41421356, sw=0, ew=0}; {p=(100,2), b=0, sw=0, ew=0}; {p=(100,100), b=0, sw=0, ew=0}]", Res.Output)
             ' The 3D figure's corner gives way to the arc's points; the fillet arc itself is erased.
-            Assert.Contains("(298,0,10); (300,1.99007438041998,10.199007438042)", Res.Output)
+            Assert.Contains("(298,0,10); (299.414213562373,0.582879290959395,10.0582879290959); (300,1.99007438041998,10.199007438042)", Res.Output)
             Assert.DoesNotContain("ARC  handle", Res.Output)
         End Sub
 
