@@ -6,7 +6,7 @@ Imports DotNetSupp
 Public Class FigLinkOffsets
 
     ''' <summary>
-    ''' STAYS TRUE UNTIL LOAD FINISHES SO CELL CHANGES DURING SETUP DO NOT REDRAW THE PREVIEW.
+    ''' TRUE UNTIL LOAD FINISHES AND WHILE ROWS ARE FILLED, SO CELL CHANGES DURING SETUP DO NOT REDRAW THE PREVIEW.
     ''' </summary>
     Private IsInit As Boolean = True
     Private LstOfs As String = ""
@@ -24,11 +24,13 @@ Public Class FigLinkOffsets
         If LstOfs.Length > 0 Then
 
             WrkGrd.Rows.Clear()
+            IsInit = True
             For Each StrOfs As String In New List(Of String)(LstOfs.Split("|"))
                 Dim DbtOfs As New List(Of String)(StrOfs.Split(","))
                 ' RECALLED ROWS GET HANDLE 0, SO SAVING CREATES NEW LINES AND ERASES NOTHING.
                 WrkGrd.Rows.Add(CDbl(DbtOfs(0)), CDbl(DbtOfs(1)), 0)
             Next
+            IsInit = False
             PreviewUpdate()
             GenPanel.RedrawAll(PicPan)
 
@@ -92,6 +94,7 @@ Public Class FigLinkOffsets
         If PsrRes.Status = PromptStatus.OK Then
 
             WrkGrd.Rows.Clear()
+            IsInit = True
             FigOid = PsrRes.ObjectId
 
             Using Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
@@ -151,6 +154,7 @@ Public Class FigLinkOffsets
                 OfsLbl.Enabled = True
                 FloDir.Enabled = True
 
+                IsInit = False
                 PreviewUpdate()
                 GenPanel.RedrawAll(PicPan)
 
