@@ -46,7 +46,7 @@ Public Class AppStartup
 	''' </summary>
 	Private CompletedDelayedHookup As Boolean = False				'	Indicates that the delayed hookup has been completed 
 
-	Private defaultListener As DefaultTraceListener					'	Pointer at default trace listener
+	Private defaultListener As DefaultTraceListener = New DefaultTraceListener				'	Pointer at default trace listener
 	
 	Private regObject As SupExtRegister = New SupExtRegister()		'   License routine
 #End Region
@@ -73,6 +73,14 @@ Public Class AppStartup
 			MessageBox.Show("Mapworks application is disabled.")
 			Throw New Autodesk.AutoCAD.Runtime.Exception(CType(503, ErrorStatus))
 		End If
+		Hookup()
+	End Sub
+
+	''' <summary>
+	''' What Initialize runs once the licence check has passed: the document and system-variable
+	''' handlers, the update or time-limited evaluation path, and DelayedHookup.
+	''' </summary>
+	Public Sub Hookup()
 
         '   Attach to dynamic property update handles
         AddHandler Core.Application.DocumentManager.DocumentCreated, AddressOf DocCreated

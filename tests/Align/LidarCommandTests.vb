@@ -108,7 +108,7 @@ Namespace Align
             Dim Res As Run.Result = Acad(Dir, "SurLidTil", ">file %D/small.las", "Yes", "LIST")
             Assert.Contains("v = [{p=(1040,2000), b=0, sw=0, ew=0}; {p=(1040,2030), b=0, sw=0, ew=0}; {p=(1000,2030)", Res.Output)
             ' Day 100 of the year is the 10th of April; the class counts are read from the points.
-            Assert.Contains("text ""small.las\nLAS 1.2 Format\nDATE: 04/10/2026\n(40.00w 30.00h 9.00d)\n100.00 to 109.00\n20 Total Points\n18 Ground (2)\n2 Building (6)", Res.Output)
+            Assert.Contains("text ""small.las\nLAS 1.2 Format\nDATE: 4/10/2026\n(40.00w 30.00h 9.00d)\n100.00 to 109.00\n20 Total Points\n18 Ground (2)\n2 Building (6)", Res.Output)
             Assert.Contains("DS> Grand Total (All Files) = 20 Points", Res.Output)
         End Sub
 

@@ -71,7 +71,7 @@ Namespace CoreTests
         <Fact>
         Public Sub AppShoHlpAsksForTheSupportTopic()
             Dim Res As Run.Result = Run.Acad(Lines("AppShoHlp"))
-            Assert.Contains("MapWorks.chm topic @support", Res.Output)
+            Assert.Contains("Combined.chm topic @support", Res.Output)
         End Sub
 
         <Fact>

@@ -36,7 +36,7 @@ namespace Autodesk.AutoCAD.ApplicationServices
             HostApplicationServices.WorkingDatabase = db;
         }
         public Database Database { get; private set; }
-        public Editor Editor { get; }
+        public Editor Editor { get; private set; }
         public string Name { get; internal set; }
         public Autodesk.AutoCAD.DatabaseServices.TransactionManager TransactionManager => Database.TransactionManager;
 
@@ -53,10 +53,10 @@ namespace Autodesk.AutoCAD.ApplicationServices
             (how == 0 ? CommandEnded : CommandCancelled)?.Invoke(this, e);
         }
 
-        // OPEN replaces the drawing of the one document.
+        // OPEN replaces the drawing of the one document, with a new editor as a newly opened document has.
         internal void Replace(Database db, string name)
         {
-            Database = db; Name = name;
+            Database = db; Name = name; Editor = new Editor(this);
             HostApplicationServices.WorkingDatabase = db;
             Core.Application.SetInternal("DWGTITLED", (short)1);
         }
@@ -82,13 +82,15 @@ namespace Autodesk.AutoCAD.ApplicationServices
 
         public event DocumentCollectionEventHandler DocumentCreated, DocumentToBeDestroyed, DocumentBecameCurrent, DocumentActivated;
 
-        // Only one drawing is open: opening one reads it into that document.
+        // Only one drawing is open: opening one closes it and reads the other into that document, raising the events of both.
         public Document Open(string fileName, bool forReadOnly) => Open(fileName);
         public Document Open(string fileName)
         {
             var db = new Database(false, true);
             db.ReadDwgFile(fileName, FileShare.ReadWrite, true, "");
+            DocumentToBeDestroyed?.Invoke(this, new DocumentCollectionEventArgs(MdiActiveDocument));
             MdiActiveDocument.Replace(db, fileName);
+            DocumentCreated?.Invoke(this, new DocumentCollectionEventArgs(MdiActiveDocument));
             DocumentBecameCurrent?.Invoke(this, new DocumentCollectionEventArgs(MdiActiveDocument));
             return MdiActiveDocument;
         }

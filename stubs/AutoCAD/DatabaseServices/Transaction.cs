@@ -25,7 +25,8 @@ namespace Autodesk.AutoCAD.DatabaseServices
             var o = id.obj;
             if (o == null) throw Err.E(ErrorStatus.NullObjectId);
             if (o.erased && !openErased) throw Err.E(ErrorStatus.WasErased);
-            if (mode == OpenMode.ForWrite) { t?.Keep(o); o.db?.OpenedForModify(o); }
+            // An object this transaction created is open for write already: opening it again raises no ObjectOpenedForModify.
+            if (mode == OpenMode.ForWrite) { t?.Keep(o); if (t == null || !t.added.Contains(o)) o.db?.OpenedForModify(o); }
             o.mode = mode;
             return o;
         }

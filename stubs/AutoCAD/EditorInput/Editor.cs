@@ -79,7 +79,7 @@ namespace Autodesk.AutoCAD.EditorInput
                 cancelsAtEnd = 0;
                 Script.WriteLine(t);
                 if (t.StartsWith("'")) { Script.RunCommand?.Invoke(t.Substring(1)); Script.FlushSent(); continue; }
-                if (t.StartsWith("~") && !moves) { if (TryPoint(t.Substring(1), out var mp)) Move(mp); continue; }
+                if (t.StartsWith("~") && !moves) { if (TryPoint(t.Substring(1), out var mp)) Move(mp); Script.FlushSent(); continue; }
                 if (t.StartsWith(">")) { Dialogs.Apply(t); continue; }
                 if (t.StartsWith("(") && Script.RunLisp != null) { var r = Script.RunLisp(t); if (r == null) continue; t = r; }
                 return t;
