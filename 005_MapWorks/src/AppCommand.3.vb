@@ -556,6 +556,19 @@ Partial Public Class AppCommand
 
 	'*************************************************************************************************
 
+	<CommandMethod("DrwLnkGeo")>
+	Public Shared Sub DrwLnkGeo()
+
+		If VersionValid() Then
+
+			DrwCmdUtils.LinkedGeom()
+
+		End If
+
+	End Sub
+
+	'*************************************************************************************************
+
 	<CommandMethod("DrwMapGrd")>
 	Public Shared Sub DrwMapGrd()
 
@@ -969,6 +982,15 @@ Partial Public Class AppCommand
 	Public Shared Sub FigDifCmd()
 
 		If VersionValid() Then FigCmdUtils.Difference()
+
+	End Sub
+
+	'*************************************************************************************************
+
+	<CommandMethod("FigDivAre")>
+	Public Shared Sub FigDivAre()
+
+		If VersionValid() Then FigCmdUtils.DivideNumber()
 
 	End Sub
 

@@ -301,6 +301,13 @@ Partial Public Class AppCommand
         End If
     End Sub
 
+    <CommandMethod("SurValFil")>
+    Public Shared Sub SurValFil()
+        If VersionValid() Then
+            SurCmdUtils.ValleyFill()
+        End If
+    End Sub
+
     <CommandMethod("SurVolCal")>
     Public Shared Sub SurVolCal()
         If VersionValid() Then
