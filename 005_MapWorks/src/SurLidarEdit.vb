@@ -293,7 +293,7 @@ Public Class SurLidarEdit
                 Dim LidCol() As UShort = LidFil.point.rgb
                 ' Colors stored as 16-bit channels are scaled down to 8 bits by integer division,
                 ' so 65535 becomes 255 and 51200 becomes 200.
-                If LidCol(0) > 256 OrElse LidCol(1) > 256 OrElse LidCol(2) > 256 Then      'Adjustment from RGB(x>8)
+                If LidCol(0) > 255 OrElse LidCol(1) > 255 OrElse LidCol(2) > 255 Then      'Adjustment from RGB(x>8)
                     LidCol(0) \= 256 : LidCol(1) \= 256 : LidCol(2) \= 256
                 End If
                 TmpPnt.R = LidCol(0) : TmpPnt.G = LidCol(1) : TmpPnt.B = LidCol(2)

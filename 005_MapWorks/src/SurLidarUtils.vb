@@ -89,12 +89,10 @@ Public Module SurLidarUtils
 
             ElapsedTime = Now
 
-            Dim TextSize As Double = SupExtEditor.TextSize(ActEdt)
-
             EchoString(ActEdt, "DS> Polygon Analysis/Drawing ... ", False)
             DoEvents()
 
-            Dim PadList = ComSupport.WrapPoints(PtsList, TextSize)
+            Dim PadList = ComSupport.WrapPoints(PtsList, ResultLen.Value)
 
             If PadList.Count > 0 Then
 
@@ -2115,7 +2113,7 @@ Public Module SurLidarUtils
                       ' Adding the angle to the azimuth turns the point clockwise about the base
                       ' point while its plan distance stays the same.
                       Dim DstAzm As Double = SrcAzm + AngRes.Value
-                      Dim DstPnt As Point3d = PntPolar(BasRes.Value, DstAzm, SrcLen, Double.MinValue)
+                      Dim DstPnt As Point3d = PntPolar(BasRes.Value, DstAzm, SrcLen, SrcPnt.Z)
                       Writer.SetPoint(DstPnt.X, DstPnt.Y, DstPnt.Z)
                       Writer.SetClass(Reader.Classification)
                       Writer.SetIntensity(Reader.Intensity)
@@ -2460,14 +2458,15 @@ Public Module SurLidarUtils
                       Dim Ext As Extents3d = Reader.Extents
                       Dim TotPnt As UInteger = Reader.PointCount
 
-                      ' Minimums are rounded with the negated tile size and maximums with the
-                      ' positive size, so the tile grid is laid on tile-size boundaries around the
-                      ' file extents. CrnMax holds the minimum X, the west edge.
+                      ' Minimums and maximums are rounded down with the negated tile size and the
+                      ' maximums moved one tile up, so the tile grid is laid on tile-size
+                      ' boundaries around the file extents and a maximum on a tile line still lies
+                      ' below the last upper bound. CrnMax holds the minimum X, the west edge.
                       Dim CrnMin As Double = RoundBy(Ext.MinPoint.Y, Negative(HgtRes.Value))
                       Dim CrnMax As Double = RoundBy(Ext.MinPoint.X, Negative(WidRes.Value))
 
-                      Dim DezNor As Double = RoundBy(Ext.MaxPoint.Y, HgtRes.Value)
-                      Dim DezEas As Double = RoundBy(Ext.MaxPoint.X, WidRes.Value)
+                      Dim DezNor As Double = RoundBy(Ext.MaxPoint.Y, Negative(HgtRes.Value)) + HgtRes.Value
+                      Dim DezEas As Double = RoundBy(Ext.MaxPoint.X, Negative(WidRes.Value)) + WidRes.Value
 
                       ' The counts follow from the rounded edges, e.g. a northing span from 2000
                       ' to 5000 with tiles 1000 high gives (5000 − 2000) / 1000 = 3 rows.
