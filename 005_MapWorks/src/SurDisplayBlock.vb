@@ -1,4 +1,5 @@
 Imports Autodesk.AutoCAD.DatabaseServices
+Imports Autodesk.AutoCAD.Geometry
 Imports DotNetSupp.GenRegistry
 Imports DotNetSupp.GenForms
 Public Class SurDisplayBlock
@@ -16,6 +17,41 @@ Public Class SurDisplayBlock
                 Using Tr As Transaction = .TransactionManager.StartTransaction()
                     Dim TBL As BlockTable = CType(.BlockTableId.GetObject(OpenMode.ForWrite), BlockTable)
                     BTR = CType(Tr.GetObject(TBL(BlockTableRecord.ModelSpace), OpenMode.ForWrite), BlockTableRecord)
+                    ' Every ticked object's layer is emptied (where asked) before anything is drawn.
+                    Dim BdrLyr As ObjectId = ObjLayer(BdrTog, BdrLay, BdrEmp)
+                    Dim FacLyr As ObjectId = ObjLayer(FacTog, FacLay, FacEmp)
+                    Dim PntLyr As ObjectId = ObjLayer(PntTog, PntLay, PntEmp)
+                    Dim MajLyr As ObjectId = ObjLayer(MajTog, MajLay, MajEmp)
+                    Dim MinLyr As ObjectId = ObjLayer(MinTog, MinLay, MinEmp)
+                    For Each SurNam As String In SurLst.SelectedItems
+                        Dim SurOid As ObjectId = Surfaces.GetObjectId(SurNam)
+                        If BdrTog.Checked Then BTR.AddPolyline(Surfaces.OuterBorder(SurOid)).LayerId = BdrLyr
+                        If FacTog.Checked Then
+                            For Each SurTri As Triangle In Surfaces.GetTriangles(SurOid)
+                                AddFace(BTR, SurTri.PointA, SurTri.PointB, SurTri.PointC, SurTri.PointC).LayerId = FacLyr
+                            Next
+                        End If
+                        If PntTog.Checked Then
+                            For Each SurPnt As Point3d In Surfaces.Points.AllPoints(SurNam)
+                                CType(Tr.GetObject(SupExtBlockRec.AddPoint(BTR, SurPnt), OpenMode.ForWrite), Entity).LayerId = PntLyr
+                            Next
+                        End If
+                        If MajTog.Checked OrElse MinTog.Checked Then
+                            ' Levels step by the surface drawing interval from the rounded lowest
+                            ' elevation to the rounded highest; every fifth step is major.
+                            Dim ConInt As Double = MapDefault.SurDrwInt
+                            Dim SurExt As Extents3d = Surfaces.Extents(SurNam)
+                            Surfaces.Activate(SurNam)
+                            For ConElv As Double = RoundBy(SurExt.MinPoint.Z, -ConInt) To RoundBy(SurExt.MaxPoint.Z, ConInt) Step ConInt
+                                Dim ConMaj As Boolean = Math.Abs(Math.Round(ConElv, 3) Mod (ConInt * 5.0)) < 0.0001
+                                If If(ConMaj, MajTog.Checked, MinTog.Checked) Then
+                                    For Each ConLin As List(Of Point3d) In Surfaces.Contours(SurNam, ConElv)
+                                        BTR.AddPolyline(ConLin).LayerId = If(ConMaj, MajLyr, MinLyr)
+                                    Next
+                                End If
+                            Next
+                        End If
+                    Next
                     Tr.Commit()
                 End Using
             End With
@@ -47,7 +83,27 @@ Public Class SurDisplayBlock
         SplCon.SplitterDistance = CInt(RegGetValue("MapWorks", ObjKey, "SplCon", SplCon.Panel1.Width))
         ' Lets the form see Escape before the focused control does.
         KeyPreview = True
+        ' The drawing's surfaces; OK stays disabled when there are none.
+        Using Tr As Transaction = ActDbs.TransactionManager.StartTransaction()
+            For Each SurNam As String In Surfaces.GetNameDict().Keys
+                SurLst.Items.Add(SurNam)
+            Next
+            Tr.Commit()
+        End Using
+        Accept.Enabled = SurLst.Items.Count > 0
     End Sub
+
+    ''' <summary>
+    ''' The layer a ticked object is drawn on, made when missing and emptied first when its Empty
+    ''' box is ticked; ObjectId.Null when the object is not ticked.
+    ''' </summary>
+    Private Function ObjLayer(ObjTog As CheckBox, LayNam As TextBox, LayEmp As CheckBox) As ObjectId
+        ObjLayer = ObjectId.Null
+        If ObjTog.Checked Then
+            If LayEmp.Checked Then LayerEmpty(ActDbs, LayNam.Text)
+            ObjLayer = LayerAdd(ActDbs, LayNam.Text)
+        End If
+    End Function
 
     Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
         ShowHelp(ActEdt(), ObjKey)

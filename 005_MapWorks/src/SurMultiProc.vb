@@ -6,6 +6,8 @@ Public Class SurMultiProc
 	Private ObjKey As String = "SurMulPrc"
 	Private RefDic As Dictionary(Of String, String) = New Dictionary(Of String, String)
 	Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
+		' Counted first: a single-surface result refills the list, which clears the selection.
+		Dim SelCnt As Integer = SurLst.SelectedItems.Count
 		If SurLst.SelectedItems.Count = 0 Then
 			MsgBox("Error: No Surfaces Selected", vbExclamation, Me.Text)
 		ElseIf SurLst.SelectedItems.Count = 1 Then
@@ -207,7 +209,7 @@ Public Class SurMultiProc
 				End Using
 			End If
 		End If
-		If SurLst.SelectedItems.Count > 0 Then
+		If SelCnt > 0 Then
 			Me.Close()
 		Else
 			MsgBox("No Surfaces Selected", vbExclamation, Me.Text)
