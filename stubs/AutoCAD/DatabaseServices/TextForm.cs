@@ -12,7 +12,8 @@ using System.Text;
 namespace Autodesk.AutoCAD.DatabaseServices
 {
     // The stand-in's own plain text form of a drawing: one "obj HANDLE TYPE" block per object, one "field=value" line
-    // per field. Values: ~ null, T/F, d1.5 i3 h3 l3 y3 (double/int/short/long/byte), e3 (enum), s"text", #H (object id by
+    // per field. Values: ~ null, T/F, d1.5 i3 h3 l3 y3 (double/int/short/long/byte), p9:3 (another primitive, by its
+    // TypeCode: a primitive's own field holds itself, so it can't be written field by field), e3 (enum), s"text", #H (object id by
     // handle, #0 none), @H (object by handle), {Type f=v ...} (other values), [v v] (lists), <k v k v> (dictionaries).
     internal static class TextForm
     {
@@ -44,6 +45,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
                 case short h: sb.Append('h').Append(h); return;
                 case long l: sb.Append('l').Append(l); return;
                 case byte y: sb.Append('y').Append(y); return;
+                case IConvertible c when v.GetType().IsPrimitive: sb.Append('p').Append((int)c.GetTypeCode()).Append(':').Append(v is char ch ? ((int)ch).ToString(IC) : v is float f ? f.ToString("R", IC) : c.ToString(IC)); return;
                 case Enum e: sb.Append('e').Append(Convert.ToInt64(e, IC)); if (decl == typeof(object)) sb.Append(':').Append(Name(e.GetType())); return;
                 case string s: sb.Append("s\"").Append(s.Replace("\\", "\\\\").Replace("\"", "\\\"").Replace("\n", "\\n").Replace("\r", "\\r")).Append('"'); return;
                 case ObjectId id: sb.Append('#').Append(id.obj != null && live.Contains(id.obj) ? id.obj.handle.Value : 0); return;
@@ -106,6 +108,11 @@ namespace Autodesk.AutoCAD.DatabaseServices
                     case 'h': i++; return short.Parse(Token(), IC);
                     case 'l': i++; return long.Parse(Token(), IC);
                     case 'y': i++; return byte.Parse(Token(), IC);
+                    case 'p':
+                        {
+                            i++; var tk = Token(); var k = tk.IndexOf(':'); var tc = (TypeCode)int.Parse(tk.Substring(0, k), IC);
+                            return tc == TypeCode.Char ? (object)(char)int.Parse(tk.Substring(k + 1), IC) : Convert.ChangeType(tk.Substring(k + 1), tc, IC);
+                        }
                     case 'e':
                         {
                             i++; var tk = Token(); var k = tk.IndexOf(':');
