@@ -339,6 +339,24 @@ Public Class PlcVolumes
         ElvLst.Sort()
         If PlyLst.Count > 0 Then
             Dim NowDat As Date = Now
+            ' The areas are those ContourArea takes. Each interval is the frustum between two
+            ' contours, h / 3 * (A1 + A2 + Sqrt(A1 * A2)), exact for similar outlines: squares of
+            ' 100 and 400 that are 2 apart give 2 / 3 * (100 + 400 + 200) = 466.67.
+            Dim AreDic As Dictionary(Of Double, AverageArea) = ElevAreaData(GrpOid, Nothing)
+            Dim TotVol As Double = 0.0
+            For I As Integer = 0 To ElvLst.Count - 1
+                Dim CntVol As New ContVolume
+                CntVol.StaDep = ElvLst(I) - ElvLst(0)
+                If I > 0 Then
+                    Dim LowAre As Double = AreDic(ElvLst(I - 1)).RecAre
+                    Dim UppAre As Double = AreDic(ElvLst(I)).RecAre
+                    CntVol.CmpThk = ElvLst(I) - ElvLst(I - 1)
+                    CntVol.RecVol = CntVol.CmpThk / 3.0 * (LowAre + UppAre + Math.Sqrt(LowAre * UppAre))
+                    TotVol += CntVol.RecVol
+                    CntVol.TotVol = TotVol
+                End If
+                ResDic.Add(ElvLst(I), CntVol)
+            Next
         End If
         Return ResDic
     End Function

@@ -224,12 +224,13 @@ Public Class ShapeFile
         WritePoints(New List(Of List(Of Point3d)) From {New List(Of Point3d) From {PntObj}})
     End Sub
 
-    ''' <summary>Adds a record of these parts; the rings of a polygon file are closed.</summary>
+    ''' <summary>Adds a record of these parts; the rings of a polygon file are closed and run clockwise.</summary>
     Public Sub WritePoints(PrtLst As List(Of List(Of Point3d)))
         Dim NewPrt As New List(Of List(Of Point3d))
         For Each PrtPts As List(Of Point3d) In PrtLst
             Dim NewPts As New List(Of Point3d)(PrtPts)
             If _ShpCod Mod 10 = 5 AndAlso NewPts.Count > 2 AndAlso Not NewPts(0).IsEqualTo(NewPts(NewPts.Count - 1)) Then NewPts.Add(NewPts(0))
+            If _ShpCod Mod 10 = 5 AndAlso Not SupExtPoint3d.Clockwise(NewPts) Then NewPts.Reverse()
             For Each PntObj As Point3d In NewPts
                 _ShpExt.AddPoint(PntObj)
             Next

@@ -275,7 +275,7 @@ Public Module SupExtEntity
             ' global tolerance.
             For Each OneOid As ObjectId In ArcLst
                 For Each TwoOid As ObjectId In ArcLst
-                    If Not OneOid.Equals(TwoOid) Then
+                    If Not OneOid.Equals(TwoOid) AndAlso Not ErsLst.Contains(OneOid) AndAlso Not ErsLst.Contains(TwoOid) Then
                         Dim OneArc As Arc = OneOid.GetObject(OpenMode.ForRead)
                         Dim TwoArc As Arc = TwoOid.GetObject(OpenMode.ForRead)
                         If OneArc.Center.Equals(TwoArc.Center) Then
@@ -291,7 +291,7 @@ Public Module SupExtEntity
             ' Lines count as duplicates when their endpoints match in either direction.
             For Each OneOid As ObjectId In LinLst
                 For Each TwoOid As ObjectId In LinLst
-                    If Not OneOid.Equals(TwoOid) Then
+                    If Not OneOid.Equals(TwoOid) AndAlso Not ErsLst.Contains(OneOid) AndAlso Not ErsLst.Contains(TwoOid) Then
                         Dim OneLin As Line = OneOid.GetObject(OpenMode.ForRead)
                         Dim TwoLin As Line = TwoOid.GetObject(OpenMode.ForRead)
                         If OneLin.StartPoint.Equals(TwoLin.StartPoint) Then
@@ -308,7 +308,7 @@ Public Module SupExtEntity
                 Next
             Next
             For Each OneOid As ObjectId In ErsLst
-                Dim OneEnt As Entity = OneOid.GetObject(OpenMode.ForWrite) : OneEnt.Erase()
+                Dim OneEnt As Entity = OneOid.GetObject(OpenMode.ForWrite) : OneEnt.Erase() : RetLst.Remove(OneOid)
             Next
             ActTrn.Commit()
         End Using
