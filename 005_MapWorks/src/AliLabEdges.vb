@@ -237,6 +237,7 @@ Public Class AliLabEdges
             If Points.GroupMakeTemp Then
                 GenForms.CheckAdd(GrpLst, "TempPointGroup")
                 GrpLst.Text = "TempPointGroup"
+                Accept.Enabled = AliLst.Items.Count > 0
             End If
             AcTrans.Commit()
         End Using

@@ -200,6 +200,37 @@ Module ComDrawing
 
     End Sub
 
+    ''' <summary>
+    ''' Labels the section polylines of a section view as SecLabOpt's option asks, with the templates
+    ''' of ProLabSlp: All their vertices, the miNimum or maXimum vertex of each, or the Slopes of its
+    ''' segments. A block that is not a MapWorks section is passed over. Needs an open transaction.
+    ''' </summary>
+    Public Sub LabelView(VueOid As ObjectId, LabOpt As String)
+        Dim VueRef As BlockReference = VueOid.GetObject(OpenMode.ForRead)
+        Dim VueRec As BlockTableRecord = VueRef.BlockTableRecord.GetObject(OpenMode.ForRead)
+        If Not VueRec.Comments.Contains(",") Then Exit Sub
+        SlpTpl = RegGetValue("MapWorks", ObjKey, "SlpTpl", "[PerGrd,1]%")
+        VtxTpl = RegGetValue("MapWorks", ObjKey, "VtxTpl", "[PntElv,2]")
+        BasPnt = VueRec.Origin
+        ExaFac = GenStrings.ToDouble(GenStrings.SplitLast(VueRec.Comments, ","))
+        BlkOid = VueRec.ObjectId
+        RefOid = VueOid
+        SrcAct = False
+        For Each VtxLst As List(Of Point2d) In ComSections.ViewGetPoints(VueOid)
+            Dim PntLst As List(Of Point3d) = VtxLst.Select(Function(VtxPnt) New Point3d(VtxPnt.X, VtxPnt.Y, 0.0)).ToList
+            Select Case LabOpt
+                Case "All"
+                    For Each VtxPnt As Point3d In PntLst : GenVertexLabel(VtxPnt) : Next
+                Case "miNimum"
+                    GenVertexLabel(PntLst.OrderBy(Function(VtxPnt) VtxPnt.Y).First)
+                Case "maXimum"
+                    GenVertexLabel(PntLst.OrderBy(Function(VtxPnt) VtxPnt.Y).Last)
+                Case "Slopes"
+                    For SegIdx As Int32 = 0 To PntLst.Count - 2 : GenSlopeLabel(PntLst(SegIdx), PntLst(SegIdx + 1)) : Next
+            End Select
+        Next
+    End Sub
+
     Private Sub GenVertexLabel(VtxPnt As Point3d)
 
         Dim PntSta As Double = VtxPnt.X

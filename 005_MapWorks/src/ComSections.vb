@@ -25,11 +25,11 @@ Friend Module ComSections
     Dim OfsVal As New DotNetSupp.GenDouble.DoublePair
     Dim PliEnt As Acdb.Polyline = SmpOid.GetObject(Acdb.OpenMode.ForRead)
     If PliEnt.NumberOfVertices = 2 Then
-      OfsVal.Item1 = -(PliEnt.Length * 0.5)
       OfsVal.Item1 = +(PliEnt.Length * 0.5)
+      OfsVal.Item2 = +(PliEnt.Length * 0.5)
     ElseIf PliEnt.NumberOfVertices = 3 Then
-      OfsVal.Item1 = -ExtMath.Distance(PliEnt.GetPoint3dAt(1), PliEnt.GetPoint3dAt(0), False)
-      OfsVal.Item1 = +ExtMath.Distance(PliEnt.GetPoint3dAt(1), PliEnt.GetPoint3dAt(2), False)
+      OfsVal.Item1 = +ExtMath.Distance(PliEnt.GetPoint3dAt(1), PliEnt.GetPoint3dAt(0), False)
+      OfsVal.Item2 = +ExtMath.Distance(PliEnt.GetPoint3dAt(1), PliEnt.GetPoint3dAt(2), False)
     End If
     Return OfsVal
   End Function
@@ -493,8 +493,30 @@ Friend Module ComSections
     Return VueLst
   End Function
 
+  ''' <summary>
+  ''' With NewSta True the view is sized to its section polylines again, rounded out to the grid
+  ''' intervals of the SecGenSet settings as SecGenVue sizes it; with False its extents are left to the
+  ''' caller. Needs an open transaction.
+  ''' </summary>
   Public Sub ViewSetAutoStatus(ByVal VueOid As Acdb.ObjectId, ByVal NewSta As Boolean)
-
+    If NewSta Then
+      Dim VueInf As SectViewData = ViewGetParameters(VueOid)
+      Dim MinPnt As New Acg.Point2d(Double.MaxValue, Double.MaxValue)
+      Dim MaxPnt As New Acg.Point2d(Double.MinValue, Double.MinValue)
+      For Each PntLst As Generic.List(Of Acg.Point2d) In ViewGetPoints(VueOid)
+        For Each VtxPnt As Acg.Point2d In PntLst
+          MinPnt = New Acg.Point2d(Math.Min(MinPnt.X, VtxPnt.X), Math.Min(MinPnt.Y, VtxPnt.Y))
+          MaxPnt = New Acg.Point2d(Math.Max(MaxPnt.X, VtxPnt.X), Math.Max(MaxPnt.Y, VtxPnt.Y))
+        Next
+      Next
+      Dim HorInt As Double = GenStrings.ToDouble(CStr(GenRegistry.RegGetValue("MapWorks", "SecGenSet", "HorInt", "10.0")))
+      Dim VerInt As Double = GenStrings.ToDouble(CStr(GenRegistry.RegGetValue("MapWorks", "SecGenSet", "VerInt", "10.0")))
+      VueInf.OfsLft = GenDouble.RoundBy(MinPnt.X, -HorInt)
+      VueInf.OfsRgt = GenDouble.RoundBy(MaxPnt.X, +HorInt)
+      VueInf.ElvMin = GenDouble.RoundBy(MinPnt.Y, -VerInt)
+      VueInf.ElvMax = GenDouble.RoundBy(MaxPnt.Y, +VerInt)
+      ViewSetParameters(VueInf)
+    End If
   End Sub
 
   ''' <summary>

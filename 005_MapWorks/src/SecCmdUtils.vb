@@ -847,7 +847,8 @@ Module SecCmdUtils
     End Sub
 
     ''' <summary>
-    ''' Asks for objects and a label option and keeps the option in the registry.
+    ''' Asks for sample lines or section views and a label option, keeps the option in the registry
+    ''' and labels the section views (a sample line's views are those at its station).
     ''' </summary>
     Public Sub LabelOptions()
 
@@ -894,7 +895,22 @@ Module SecCmdUtils
                         'Filter by Object Class ...
                         '
                         Select Case curOid.ObjectClass.Name
-
+                            Case "AcDbBlockReference"
+                                ' A section view: its section polylines are labelled in its block.
+                                ComDrawing.LabelView(curOid, prmRes.StringResult)
+                            Case "AcDbPolyline"
+                                ' A sample line: the views drawn at its station, named after the
+                                ' alignment and the station as SecGenVue names them, are labelled.
+                                Dim SmpEnt As Polyline = curOid.GetObject(OpenMode.ForRead)
+                                Dim SmpXdr As ResultBuffer = SmpEnt.GetXDataForApplication("DSMW_SECSMP")
+                                If SmpXdr IsNot Nothing Then
+                                    Dim AliInf As Alignments.AlignInfo = Alignments.GetInfo(SupExtObjectId.ObjMix2Oid(CType(SmpXdr.AsArray(2), TypedValue).Value))
+                                    Dim HorEnt As Polyline = AliInf.HorOid.GetObject(OpenMode.ForRead)
+                                    Dim VueNam As String = AliInf.AliNam & " " & Format(GenDouble.RoundTo(AliInf.BegSta + HorEnt.GetDistAtPoint(SmpEnt.GetPoint3dAt(1)), 1), MapDefault.AliStaFmt)
+                                    For Each VueInf As ComSections.SectViewData In ComSections.ViewGetSelection(True)
+                                        If VueInf.NamStr = VueNam Then ComDrawing.LabelView(VueInf.OidVal, prmRes.StringResult)
+                                    Next
+                                End If
                         End Select
 
                     Next

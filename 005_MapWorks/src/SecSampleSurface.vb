@@ -59,10 +59,10 @@ Public Class SecSampleSurface
 
                                             Dim Arr As Array = DirectCast(DirectCast(Oid.GetObject(OpenMode.ForRead), Entity), Entity).GetXDataForApplication("DSMW_SECSRC").AsArray
 
-                                            ' Xdata slot 2 holds the alignment name and slot 3 the
+                                            ' Xdata slot 2 holds the alignment handle and slot 3 the
                                             ' series text. Both must match, ignoring case, before
                                             ' an entity is erased.
-                                            If AliLst.Text.ToUpper = CType(Arr(2), TypedValue).Value.ToString.ToUpper Then
+                                            If Info.HorOid.Handle.ToString.ToUpper = CType(Arr(2), TypedValue).Value.ToString.ToUpper Then
 
                                                 ' SerTxt has the surface name already substituted,
                                                 ' so only geometry of this surface's series is
