@@ -162,7 +162,7 @@ Namespace Align
         <Fact>
         Public Sub SurLidPadTracesGroundAreasAboveTheMinimumArea()
             Dim Dir As String = Run.TempDir()
-            ' Three squares of ground points 0.1 apart (under the 0.2 text size edge limit): 3 x 3, 2 x 2, 1 x 1.
+            ' Three squares of ground points 0.1 apart: 3 x 3, 2 x 2, 1 x 1; minimum length 5, minimum area 3.
             Dim Pts As New List(Of LasPoint)
             For Each Sq As Integer() In {New Integer() {1000, 30}, New Integer() {1100, 20}, New Integer() {1200, 10}}
                 For IX As Integer = 0 To Sq(1)
@@ -172,7 +172,7 @@ Namespace Align
                 Next
             Next
             WriteLas(Path.Combine(Dir, "pads.las"), Pts)
-            Dim Res As Run.Result = Acad(Dir, "SurLidPad", ">file %D/pads.las", "", "3", "LIST")
+            Dim Res As Run.Result = Acad(Dir, "SurLidPad", ">file %D/pads.las", "5", "3", "LIST")
             Assert.Equal(2, Text.RegularExpressions.Regex.Matches(Res.Output, "^LWPOLYLINE ", Text.RegularExpressions.RegexOptions.Multiline).Count)
         End Sub
 

@@ -223,8 +223,8 @@ Namespace Align
         End Sub
 
         <Fact>
-        Public Sub SecLabOptKeepsTheOptionAndLeavesTheDrawingAlone()
-            ' Its loop over the selection holds no case: the option is only kept for the next run.
+        Public Sub SecLabOptKeepsTheOptionForTheNextRun()
+            ' Sample lines with no section view drawn: nothing is labelled, the option is kept for the next run.
             Dim Res As Run.Result = Acad(AlignCommandTests.Road, {"SecSmpLin", ">set SerNam S1", ">set StaInt 50", ">click SmpAdd", ">click Accept", "LIST",
                                          "SecLabOpt", "ALL", "Slopes", "SecLabOpt", "ALL", "", "LIST"})
             Assert.Contains("DS> Options [All/miNimum/maXimum/Slopes] <Slopes>:", Res.Output)

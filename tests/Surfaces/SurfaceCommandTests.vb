@@ -89,7 +89,7 @@ Namespace Surfaces
 
         <Fact>
         Public Sub SurDisBlkOpensItsDialog()
-            ' SurDisBlk's surface list is never filled, so OK stays disabled.
+            ' With no surface in the drawing, SurDisBlk's OK stays disabled.
             Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurDisBlk", ">click Accept", ">close"}))
             Assert.Equal(0, Res.ExitCode)
             Assert.Contains("[dialog] SurDisplayBlock: Surface Display", Res.Output)
