@@ -88,7 +88,11 @@ Public Class GeoStrataEditor
         ' Lets the message show before the load holds the UI thread.
         GenSystem.DoEvents()
 
+        ' Bound with auto-sizing off, as in MainForm_Load.
+        Dim SizMod As DataGridViewAutoSizeColumnsMode = PrcGrd.AutoSizeColumnsMode
+        PrcGrd.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         PrcGrd.DataSource = GeoBoreSupport.StrataTableGet(FilNam)
+        PrcGrd.AutoSizeColumnsMode = SizMod
         CurFil = FilNam
         Me.Text = TitStr & " [" & CurFil & "]"
 
