@@ -190,6 +190,7 @@ Partial Class GeoBoreEditor
         'BorFrm
         '
         Me.BorFrm.Controls.Add(Me.BorGrd)
+        Me.BorFrm.Controls.Add(Me.BorBar)
         Me.BorFrm.Dock = System.Windows.Forms.DockStyle.Fill
         Me.BorFrm.Location = New System.Drawing.Point(200, 28)
         Me.BorFrm.Name = "BorFrm"
@@ -590,6 +591,7 @@ Partial Class GeoBoreEditor
         '
         'BorBar
         '
+        Me.BorBar.Dock = System.Windows.Forms.DockStyle.Top
         Me.BorBar.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
         Me.BorBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BorCal, Me.BotOne, Me.ClpCpy, Me.ClpCut, Me.ClpPst, Me.BotTwo, Me.RowDel, Me.RowIns, Me.RowAdd, Me.BotThr, Me.ColDel, Me.ColIns, Me.ColAdd, Me.BotFou, Me.ColLft, Me.ColRgt})
         Me.BorBar.Location = New System.Drawing.Point(6, 16)

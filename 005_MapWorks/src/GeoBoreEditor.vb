@@ -65,10 +65,11 @@ Public Class GeoBoreEditor
                     For Each TypVal As TypedValue In XdtBuf
                         If TypVal.TypeCode = CInt(DxfCode.ExtendedDataAsciiString) Then
                             ' The NAME entry holds the borehole name after its last separator;
-                            ' every other string entry is a header field and value pair.
+                            ' COLLAR is the collar box's, written again on save; every other
+                            ' string entry is a header field and value pair.
                             If TypVal.Value.ToString.ToUpper.StartsWith("NAME") Then
                                 BorNam.Text = GenStrings.SplitLast(TypVal.Value.ToString, "¦")
-                            Else
+                            ElseIf Not TypVal.Value.ToString.ToUpper.StartsWith("COLLAR") Then
                                 Dim XdtAry As New List(Of String)(TypVal.Value.ToString.Split("¦", StringSplitOptions.None))
                                 HdrGrd.Rows.Add({XdtAry(0), XdtAry(1)})                   ' Header Grid
                             End If
@@ -81,6 +82,7 @@ Public Class GeoBoreEditor
                 BorCol.Text = BlkRef.Position.Z.ToString("F6")
                 GenDataGrid.GridFromTable(BorGrd, GeoBoreSupport.GetBoreData(BorOid.ObjectId))
                 SetColumnTags()
+                PrcOid = BorOid.ObjectId
                 Tr.Commit()
                 BorGrd.Focus()
             End Using
@@ -179,6 +181,7 @@ Public Class GeoBoreEditor
                 ' The attribute shows the collar rounded to two decimals; the block's Z holds the
                 ' full value.
                 AttDic.Add("COLLAR", GenStrings.ToDouble(BorCol.Text).ToString("0.00"))
+                DxfCod.Add(CInt(DxfCode.ExtendedDataAsciiString)) : DxfVal.Add("COLLAR¦" & AttDic("COLLAR"))
                 ' RowCount - 2 skips the header grid's new row.
                 For Row As Integer = 0 To HdrGrd.RowCount - 2
                     Dim ColHdr As String = CType(HdrGrd.Item(0, Row).Value, String)
