@@ -198,8 +198,8 @@ Public Module GenForms
                               ByVal NewPos As Integer)
 
         ' This reaches a non-public field and method of PropertyGrid by name through reflection.
-        ' If either name is absent in the running framework, InvokeMember throws a missing-member
-        ' exception.
+        ' Mono's PropertyGrid has no such field: there the splitter stays where it is.
+        If GetType(PropertyGrid).GetField("gridView", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) Is Nothing Then Exit Sub
         Dim view As Object = GetType(PropertyGrid).InvokeMember("gridView",
                     Reflection.BindingFlags.Instance Or
                     Reflection.BindingFlags.NonPublic Or

@@ -165,11 +165,12 @@ namespace Autodesk.AutoCAD.ApplicationServices
             }
         }
 
-        // What a user reads off a control: its text, or a grid's rows (cells apart by " | ").
+        // What a user reads off a control: its text, a grid's rows (cells apart by " | "), a property grid's picked item.
         static void Show(Control c)
         {
             if (c is DataGridView g)
                 foreach (DataGridViewRow r in g.Rows) { if (!r.IsNewRow) Script.WriteLine("[dialog] " + c.Name + " #" + r.Index + " = " + string.Join(" | ", r.Cells.Cast<DataGridViewCell>().Select(x => Convert.ToString(x.FormattedValue)))); }
+            else if (c is PropertyGrid pg) Script.WriteLine("[dialog] " + c.Name + " " + pg.SelectedGridItem.Label + " = " + Convert.ToString(pg.SelectedGridItem.Value));
             else Script.WriteLine("[dialog] " + c.Name + " = " + c.Text);
         }
 
@@ -201,6 +202,12 @@ namespace Autodesk.AutoCAD.ApplicationServices
                 yield return i;
                 if (i is ToolStripDropDownItem d) foreach (var k in Items(d.DropDownItems)) yield return k;
             }
+        }
+
+        // A property grid's items below its root (categories and properties), in the order shown.
+        static IEnumerable<GridItem> GridItems(GridItem top)
+        {
+            foreach (GridItem i in top.GridItems) { yield return i; foreach (var k in GridItems(i)) yield return k; }
         }
 
         static IEnumerable<object> MenuItems(Menu.MenuItemCollection items)
@@ -235,6 +242,11 @@ namespace Autodesk.AutoCAD.ApplicationServices
                 case NumericUpDown n: n.Value = decimal.Parse(v, System.Globalization.CultureInfo.InvariantCulture); break;
                 case DateTimePicker d: d.Value = DateTime.Parse(v, System.Globalization.CultureInfo.InvariantCulture); break;
                 case ComboBox cb when cb.DropDownStyle == ComboBoxStyle.DropDownList: Pick(c, v); break;
+                // A property grid's picked item takes the text as typed into its value box.
+                case PropertyGrid pg:
+                    var pd = pg.SelectedGridItem.PropertyDescriptor;
+                    pd.SetValue(pg.SelectedObject, pd.Converter.ConvertFromString(null, System.Globalization.CultureInfo.InvariantCulture, v));
+                    pg.Refresh(); break;
                 default: c.Text = v; break;
             }
         }
@@ -293,6 +305,12 @@ namespace Autodesk.AutoCAD.ApplicationServices
                     var first = g.Rows[r].Cells.Cast<DataGridViewCell>().First(x => x.Visible);
                     g.CurrentCell = first; g.Rows[r].Selected = true;
                     g.GetType().GetMethod("OnCellClick", Any)?.Invoke(g, new object[] { new DataGridViewCellEventArgs(first.ColumnIndex, r) });
+                    break;
+                case PropertyGrid pg:
+                    var top = pg.SelectedGridItem;
+                    while (top?.Parent != null) top = top.Parent;
+                    int gi = Of(GridItems(top).Select(i => i.Label));
+                    pg.SelectedGridItem = GridItems(top).ElementAt(gi);
                     break;
                 case ListView lv:
                     int li = Of(lv.Items.Cast<ListViewItem>().Select(i => i.Text));
