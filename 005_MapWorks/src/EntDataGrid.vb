@@ -168,6 +168,12 @@ Public Class EntDataGrid
           Next
           DatSav.Enabled = True
         Case "Invert Values"
+          For Each rwLop As Integer In RowLst
+            For Each colLop As Integer In ColLst
+              ' The sign is turned, e.g. 2.5 gives -2.5, and the number is written back as text.
+              WrkGrd(colLop, rwLop).Value = CStr(-GenStrings.ToDouble(WrkGrd(colLop, rwLop).Value.ToString))
+            Next
+          Next
           DatSav.Enabled = True
         Case "Prefix/Suffix"
           For Each rwLop As Integer In RowLst
@@ -188,8 +194,22 @@ Public Class EntDataGrid
             Next
           Next
           DatSav.Enabled = True
-        Case "Select Content"
-        Case "Select Range"
+        Case "Select Content", "Select Range"
+          WrkGrd.ClearSelection()
+          WrkGrd.CurrentCell = Nothing
+          For Each rwLop As Integer In RowLst
+            For Each colLop As Integer In ColLst
+              ' Unlike Find Fragment, Select Content takes a cell whose whole content is the Find
+              ' text (ignoring case); Select Range a number from Begin to End inclusive. A match in
+              ' any checked column selects the whole row.
+              Dim DatVal As String = WrkGrd(colLop, rwLop).Value.ToString
+              If CmdLst.Text = "Select Content" Then
+                If DatVal.Equals(CmdOne.Text, StringComparison.OrdinalIgnoreCase) Then WrkGrd.Rows(rwLop).Selected = True
+              ElseIf IsNumeric(DatVal) AndAlso GenStrings.ToDouble(DatVal) >= GenStrings.ToDouble(CmdOne.Text) AndAlso GenStrings.ToDouble(DatVal) <= GenStrings.ToDouble(CmdTwo.Text) Then
+                WrkGrd.Rows(rwLop).Selected = True
+              End If
+            Next
+          Next
         Case "Set String"
           For Each rwLop As Integer In RowLst
             For Each colLop As Integer In ColLst
@@ -198,6 +218,25 @@ Public Class EntDataGrid
           Next
           DatSav.Enabled = True
         Case "Add Value", "Subtract Value", "Multiply Value", "Divide Value"
+          Dim OprVal As Double = GenStrings.ToDouble(CmdOne.Text)
+          For Each rwLop As Integer In RowLst
+            For Each colLop As Integer In ColLst
+              Dim DatNum As Double = GenStrings.ToDouble(WrkGrd(colLop, rwLop).Value.ToString)
+              ' The first word of the action name picks the operation. The result is rounded to
+              ' the Round box's decimals and written back as text.
+              Select Case GenStrings.SplitFirst(CmdLst.Text, "").ToUpper
+                Case "ADD"
+                  DatNum += OprVal
+                Case "SUBTRACT"
+                  DatNum -= OprVal
+                Case "MULTIPLY"
+                  DatNum *= OprVal
+                Case "DIVIDE"
+                  DatNum /= OprVal
+              End Select
+              WrkGrd(colLop, rwLop).Value = CStr(GenDouble.RoundTo(DatNum, CInt(CmdTwo.Text)))
+            Next
+          Next
           DatSav.Enabled = True
         Case "Upper Case", "Lower Case", "Sentence Case", "Title Case"
           Dim CasTyp As Integer = 0
@@ -309,19 +348,20 @@ Public Class EntDataGrid
   Private Sub TblLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TblLst.SelectedIndexChanged
     Using ents = ActDbs.TransactionManager.StartTransaction
       WrkTbl = GetDataTable(TblLst.Text, OidLst, DatOnl.Checked)
-      Dim ColNam As DataColumn = Nothing
-      Dim ColDsc As DataColumn = Nothing
+      Dim ColNam As DataColumn = WrkTbl.Columns("Name")
+      Dim ColDsc As DataColumn = WrkTbl.Columns("Desc")
       ' Name and Desc are appended only if the data table lacks them, then filled from each
-      ' object.
-      If Not WrkTbl.Columns.Contains("Name") Then ColNam = WrkTbl.Columns.Add("Name", GetType(String))
-      If Not WrkTbl.Columns.Contains("Desc") Then ColDsc = WrkTbl.Columns.Add("Desc", GetType(String))
+      ' object; a NAME or DESC field of the data keeps its values.
+      Dim NamAdd As Boolean = ColNam Is Nothing, DscAdd As Boolean = ColDsc Is Nothing
+      If NamAdd Then ColNam = WrkTbl.Columns.Add("Name", GetType(String))
+      If DscAdd Then ColDsc = WrkTbl.Columns.Add("Desc", GetType(String))
 
       For Each DteRow As DataRow In WrkTbl.Rows
         ' Item 0 of each row is the handle, which is the first column.
         Dim EntOid As ObjectId = SupExtObjectId.ObjMix2Oid(CStr(DteRow.ItemArray(0)))
         Dim NamDsc As GenStrings.StringPair = GetNameDesc(EntOid.GetObject(OpenMode.ForRead))
-        DteRow("Name") = NamDsc.Item1
-        DteRow("Desc") = NamDsc.Item2
+        If NamAdd Then DteRow("Name") = NamDsc.Item1
+        If DscAdd Then DteRow("Desc") = NamDsc.Item2
       Next
       ColNam.ReadOnly = True
       ' Moves Name to sit right after the handle, while Desc stays last. This is why columns 0, 1
@@ -492,13 +532,44 @@ Public Class EntDataGrid
     SupExtEditor.ShowHelp(ActEdt, ObjKey)
   End Sub
   Private Sub ColAdd_Click(sender As Object, e As EventArgs) Handles ColAdd.Click
-
+    ' Field names are upper-cased, as GetDataTable gives them. A blank or existing name adds
+    ' nothing.
+    Dim ColNam As String = SngNam.Text.Trim.ToUpper
+    If GenStrings.IsInvalid(ColNam) OrElse WrkGrd.Columns.Contains(ColNam) Then Exit Sub
+    ' With "Add Data To Objects" the field is written, empty, to every row's object at once;
+    ' otherwise it reaches an object when a value of it is saved.
+    If ColObj.Checked Then
+      Using ents = ActDbs.TransactionManager.StartTransaction
+        EntityData.FieldAdd(TblLst.Text, ColNam, ColTyp.Text, "", RowIds(False))
+        ents.Commit()
+      End Using
+    End If
+    ' The column is the grid's own, beside the bound table's; Save Changes writes its values.
+    WrkGrd.Columns.Add(ColNam, ColNam)
+    FldLst.Items.Add(ColNam)
   End Sub
   Private Sub ColDel_Click(sender As Object, e As EventArgs)
   End Sub
   Private Sub ColRen_Click(sender As Object, e As EventArgs)
   End Sub
   Private Sub PrpAdd_Click(sender As Object, e As EventArgs) Handles PrpAdd.Click
+    Using ents = ActDbs.TransactionManager.StartTransaction
+      For Each PrpNam As String In PrpLst.SelectedItems
+        ' Each picked property becomes a column (upper-cased, as fields are) filled from each
+        ' row's object; Color is read as its colour index. The values are marked as changes.
+        Dim ColNam As String = PrpNam.ToUpper
+        If Not WrkGrd.Columns.Contains(ColNam) Then WrkGrd.Columns.Add(ColNam, ColNam) : FldLst.Items.Add(ColNam)
+        For I As Integer = 0 To WrkGrd.RowCount - 1
+          Dim ett As Entity = SupExtObjectId.ObjMix2Oid(CStr(WrkGrd(HndStr, I).Value)).GetObject(OpenMode.ForRead)
+          Dim PrpInf As System.Reflection.PropertyInfo = ett.GetType.GetProperty(If(PrpNam = "Color", "ColorIndex", PrpNam))
+          If PrpInf IsNot Nothing Then WrkGrd(ColNam, I).Value = Convert.ToString(PrpInf.GetValue(ett, Nothing), Globalization.CultureInfo.InvariantCulture)
+        Next
+      Next
+      ents.Commit()
+    End Using
+    DatSav.Enabled = True
+    ' With "Add Data To Objects" the changes are saved to the objects at once.
+    If PrpObj.Checked Then DatSav_Click(sender, e)
   End Sub
   Private Sub DatSav_Click(sender As Object, e As EventArgs) Handles DatSav.Click
     If GenStrings.IsValid(TblLst.Text) Then
@@ -629,9 +700,15 @@ Public Class EntDataGrid
   ''' selected.
   ''' </summary>
   Private Function RowSelectedIds() As List(Of ObjectId)
+    Return RowIds(True)
+  End Function
+  ''' <summary>
+  ''' The object ids of the grid rows in grid order: only the selected ones when SelOnl is set.
+  ''' </summary>
+  Private Function RowIds(SelOnl As Boolean) As List(Of ObjectId)
     Dim ObjLst As New List(Of ObjectId)
     For I As Integer = 0 To WrkGrd.Rows.Count - 1
-      If WrkGrd.Rows(I).Selected Then
+      If WrkGrd.Rows(I).Selected OrElse Not SelOnl Then
         Dim ObjId As ObjectId = SupExtObjectId.ObjMix2Oid(CStr(WrkGrd(HndStr, I).Value))
         ObjLst.Add(ObjId)
       End If
