@@ -17,12 +17,19 @@ Public Class EntDataProp
                 For Each Oid As ObjectId In OidLst
                     Dim Ent As Entity = CType(Oid.GetObject(OpenMode.ForWrite), Entity)
 
-                    ' Each row copies an object property into a data field of the chosen table; a
-                    ' property the object lacks leaves its field as it is.
+                    ' Each row copies between an object property and a data field of the chosen
+                    ' table, in the direction picked: Entity Data to Properties (DatPrp) or
+                    ' Properties to Entity Data (PrpDat). A property the object lacks, or a field
+                    ' it lacks, leaves the other side as it is.
                     Dim DatDic As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                    Dim EntDic As Dictionary(Of String, String) = EntityData.GetDataDict(Oid, TblNam.Text)
                     For Each GrdRow As DataGridViewRow In WrkGrd.Rows
                         Dim FldNam As String = CStr(GrdRow.Cells("DatFld").Value), PrpNam As String = CStr(GrdRow.Cells("ObjPrp").Value)
                         If GenStrings.IsInvalid(FldNam) OrElse GenStrings.IsInvalid(PrpNam) Then Continue For
+                        If DatPrp.Checked Then
+                            If EntDic.ContainsKey(FldNam) AndAlso PropertySet(Ent, PrpNam, EntDic(FldNam)) Then OidRep = True
+                            Continue For
+                        End If
                         Dim PrpVal As String = PropertyValue(Ent, PrpNam)
                         If PrpVal IsNot Nothing Then DatDic(FldNam) = PrpVal
                     Next
@@ -74,6 +81,38 @@ Public Class EntDataProp
                 Return If(PrpInf Is Nothing, Nothing, Convert.ToString(PrpInf.GetValue(Ent, Nothing), Inv))
         End Select
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Sets one of the ObjPrp column's properties of an object from a data value; False when the
+    ''' value is blank, the object has no such property, or the property is only measured (the
+    ''' lengths and the start and end Z).
+    ''' </summary>
+    Private Function PropertySet(Ent As Entity, PrpNam As String, DatVal As String) As Boolean
+        If GenStrings.IsInvalid(DatVal) Then Return False
+        Dim DatNum As Double = GenStrings.ToDouble(DatVal)
+        Select Case PrpNam
+            Case "Color" : Ent.ColorIndex = CInt(DatNum)
+            Case "Layer" : Ent.LayerId = SupExtDatabase.LayerAdd(ActDbs, DatVal, -1)
+            Case "Linetype" : Ent.Linetype = DatVal
+            Case "Radius", "Diameter"
+                Dim Rad As Double = If(PrpNam = "Radius", DatNum, DatNum / 2)
+                If TypeOf Ent Is Circle Then
+                    CType(Ent, Circle).Radius = Rad
+                ElseIf TypeOf Ent Is Arc Then
+                    CType(Ent, Arc).Radius = Rad
+                Else
+                    Return False
+                End If
+            Case "Elevation", "NodeZ" : SupExtEntity.SetElevation(Ent, DatNum)
+            Case "Thickness"
+                Dim PrpInf As Reflection.PropertyInfo = Ent.GetType.GetProperty("Thickness")
+                If PrpInf Is Nothing Then Return False
+                PrpInf.SetValue(Ent, DatNum, Nothing)
+            Case Else
+                Return False
+        End Select
+        Return True
     End Function
 
     Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click

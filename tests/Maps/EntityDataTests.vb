@@ -99,7 +99,7 @@ Namespace Maps
 
         <Fact>
         Public Sub EntDatPrpCopiesAnObjectPropertyIntoADataField()
-            Dim Res As Run.Result = WithData("EntDatPrp", ">click SelObj", "ALL", ">click Accept", ">click OK", ">click RowAdd",
+            Dim Res As Run.Result = WithData("EntDatPrp", ">check PrpDat on", ">click SelObj", "ALL", ">click Accept", ">click OK", ">click RowAdd",
                                              ">cell WrkGrd 0 DatFld FID", ">cell WrkGrd 0 ObjPrp Length3D", ">click Accept", "LIST")
             Assert.Contains("Nothing to Do!", Res.Output)
             Assert.Contains("(1000,FID¦40)", Res.Output)
@@ -135,7 +135,7 @@ Namespace Maps
             ' Two TREE blocks on layer TREES get the FID field (set from their layer) by EntDatPrp.
             Dim Res As Run.Result = WithData("TrmFxlCmd", ">file " & Fxl, "LAYER", "Make", "TREES", "",
                                              "INSERT", "TREE", "100,100", "1", "0", "INSERT", "TREE", "120,100", "1", "0",
-                                             "EntDatPrp", ">click SelObj", "C 99,99 121,101", ">click RowAdd", ">cell WrkGrd 0 DatFld FID",
+                                             "EntDatPrp", ">check PrpDat on", ">click SelObj", "C 99,99 121,101", ">click RowAdd", ">cell WrkGrd 0 DatFld FID",
                                              ">cell WrkGrd 0 ObjPrp Layer", ">click Accept",
                                              "EntDatBlk", ">pick FwdLst TREE", ">click FwdSel", "ALL", ">click Accept", "LIST")
             Assert.Equal(2, Res.Output.Split({"atts = [ATTRIB  layer TREES  text ""TREES""]"}, StringSplitOptions.None).Length - 1)
