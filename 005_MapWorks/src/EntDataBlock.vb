@@ -169,7 +169,27 @@ Public Class EntDataBlock
 
             Case "AttDat"
 
+                If FwdDic.Count > 0 Then
 
+                    Using ACtrn As Transaction = Application.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction
+
+                        ' The reverse of Data > Attr: each picked reference's attribute values go to
+                        ' the fields of its data table named by their tags, a field added for a tag
+                        ' the table lacks.
+                        For Each AttObj As ObjectId In FwdDic.Keys
+                            Dim AttBlk As BlockReference = AttObj.GetObject(OpenMode.ForRead)
+                            EntityData.SetDataDict(AttObj, EntityData.TableList(AttObj)(0), SupExtBlockRef.GetAttributes(AttBlk))
+                        Next
+
+                        ACtrn.Commit()
+
+                    End Using
+
+                Else
+
+                    MsgBox("Nothing to Do!", MsgBoxStyle.Exclamation, Me.Text)
+
+                End If
 
         End Select
 
