@@ -631,6 +631,54 @@ Partial Public Class AppCommand
                 InsTab.GenerateLayout()
 #End Region
             Case "LPT"
+                If Not TypeOf NewEnt Is Autodesk.AutoCAD.DatabaseServices.Table Then Exit Select
+                Dim InsTab As Autodesk.AutoCAD.DatabaseServices.Table = NewEnt
+                ' The record EntDatTbl saves: item 3 the linked DXF type, item 4 the column count
+                ' n, then n "Name|Type|Decimals|Source" strings (one a table column), then the link
+                ' type (0 all, 1 a group, 2 a layer) and the group's or layer's handle.
+                Dim DxfTyp As String = CStr(ObjResBuf(3).Value)
+                Dim ColCnt As Integer = CInt(ObjResBuf(4).Value)
+                Dim LnkTyp As Integer = CInt(ObjResBuf(5 + ColCnt).Value)
+                Dim LnkIds As New List(Of ObjectId)
+                Dim LnkFlt As New List(Of TypedValue)({New TypedValue(DxfCode.Start, DxfTyp)})
+                If LnkTyp = 1 Then
+                    LnkIds.AddRange(SupExtGroup.ObjectIds(SupExtObjectId.ObjMix2Oid(ObjResBuf(6 + ColCnt).Value).GetObject(OpenMode.ForRead), DxfTyp))
+                Else
+                    If LnkTyp = 2 Then LnkFlt.Add(New TypedValue(DxfCode.LayerName, CType(SupExtObjectId.ObjMix2Oid(ObjResBuf(6 + ColCnt).Value).GetObject(OpenMode.ForRead), LayerTableRecord).Name))
+                    Dim LnkRes As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(New SelectionFilter(LnkFlt.ToArray))
+                    If LnkRes.Status = PromptStatus.OK Then LnkIds.AddRange(LnkRes.Value.GetObjectIds)
+                End If
+                ' One data row per linked object; each cell from its column's source, "CP¦Name" a
+                ' property of the object, "Table.Field" a field of its data, formatted by the
+                ' column's type.
+                SupExtTable.SetDataRowCount(InsTab, LnkIds.Count, 1)
+                Dim TblRow As Integer = SupExtTable.FirstRow(InsTab)
+                For Each LnkOid As ObjectId In LnkIds
+                    Dim PrpDic As Dictionary(Of String, String) = ExtProperties.GetProperties(LnkOid)
+                    For Jdx As Integer = 0 To Math.Min(ColCnt, InsTab.Columns.Count) - 1
+                        Dim ColSpc() As String = CStr(ObjResBuf(5 + Jdx).Value).Split("|"c)
+                        Dim ColSrc As String = ColSpc(3), CelVal As String = ""
+                        If ColSrc.StartsWith("CP¦") Then
+                            If PrpDic.ContainsKey(ColSrc.Substring(3)) Then CelVal = PrpDic(ColSrc.Substring(3))
+                        ElseIf ColSrc.Contains(".") Then
+                            Dim DatDic As Dictionary(Of String, String) = GetDataDict(LnkOid, ColSrc.Substring(0, ColSrc.LastIndexOf(".")))
+                            If DatDic.ContainsKey(ColSrc.Substring(ColSrc.LastIndexOf(".") + 1)) Then CelVal = DatDic(ColSrc.Substring(ColSrc.LastIndexOf(".") + 1))
+                        End If
+                        If IsNumeric(CelVal) Then
+                            Select Case ColSpc(1)
+                                Case "Double"
+                                    CelVal = GenStrings.ToDouble(CelVal).ToString("F" & ColSpc(2))
+                                Case "Integer"
+                                    CelVal = GenStrings.ToDouble(CelVal).ToString("F0")
+                                Case "Station"
+                                    CelVal = GenStrings.ToDouble(CelVal).ToString(MapDefault.AliStaFmt)
+                            End Select
+                        End If
+                        InsTab.Cells(TblRow, Jdx).Value = CelVal
+                    Next
+                    TblRow += 1
+                Next
+                InsTab.GenerateLayout()
             Case "PLG"
                 If ObjOid.ObjectClass.Name = "AcDbArc" Then
                     Using ArcObj As Arc = ObjOid.GetObject(OpenMode.ForWrite)

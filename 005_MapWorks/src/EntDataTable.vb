@@ -47,7 +47,11 @@ Public Class EntDataTable
         End If
     End Sub
 
+    ''' <summary>
+    ''' Scans the drawing again for the linked objects' fields, as a new link name does.
+    ''' </summary>
     Private Sub LnkScn_Click(sender As Object, e As EventArgs) Handles LnkScn.Click
+        LnkNam_SelectedIndexChanged(sender, e)
     End Sub
 
     Private Sub LnkNam_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LnkNam.SelectedIndexChanged
