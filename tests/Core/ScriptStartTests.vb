@@ -12,7 +12,7 @@ Namespace CoreTests
     Public Class ScriptStartTests
 
         ''' <summary>A line 100,10 to 200,10 whose start LabCrdLea labels "N:10.00\nE:100.00", then Between, then GenRotDwg by 90 degrees about 0,0 and LIST.</summary>
-        Private Shared Function RotatedLabel(ParamArray Between As String()) As Run.Result
+        Friend Shared Function RotatedLabel(ParamArray Between As String()) As Run.Result
             Return Run.Acad(Lines("LINE", "100,10", "200,10", "", "LabCrdLea", "100.3,10.2", "90,40") & vbLf & Lines(Between) & vbLf &
                             Lines("GenRotDwg", "0,0", "90", "LIST"))
         End Function
@@ -40,11 +40,13 @@ Namespace CoreTests
         End Sub
 
         <Fact>
-        Public Sub FigLabInfShowsItsOptionsThenTurnsTheLabelsOff()
+        Public Sub FigLabInfAddsItsOverruleThenRemovesIt()
             Dim Res As Run.Result = Run.Acad(Lines("FigLabInf", ">check LabLin on", ">click Accept", "FigLabInf",
                                                    "FigLabInf", ">check LabLin off", ">click Accept"))
             Assert.Equal(2, Res.Output.Split(New String() {"[dialog] FigLabelOpt closed: OK"}, StringSplitOptions.None).Length - 1)
             Assert.Contains("DS> Overrule Labels Turned Off", Res.Output)
+            ' The line labels' overrule is added, then removed.
+            Assert.InRange(Res.Output.IndexOf("[overrule] add AcDbLine"), 0, Res.Output.IndexOf("[overrule] remove AcDbLine"))
             Assert.Equal(0, Res.ExitCode)
         End Sub
 

@@ -64,13 +64,13 @@ namespace Autodesk.AutoCAD.Runtime
         public override string ToString() => Name;
     }
 
-    // Overrules change how objects of a class draw or snap in AutoCAD; here they are only kept in a list.
+    // Overrules change how objects of a class draw or snap in AutoCAD; here they are only kept in a list, and the run says so.
     public abstract partial class Overrule : RXObject
     {
         static readonly List<(RXClass, Overrule)> all = new List<(RXClass, Overrule)>();
         public static bool Overruling { get; set; }
-        public static void AddOverrule(RXClass targetClass, Overrule overrule, bool bAddAtLast) { lock (all) all.Add((targetClass, overrule)); }
-        public static void RemoveOverrule(RXClass targetClass, Overrule overrule) { lock (all) all.RemoveAll(x => x.Item1 == targetClass && x.Item2 == overrule); }
+        public static void AddOverrule(RXClass targetClass, Overrule overrule, bool bAddAtLast) { lock (all) all.Add((targetClass, overrule)); ApplicationServices.Script.WriteLine("[overrule] add " + targetClass.Name); }
+        public static void RemoveOverrule(RXClass targetClass, Overrule overrule) { lock (all) all.RemoveAll(x => x.Item1 == targetClass && x.Item2 == overrule); ApplicationServices.Script.WriteLine("[overrule] remove " + targetClass.Name); }
         public static bool HasOverrule(RXObject overruledSubject, RXClass overruleClass) { lock (all) return all.Exists(x => x.Item1 == overruledSubject.GetRXClass()); }
         public void SetIdFilter(ObjectId[] ids) { }
         public void SetXDataFilter(string regappName) { }
