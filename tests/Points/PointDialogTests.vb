@@ -22,7 +22,7 @@ Namespace Points
         End Function
 
         ''' <summary>PntFilImp of the files, each into the group named after it.</summary>
-        Private Shared Function Import(ParamArray FilNam As String()) As String()
+        Friend Shared Function Import(ParamArray FilNam As String()) As String()
             Dim Res As New List(Of String) From {"PntFilImp"}
             For Each OneFil As String In FilNam
                 Res.Add(">click TbrOpn")

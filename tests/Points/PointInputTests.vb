@@ -23,8 +23,7 @@ Namespace Points
             Dim Dir As String = Run.TempDir()
             Dim Csv As String = Path.Combine(Dir, "pts.csv")
             File.WriteAllText(Csv, "101,1000,2000,50,IP" & vbLf & "102,1010,2010,51,CP" & vbLf & "103,1020,2020,52,TP" & vbLf)
-            Dim Res As Run.Result = Run.Acad(Lines("PntFilImp", ">click TbrOpn", ">file " & Csv, ">pick FilFormatComBox P,N,E,Z,D",
-                                                   ">check GrpFil on", ">click Accept", "PntGrpMgr", ">pick GrpLst pts",
+            Dim Res As Run.Result = Run.Acad(Lines(PointDialogTests.Import(Csv)) & vbLf & Lines("PntGrpMgr", ">pick GrpLst pts",
                                                    ">pick CmdLst Remove All", ">click CmdBeg", ">pick CmdLst Add Number Range",
                                                    ">set FldOne 103", ">set FldTwo 102", ">click CmdBeg", ">show GrpPts",
                                                    ">pick CmdLst Add Elevation Range", ">set FldOne 49.5", ">set FldTwo 50.5",
