@@ -83,6 +83,16 @@ Namespace CoreTests
             Assert.False(File.Exists(Path.Combine(Dir, "Update.exe.new")))
         End Sub
 
+        <Fact>
+        Public Sub EvaluationCheckWithNoUpdaterEndsTheRunBeforeTheScript()
+            Dim Dir As String = InstallWith("run.scr", "LIST")
+            File.Delete(Path.Combine(Dir, "Update.exe"))
+            Dim Res As Run.Result = AcadIn(Dir)
+            Assert.Contains("; error: Autodesk.AutoCAD.Runtime.Exception: e503", Res.Output)
+            Assert.DoesNotContain("Command: LIST", Res.Output)
+            Assert.Equal(1, Res.ExitCode)
+        End Sub
+
     End Class
 
 End Namespace
