@@ -523,13 +523,15 @@ class FileGDBIMP
                         {
                             // The date text uses the current culture's format, so the output
                             // varies with machine settings.
-                            DatRow[resultRowcolns.ColumnName] = GeoRow.GetDate(resultRowcolns.ColumnName).ToString();
+                            try { DatRow[resultRowcolns.ColumnName] = GeoRow.GetDate(resultRowcolns.ColumnName).ToString(); }
+                            catch { DatRow[resultRowcolns.ColumnName] = ""; }
                         }
                         else
                         {
                             if (resultRowcolns.DefaultValue == "GUID")
                             {
-                                DatRow[resultRowcolns.ColumnName] = GeoRow.GetGUID(resultRowcolns.ColumnName).ToString();
+                                try { DatRow[resultRowcolns.ColumnName] = GeoRow.GetGUID(resultRowcolns.ColumnName).ToString(); }
+                                catch { DatRow[resultRowcolns.ColumnName] = ""; }
                             }
                             else
                             {

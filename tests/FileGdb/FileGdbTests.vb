@@ -12,7 +12,7 @@ Namespace FileGdb
 
         ''' <summary>
         ''' A geodatabase in the stand-in's plain form: feature dataset Survey with a PointZ class Pegs
-        ''' (text, real and blob fields) and a Polyline class Roads whose second row has two parts.
+        ''' (text, date, real and blob fields) and a Polyline class Roads whose second row has two parts.
         ''' </summary>
         Private Shared Function MakeGdb(folder As String) As String
             Dim gdb As String = Path.Combine(folder, "Site.gdb")
@@ -26,9 +26,9 @@ Namespace FileGdb
                 "</FieldArray></Fields><ShapeType>{2}</ShapeType><SpatialReference><WKID>2193</WKID></SpatialReference></DataElement>"
             Dim fld As String = "<Field><Name>{0}</Name><Type>esriFieldType{1}</Type><Length>20</Length></Field>"
             File.WriteAllText(Path.Combine(gdb, "Survey", "Pegs", "definition.xml"), String.Format(def, "Pegs",
-                String.Format(fld, "PegName", "String") & String.Format(fld, "Height", "Double") & String.Format(fld, "Photo", "Blob"), "esriGeometryPoint"))
+                String.Format(fld, "PegName", "String") & String.Format(fld, "Surveyed", "Date") & String.Format(fld, "Height", "Double") & String.Format(fld, "Photo", "Blob"), "esriGeometryPoint"))
             File.WriteAllText(Path.Combine(gdb, "Survey", "Pegs", "rows.xml"),
-                "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>9: 100.5 200 5</SHAPE><PegName>P1</PegName><Height>1.25</Height><Photo>" &
+                "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>9: 100.5 200 5</SHAPE><PegName>P1</PegName><Surveyed>2020-03-04T00:00:00</Surveyed><Height>1.25</Height><Photo>" &
                 Convert.ToBase64String({1, 2, 3}) & "</Photo></Row>" &
                 "<Row><OBJECTID>2</OBJECTID><SHAPE>9: 110 210 6</SHAPE><PegName>P2</PegName></Row></Rows>")
             File.WriteAllText(Path.Combine(gdb, "Survey", "Roads", "definition.xml"), String.Format(def, "Roads",
@@ -79,6 +79,9 @@ Namespace FileGdb
             Assert.Equal("P1", pegs.Rows(0)("PegName"))
             Assert.Equal(1.25, pegs.Rows(0)("Height"))
             Assert.Equal(0.0, pegs.Rows(1)("Height"))
+            ' A date is kept as text; P2 has none, and the fields after it are still read.
+            Assert.Equal(New DateTime(2020, 3, 4).ToString(), pegs.Rows(0)("Surveyed"))
+            Assert.Equal("", pegs.Rows(1)("Surveyed"))
             ' The blob column holds the name of the .blob file written beside the data set.
             Assert.Equal(GetType(Byte()), pegs.Columns("Photo").DataType)
             Dim blob As String = Text.Encoding.ASCII.GetString(DirectCast(pegs.Rows(0)("Photo"), Byte()))
