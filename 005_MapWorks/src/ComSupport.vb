@@ -37,7 +37,7 @@ Module ComSupport
         Next
         Dim Factor As Double = 10000.0
         '
-        Dim PthCln As New ClipEngine.Clipper64
+        Dim PthCln As New Clipper2Lib.Clipper64
         '
         For Each PntLst As List(Of Point3d) In PntCol
             Dim IntLst As New List(Of Integer)
@@ -49,19 +49,19 @@ Module ComSupport
                 IntLst.Add(CInt((TemPnt.X - PntExt.MinPoint.X) * Factor))
                 IntLst.Add(CInt((TemPnt.Y - PntExt.MinPoint.Y) * Factor))
             Next
-            PthCln.AddSubject(ClipEngine.Clipper.MakePath(IntLst.ToArray))
+            PthCln.AddSubject(Clipper2Lib.Clipper.MakePath(IntLst.ToArray))
         Next
         '
         '  Process the points ...
         '
-        Dim WrpPth As New ClipEngine.Paths64
+        Dim WrpPth As New Clipper2Lib.Paths64
         ' The union with NonZero fill merges overlapping and touching subjects into outlines.
         ' Subjects with zero area, such as two-point segments, contribute nothing. Holes come back
         ' as separate paths.
-        PthCln.Execute(ClipEngine.ClipType.Union, ClipEngine.FillRule.NonZero, WrpPth)
+        PthCln.Execute(Clipper2Lib.ClipType.Union, Clipper2Lib.FillRule.NonZero, WrpPth)
         '
         If WrpPth.Count > 0 Then
-            For Each Pths As List(Of ClipEngine.Point64) In WrpPth
+            For Each Pths As List(Of Clipper2Lib.Point64) In WrpPth
                 Dim TemLst As New List(Of Point3d)
                 For Inx As Integer = 0 To Pths.Count - 1
                     Dim PntY As Double = (Pths(Inx).Y / Factor) + PntExt.MinPoint.Y
@@ -123,7 +123,7 @@ Module ComSupport
             '
             Dim Factor As Double = 10000.0
             '
-            Dim PthCln As New ClipEngine.Clipper64
+            Dim PthCln As New Clipper2Lib.Clipper64
             '
             '  Create the extents
             '
@@ -152,16 +152,16 @@ Module ComSupport
                     IntLst.Add(CInt((TriHlp.PointB.Y - ModExt.MinPoint.Y) * Factor))
                     IntLst.Add(CInt((TriHlp.PointC.X - ModExt.MinPoint.X) * Factor))
                     IntLst.Add(CInt((TriHlp.PointC.Y - ModExt.MinPoint.Y) * Factor))
-                    PthCln.AddSubject(ClipEngine.Clipper.MakePath(IntLst.ToArray))
+                    PthCln.AddSubject(Clipper2Lib.Clipper.MakePath(IntLst.ToArray))
                 End If
             Next
             '
-            Dim WrpPth1 As New ClipEngine.Paths64
+            Dim WrpPth1 As New Clipper2Lib.Paths64
             ' All output points come back at Z 0; elevations of the triangles are not kept.
-            PthCln.Execute(ClipEngine.ClipType.Union, ClipEngine.FillRule.NonZero, WrpPth1)
+            PthCln.Execute(Clipper2Lib.ClipType.Union, Clipper2Lib.FillRule.NonZero, WrpPth1)
             '
             If WrpPth1.Count > 0 Then
-                For Each Pths As List(Of ClipEngine.Point64) In WrpPth1
+                For Each Pths As List(Of Clipper2Lib.Point64) In WrpPth1
                     Dim TemLst As New List(Of Point3d)
                     For Inx As Integer = 0 To Pths.Count - 1
                         Dim PntY As Double = (Pths(Inx).Y / Factor) + ModExt.MinPoint.Y
