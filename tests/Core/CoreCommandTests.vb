@@ -36,7 +36,7 @@ Namespace CoreTests
 
     End Class
 
-    ''' <summary>The issue-8 commands of AppCommand.3 (and TestGM), run from a script in the host.</summary>
+    ''' <summary>The application commands and dsmw_maketin of AppCommand.AppAlignDrawEntityDataFigureCommands (and TestGM), run from a script in the host.</summary>
     Public Class CoreAppCommandTests
 
         <Fact>

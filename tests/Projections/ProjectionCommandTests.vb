@@ -4,7 +4,7 @@ Imports Xunit
 Namespace Projections
 
     ''' <summary>
-    ''' The projections commands (AppCommand.5), each run from a script in the host. The drawing is put
+    ''' The projections commands (AppCommand.PolylineProfileProjectionSectionCommands), each run from a script in the host. The drawing is put
     ''' on UTM84-10N first (PrjDwgSys, EPSG 32610), where lat 42 / lon -123 is (500000, 4649776.2248)
     ''' and lat 37.75 / lon -122.5 is (544047.4126, 4178195.2567).
     ''' </summary>

@@ -1,4 +1,0 @@
-Partial Class MapShapeMan
-    Inherits System.Windows.Forms.Form
-
-End Class
