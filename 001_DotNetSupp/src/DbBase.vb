@@ -95,7 +95,7 @@ Public Class FaceX
         _P1 = P1
         _P2 = P2
         _P3 = P3
-        _P3 = P1
+        _P4 = P3
     End Sub
     Public Sub Add(P1 As PointX, P2 As PointX, P3 As PointX, P4 As PointX)
         _P1 = P1
@@ -196,9 +196,8 @@ Public Class PolylineX
 #Region "ELEVATION"
     Public Property Elevation As Double
         Get
-            ' With no vertices IsFlat is True, so this getter then throws on index 0 of an empty
-            ' list.
-            Return If(IsFlat, _VtxLst(0).Z, Double.NaN)
+            ' With no vertices IsFlat is True, so the count is checked first and NaN is returned.
+            Return If(_VtxLst.Count > 0 AndAlso IsFlat(), _VtxLst(0).Z, Double.NaN)
         End Get
         Set(value As Double)
             ' Each vertex is copied, changed and stored back because VertexX is a value type.
