@@ -116,7 +116,7 @@ Public Class DirTreeX
 
         If ParNod IsNot Nothing Then ' If valid node
             If Not PrcLst.Contains(ParNod.FullPath) Then ' Add if already not processed
-                If DirIsShown(ParNod.Name) Then ' add a node that is not masked
+                If DirIsValid(ParNod.Name) AndAlso DirIsShown(ParNod.Name) Then ' add a node that is not masked
                     Dim DirInf As DirectoryInfo = New DirectoryInfo(ParNod.Name) ' set parent node's directory
                     Dim SubDir As DirectoryInfo
                     Dim NodAdd As TreeNode
@@ -262,7 +262,8 @@ Public Class DirTreeX
                 Next DirIdx
             End If
         End If ' check if dir exists
-        FolNod = TreVue.Nodes(TarFol)
+        FolArr = TreVue.Nodes.Find(TarFol, True)
+        FolNod = If(FolArr.Length > 0, FolArr(0), Nothing)
         TreVue.SelectedNode = FolNod ' Make it selected ..
         TreVue.Focus()
 
