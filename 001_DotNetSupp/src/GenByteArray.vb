@@ -6,7 +6,7 @@ Public Module GenByteArray
     Public Function Total(ByVal BytArr() As Byte) As UInt32
         Dim WrkTot As UInt32 = 0
         ' Each byte adds at most 255, so the total overflows past about 16.8 million bytes.
-        For C As UInt32 = 0 To BytArr.Length - 1
+        For C As Integer = 0 To BytArr.Length - 1
             WrkTot = WrkTot + BytArr(C)
         Next
         Return WrkTot
