@@ -13,10 +13,10 @@ Public Module GenColor
             Dim BluCnt As Integer = SysCol.B
             If AdjFac > 1 Then
                 ' Pure black cannot brighten by multiplying, so it becomes a grey of (AdjFac - 1)
-                ' * 255, e.g. 1.2 gives 51. CByte throws OverflowException once that exceeds 255,
+                ' * 255, e.g. 1.2 gives 51. That grey is capped at 255 once it would exceed it,
                 ' from about AdjFac 2.002.
                 If RedCnt = 0 And GrnCnt = 0 And BluCnt = 0 Then
-                    Dim TrgVal As Byte = CByte((AdjFac - 1.0) * 255.0)
+                    Dim TrgVal As Byte = CByte(Math.Min((AdjFac - 1.0) * 255.0, 255.0))
                     RedCnt = TrgVal
                     GrnCnt = TrgVal
                     BluCnt = TrgVal
