@@ -11,8 +11,8 @@ Public Module GenCompression
     End Sub
 
     Public Sub CompressGzip(SrcFil As String, TarZip As String)
-        Dim FleStr1 As FileStream = File.OpenRead(SrcFil)
-        Dim FleStr2 As FileStream = File.Create(TarZip)
+        Using FleStr1 As FileStream = File.OpenRead(SrcFil)
+        Using FleStr2 As FileStream = File.Create(TarZip)
         ' The whole source file is read into one buffer, so CInt throws OverflowException for a
         ' file longer than Integer.MaxValue bytes.
         Dim BytVal(CInt(FleStr1.Length) - 1) As Byte
@@ -24,6 +24,8 @@ Public Module GenCompression
         End Using
         FleStr1.Close()
         FleStr2.Close()
+        End Using
+        End Using
     End Sub
 
     Public Sub CompressZip(SrcFol As String, TarZip As String)
@@ -49,7 +51,10 @@ Public Module GenCompression
                 Dim BytOut(CInt(TotLen)) As Byte
                 Using DecStr As New System.IO.Compression.GZipStream(SrcStr, CompressionMode.Decompress, False)
                     Dim NumByt As Integer = DecStr.Read(BytOut, 0, BytOut.Length)
-                    TarStr.Write(BytOut, 0, NumByt)
+                    Do While NumByt > 0
+                        TarStr.Write(BytOut, 0, NumByt)
+                        NumByt = DecStr.Read(BytOut, 0, BytOut.Length)
+                    Loop
                 End Using
                 SrcStr.Close()
                 TarStr.Close()
