@@ -146,7 +146,7 @@ Public Module GenConvert
             End If
         Else
             '*** handles case of minutes but zero seconds
-            If SecInt = 60 And MinVal < 60 Then MinVal += 1 : SecInt = 0 : SecDec = 0
+            If Math.Round(SecDec, NumDec, MidpointRounding.AwayFromZero) >= 60 And MinVal < 60 Then MinVal += 1 : SecInt = 0 : SecDec = 0
             '*** handles case of degs/minutes but zero seconds
             If MinVal = 60 And DegVal < 360 Then DegVal += 1 : MinVal = 0 : FulSec = 0
         End If
@@ -231,9 +231,9 @@ Public Module GenConvert
         ElseIf StrTmp.Contains(".") Then
             '*** decimal delimited DDD.MMSS.SSSSSSS format, so extract on decimal dots
             DegSym = StrTmp.IndexOf(".")
-            ' A dot within the first four characters marks D.MMSS, e.g. "40.2646" gives 40.44611.
-            ' Otherwise a fixed DDMMSS layout is used, e.g. "402646.5".
-            If DegSym <= 3 Then
+            ' A dot within the first four characters (five after a minus) marks D.MMSS, e.g.
+            ' "40.2646" gives 40.44611. Otherwise a fixed DDMMSS layout is used, e.g. "402646.5".
+            If DegSym <= 3 OrElse (StrTmp.StartsWith("-") AndAlso DegSym <= 4) Then
                 StrDeg = StrTmp.Substring(0, DegSym)
                 If StrTmp.Length > DegSym + 2 Then StrMin = StrTmp.Substring(DegSym + 1, 2)
                 If StrTmp.Length > DegSym + 4 Then StrSec = StrTmp.Substring(DegSym + 3)
@@ -272,7 +272,7 @@ Public Module GenConvert
         Else
             RtnVal = GenStrings.ToDouble(StrDeg) + (GenStrings.ToDouble(StrMin) / 60) + (GenStrings.ToDouble(StrSec) / 3600)
         End If
-        If DegMinSec.Contains("W") Or DegMinSec.Contains("S") Then
+        If DegMinSec.ToUpper.Contains("W") Or DegMinSec.ToUpper.Contains("S") Then
             If RtnVal > 0 Then RtnVal = -RtnVal
         End If
         Return RtnVal
