@@ -189,11 +189,11 @@ Public Module GenDatabase
 
   ''' <summary>
   ''' This string is for a file dialog Filter, in description|pattern pairs. The first entry
-  ''' matches only .mdb and .xls.
+  ''' matches every supported extension.
   ''' </summary>
   Public Function DbExtFilter() As String
     Dim FilStr As String = ""
-    FilStr += "All Supported Formats|*.mdb;*.xls|"
+    FilStr += "All Supported Formats|*.mdb;*.csv;*.dbf;*.xls|"
     FilStr += "Access Databases (*.mdb)|*.mdb|"
     FilStr += "Comma Delimited Ascii (*.csv)|*.csv|"
     FilStr += "dBase Flat Files (*.dbf)|*.dbf|"
@@ -262,9 +262,10 @@ Public Module GenDatabase
       .StartInfo.Arguments = "/GetFields " & GenStrings.InQuotes(FilNam, """") & " " & GenStrings.InQuotes(TblNam, """")
       .StartInfo.FileName = ExeNam
       .Start()
+      StrVal = .StandardOutput.ReadToEnd
       .WaitForExit()
     End With
-    StrVal = Proc.StandardOutput.ReadToEnd
+    Proc.Dispose()
     If GenStrings.IsValid(StrVal) Then
       ' The helper's output must end with CRLF. Only the final two characters are dropped.
       StrVal = StrVal.Substring(0, StrVal.Length - 2)  ''Remove the last CRLF
@@ -297,9 +298,10 @@ Public Module GenDatabase
       .StartInfo.Arguments = "/GetTables " & GenStrings.InQuotes(FilNam, """")
       .StartInfo.FileName = ExeNam
       .Start()
+      StrVal = .StandardOutput.ReadToEnd
       .WaitForExit()
     End With
-    StrVal = Proc.StandardOutput.ReadToEnd
+    Proc.Dispose()
     If GenStrings.IsValid(StrVal) Then
       StrVal = StrVal.Substring(0, StrVal.Length - 2)  ''Remove the last CRLF
       Dim StrArr() As String = StrVal.Split(vbCrLf)
@@ -349,28 +351,31 @@ Public Module GenDatabase
   Public Function DbPutDataTable(ByVal DatTbl As DataTable, ByVal FilNam As String, ByVal TblNam As String) As Boolean
     ' For dBase targets the caller's DataTable columns are renamed in place. Names over 10
     ' characters, names already used, and the reserved words are replaced. Both checks are
-    ' case-sensitive.
+    ' case-insensitive.
     If Path.GetExtension(FilNam).ToUpper = ".DBF" Then
       Dim Cnter As Integer = 1
       Dim ColLst As New List(Of String)
       Dim ReserOleDbWords As New List(Of String)(New String() {"NAME", "SOURCE", "NATURAL"})
       For Each Col As DataColumn In DatTbl.Columns
-        Col.ColumnName = GenStrings.StripSpecial(Col.ColumnName, "")
+        Dim NewNam As String = GenStrings.StripSpecial(Col.ColumnName, "")
         Dim Replace As Boolean = False
-        If Col.ColumnName.Length > 10 Then
+        If NewNam.Length > 10 Then
           Replace = True
-        ElseIf ColLst.Contains(Col.ColumnName) Then
+        ElseIf ColLst.Contains(NewNam.ToUpper) Then
           Replace = True
-        ElseIf ReserOleDbWords.Contains(Col.ColumnName) Then
+        ElseIf ReserOleDbWords.Contains(NewNam.ToUpper) Then
+          Replace = True
+        ElseIf NewNam <> Col.ColumnName AndAlso DatTbl.Columns.Contains(NewNam) Then
           Replace = True
         End If
         If Replace Then
           ' Replacement names are always 10 characters, such as SUBST00001 for the first
           ' replacement and SUBST00002 for the next.
-          Col.ColumnName = "SUBST" & Format(Cnter, "00000")
+          NewNam = "SUBST" & Format(Cnter, "00000")
           Cnter += 1
         End If
-        ColLst.Add(Col.ColumnName)
+        Col.ColumnName = NewNam
+        ColLst.Add(NewNam.ToUpper)
       Next
       ColLst.Clear()
     End If
