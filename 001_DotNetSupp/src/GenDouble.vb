@@ -93,7 +93,7 @@ Public Module GenDouble
             FltDif = Abs(PriVal - SecVal)
         End If
 
-        Return FltDif <= FuzAmt
+        Return Not Double.IsNaN(PriVal) AndAlso Not Double.IsNaN(SecVal) AndAlso FltDif <= FuzAmt
 
     End Function
 
@@ -375,7 +375,7 @@ Public Module GenDouble
         IsFlat = True
 
         If ChkLst.Count > 1 Then
-            Dim FltVar As Double = RoundTo(ChkLst(0), 8)
+            Dim FltVar As Double = RoundTo(ChkLst.Find(Function(DblVal) Not Double.IsNaN(DblVal)), 8)
             Dim FltVal As Double
 
             For Each FltVal In ChkLst
@@ -398,7 +398,7 @@ Public Module GenDouble
         IsEqual = True
 
         If ChkLst.Count > 1 Then
-            Dim FltVar As Double = ChkLst(0)
+            Dim FltVar As Double = ChkLst.Find(Function(DblVal) Not Double.IsNaN(DblVal))
             Dim FltVal As Double
 
             For Each FltVal In ChkLst
