@@ -141,9 +141,9 @@ Public Module GenExcelFunc
     End Function
 
     ''' <summary>
-    ''' Converts "R3C2:R10C28" to "B3:AB10". The checks use the original casing, so other input
-    ''' comes back only uppercased. An R1C1 range needs a colon, and columns above 52 are not
-    ''' covered.
+    ''' Converts "R3C2:R10C28" to "B3:AB10". The checks use the uppercased copy, so lowercase
+    ''' references are expanded too, and other input comes back only uppercased. An R1C1 range
+    ''' needs a colon.
     ''' </summary>
     Public Function ExcelNameExpand(ByVal RngStr As String) As String
 
@@ -156,7 +156,7 @@ Public Module GenExcelFunc
         Dim ColChr As String
         Dim ColZed As String
 
-        SubArr = New List(Of String)(RngStr.Split(":"c))
+        SubArr = New List(Of String)(FinStr.Split(":"c))
         If (SubArr(0).StartsWith("R")) Then
             If (SubArr(0).Contains("R")) Then
                 If (SubArr(1).StartsWith("R")) Then
@@ -166,8 +166,8 @@ Public Module GenExcelFunc
                         RowEnd = CInt(SubArr(1).Substring(1, SubArr(1).IndexOf("C") - 1))
                         ColEnd = CInt(SubArr(1).Substring(SubArr(1).IndexOf("C") + 1))
 
-                        ColChr = CStr(IIf(ColNum <= 26, Chr(64 + ColNum), "A" + Chr(64 + ColNum - 26)))
-                        ColZed = CStr(IIf(ColEnd <= 26, Chr(64 + ColEnd), "A" + Chr(64 + ColEnd - 26)))
+                        ColChr = ColumnLetter(ColNum)
+                        ColZed = ColumnLetter(ColEnd)
 
                         FinStr = ColChr + CStr(RowNum) + ":" + ColZed + CStr(RowEnd)
                     End If
@@ -213,7 +213,7 @@ Public Module GenExcelFunc
         Dim ClipLs As New List(Of String)
 
         If Clipboard.ContainsData(DataFormats.Html) Then
-            Dim ClipMe As Stream = CType(Clipboard.GetData("Link Source"), Stream)
+            Using ClipMe As Stream = CType(Clipboard.GetData("Link Source"), Stream)
             If Not ClipMe Is Nothing Then
                 ' VB array bounds are inclusive, so this buffer holds 513 bytes, and only the
                 ' first 512 are read.
@@ -237,6 +237,7 @@ Public Module GenExcelFunc
                     ClipLs.Add(FileNm)
                 End If
             End If
+            End Using
         End If
 
         Return ClipLs
