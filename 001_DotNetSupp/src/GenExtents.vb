@@ -127,8 +127,8 @@ Public Module GenExtents
         If RoundTo(ChkPnt.Y, 5) < RoundTo(WrkExt.MinPoint.Y, 5) Then Exit Function
         If RoundTo(ChkPnt.Y, 5) > RoundTo(WrkExt.MaxPoint.Y, 5) Then Exit Function
         If Not IgnElv Then
-            If RoundTo(ChkPnt.Z, 5) < WrkExt.MinPoint.Z Then Exit Function
-            If ChkPnt.Z > RoundTo(WrkExt.MaxPoint.Z, 5) Then Exit Function
+            If RoundTo(ChkPnt.Z, 5) < RoundTo(WrkExt.MinPoint.Z, 5) Then Exit Function
+            If RoundTo(ChkPnt.Z, 5) > RoundTo(WrkExt.MaxPoint.Z, 5) Then Exit Function
         End If
         Encloses = True
     End Function
