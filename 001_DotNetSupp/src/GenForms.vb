@@ -232,6 +232,7 @@ Public Module GenForms
 
         Dim WinSca As Single = GenSystem.WindowsScale
 
+        CtrCol.Clear()
         GetControls(PrcFrm.Controls)
 
         For Each Ctl As Control In CtrCol
@@ -475,6 +476,7 @@ Public Module GenForms
                 End If
             End If
         Next
+        CtrCol.Clear()
 
     End Sub
 
@@ -596,6 +598,8 @@ Public Module GenForms
             Dim pen As New Pen(Color.FromArgb(255, 45, 174, 242))
             e.Graphics.FillRectangle(brush, bounds)
             e.Graphics.DrawRectangle(pen, bounds)
+            brush.Dispose()
+            pen.Dispose()
 
         End Sub
 
@@ -615,6 +619,8 @@ Public Module GenForms
             Dim pen As New Pen(Color.FromArgb(255, 45, 174, 242))
             e.Graphics.FillRectangle(brush, bounds)
             e.Graphics.DrawRectangle(pen, bounds)
+            brush.Dispose()
+            pen.Dispose()
 
         End Sub
 
@@ -754,11 +760,15 @@ Public Module GenForms
                 DlgRes = dialog.ShowDialog()
             End If
 
-            If DlgRes = DialogResult.OK Then
-                Return inputTextBox.Text
-            Else
-                Return ""
-            End If
+            Try
+                If DlgRes = DialogResult.OK Then
+                    Return inputTextBox.Text
+                Else
+                    Return ""
+                End If
+            Finally
+                dialog.Dispose()
+            End Try
 
         End Function
 
