@@ -330,7 +330,7 @@ Partial Public Module GenMath
         If Abs(Temp2) <> 0 Then
             Temp = Atan(InVal / Temp2)
         Else
-            Temp = PI / 2 '(4 * Atan(1)) / 2
+            Temp = Sign(InVal) * PI / 2 '(4 * Atan(1)) / 2
         End If
         ArcSin = Temp
         Return ArcSin
@@ -397,11 +397,13 @@ Partial Public Module GenMath
                                         aPntLst(cPnt + 1),
                                             Inters)
 
-                ' t = 1 or 4 then get the number of intersections
+                ' t = 1 then get the number of intersections; t = 3 or 4 (the ray meets a
+                ' vertex) only when the edge's other end lies above the ray
                 ' 2, 5 - don't count intersection
-                ' 3, 6 - inersections with arcs
+                ' 6 - inersections with arcs
                 ' 7 - won't get
-                If cMyTyp = 1 Or cMyTyp = 4 Then IntCnt += 1
+                If cMyTyp = 1 OrElse (cMyTyp = 3 AndAlso aPntLst(cPnt + 1).Y > ChkPnt.Y) OrElse
+                    (cMyTyp = 4 AndAlso aPntLst(cPnt).Y > ChkPnt.Y) Then IntCnt += 1
             Next
 
             ' if even then it's outside else it's inside
