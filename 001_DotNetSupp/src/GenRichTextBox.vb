@@ -22,11 +22,11 @@ Public Sub FindDialog(ByVal RtfBox As RichTextBox)
   '++------------------------------------------------------------------------++
   FndStr = InputBox("Enter string:", "Find String")
   ' InputBox returns an empty string when cancelled, and the search runs only when IsValid accepts
-  ' the entry. InStr is 1-based, so SelectionStart + 1 starts the search at the caret and PosChr -
+  ' the entry. InStr is 1-based, so the search starts just after the current selection and PosChr -
   ' 1 converts back. CompareMethod.Text ignores case, and matches before the caret are not found.
   If ((GenStrings.IsValid(FndStr) = True)) Then
     ' Set starting position for search
-    PosChr = InStr(RtfBox.SelectionStart + 1, RtfBox.Text, FndStr, CompareMethod.Text)
+    PosChr = InStr(RtfBox.SelectionStart + RtfBox.SelectionLength + 1, RtfBox.Text, FndStr, CompareMethod.Text)
     ' Did we find a matching string
     If (PosChr > 0) Then
       ' highlight string
@@ -64,6 +64,7 @@ Public Function GetHtml(ByVal RtfBox As RichTextBox) As String
     SavBeg = RtfBox.SelectionStart
     SavLen = RtfBox.SelectionLength
     ResTxt = "<html>"
+    RtfBox.Select(0, 1)
     ' Get font details
     BoldIs = RtfBox.SelectionFont.Bold
     ItalIs = RtfBox.SelectionFont.Italic
@@ -73,12 +74,12 @@ Public Function GetHtml(ByVal RtfBox As RichTextBox) As String
     BackCol = ToHtmlRGB(RtfBox.SelectionBackColor)
     ' Placeholders are {0} face, {1} point size, {2} fore color and {3} back color, both colors
     ' coming from ToHtmlRGB. A changed font or color appends another tag built from this template.
-    FontStr = "<font face='{0}' point-size='{1}pt' color='{2}' style=background-color:'{3}'>"
+    FontStr = "<font face='{0}' point-size='{1}pt' color='{2}' style='background-color:{3}'>"
     ResTxt &= String.Format(FontStr, FontNam, PntSiz, ForeCol, BackCol)
     ResTxt &= IIf((BoldIs = True), "<b>", "")
     ResTxt &= IIf((ItalIs = True), "<i>", "")
     ' get first character
-    ResTxt &= RtfBox.Text.Substring(0, 1)
+    ResTxt &= RtfBox.Text.Substring(0, 1).Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
     ' select next character in the rtf document
     RtfBox.Select(0, 1)
     ' go through each character checking the different attributes
@@ -130,7 +131,7 @@ Public Function GetHtml(ByVal RtfBox As RichTextBox) As String
     ResTxt &= IIf((ItalIs = True), "</i>", "")
     ResTxt &= "</font></html>"
     RtfBox.Enabled = True
-    RtfBox.Select(0, 0)
+    RtfBox.Select(SavBeg, SavLen)
     GetHtml = ResTxt
   End If
 End Function
@@ -307,7 +308,7 @@ Public Function SetHtml(ByRef RtfBox As RichTextBox, ByVal HtmTxt As String) As 
  Dim TmpLst As List(Of String), TmpStr As String, TmpFmt As String
  Dim SavNew As List(Of Integer), EndPos As Integer, NewLen As Integer
  Dim BegPos As Integer, TagPos As Integer, SetTyp As List(Of String)
- Dim SetStr As String, PrcFmt As String, Ctr1 As Integer
+ Dim SetStr As String, PrcFmt As String, Ctr1 As Integer, ItlPos As Integer
   '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
   ' SetHtml            Convert Html string to RTB string
   '
@@ -337,6 +338,10 @@ Public Function SetHtml(ByRef RtfBox As RichTextBox, ByVal HtmTxt As String) As 
       If (EndChr > -1) Then
         ' Temporary control string
         TmpLst.Add(HtmTxt.Substring(BegPos, EndChr - BegPos + 1))
+      Else
+        ' Unclosed tag, keep the rest as a string
+        TmpLst.Add(HtmTxt.Substring(BegPos))
+        Exit Do
       End If
       BegPos = EndChr
       EndChr = HtmTxt.IndexOf("<", BegPos)
@@ -382,10 +387,10 @@ Public Function SetHtml(ByRef RtfBox As RichTextBox, ByVal HtmTxt As String) As 
               ' Each entry is "Style,start,length". For example, "a<b>xy</b>" gives "Bold,1,2".
               SetTyp.Add("Bold," & TagPos.ToString & "," & EndPos.ToString)
             Case "<I>"
-              TagPos = TmpStr.Length
+              ItlPos = TmpStr.Length
             Case "</I>"
-              EndPos = TmpStr.Length - TagPos
-              SetTyp.Add("Italic," & TagPos.ToString & "," & EndPos.ToString)
+              EndPos = TmpStr.Length - ItlPos
+              SetTyp.Add("Italic," & ItlPos.ToString & "," & EndPos.ToString)
           End Select
         Else
           ' this is a string, add it
@@ -435,7 +440,7 @@ Public Function Htm2Rtf(ByVal HtmTxt As String, Optional ByVal FntNam As String 
  Dim Ctr As Integer, EndChr As Integer, TmpStr As String
  Dim Done As Boolean, TmpCol As Collection, PrcTyp As String, SetCnt As Integer
  Dim TxtBox As RichTextBox, SetLst() As String, SaveNew As Collection, FmtCol As Collection
- Dim FntBld As Font, FntItl As Font, ChrCnt As Integer
+ Dim FntBld As Font, FntItl As Font, ChrCnt As Integer, ItlPrz As Integer
   '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
   ' Htm2Rtf            Convert Html string to Rtf string
   '
@@ -449,7 +454,7 @@ Public Function Htm2Rtf(ByVal HtmTxt As String, Optional ByVal FntNam As String 
   TmpStr = ""
   ChrCnt = 0
   EndChr = 0
-  EndPrz = 0
+  EndPrz = -1
   Done = False
   TmpCol = New Collection()
   Do
@@ -458,9 +463,17 @@ Public Function Htm2Rtf(ByVal HtmTxt As String, Optional ByVal FntNam As String 
     If (ChrCnt > -1) Then
       ' get next control character
       EndChr = HtmTxt.IndexOf(">", ChrCnt)
+      If (EndChr = -1) Then
+        ' Unclosed tag, save the rest as a string
+        TmpCol.Add(HtmTxt.Substring(EndPrz + 1))
+        Exit Do
+      End If
       PrcStr = HtmTxt.Substring(ChrCnt, EndChr - ChrCnt + 1)
     Else
       Done = True
+      ' Save the string after the last control string
+      TmpCol.Add(HtmTxt.Substring(EndPrz + 1))
+      Exit Do
     End If
     ' Check if next control character does not come immediately after last control character
     If ((EndPrz + PrcStr.Length) < EndChr) Then
@@ -499,10 +512,10 @@ Public Function Htm2Rtf(ByVal HtmTxt As String, Optional ByVal FntNam As String 
             EndPrz = ResTxt.Length - MinPrz
             FmtCol.Add("Bold," & MinPrz.ToString & "," & EndPrz.ToString)
           Case "<I>"
-            MinPrz = ResTxt.Length
+            ItlPrz = ResTxt.Length
           Case "</I>"
-            EndPrz = ResTxt.Length - MinPrz
-            FmtCol.Add("Italic," & MinPrz.ToString & "," & EndPrz.ToString)
+            EndPrz = ResTxt.Length - ItlPrz
+            FmtCol.Add("Italic," & ItlPrz.ToString & "," & EndPrz.ToString)
         End Select
       Else
         ' Save actual string
@@ -545,6 +558,7 @@ Public Function Htm2Rtf(ByVal HtmTxt As String, Optional ByVal FntNam As String 
     TxtBox.ResumeLayout()
     ' Save Rtf string
     Htm2Rtf = TxtBox.Rtf()
+    TxtBox.Dispose()
   End If
 End Function
 
@@ -642,6 +656,7 @@ Public Function Rtf2Htm(ByVal RtfTxt As String) As String
       If (ItalIs = True) Then ResVal &= "</i>"
       ResVal &= "</font></html>"
     End If
+    RtbPrg.Dispose()
   End If
   Rtf2Htm = ResVal
 End Function
@@ -766,7 +781,11 @@ Public Function StripMtext(ByVal PrcStr As String, Optional ByVal PrcOpt As Inte
     End If
     If (PrcOpt And 8192) Then
       ' Remove stacking values, keep numerator and denominator seperated by a space
-      TmpStr = Remove(ResTxt, "\S", ";", False)
+      Dim StkBeg As Integer = ResTxt.IndexOf("\S")
+      Dim StkEnd As Integer = -1
+      If (StkBeg > -1) Then StkEnd = ResTxt.IndexOf(";", StkBeg)
+      TmpStr = ""
+      If (StkEnd > -1) Then TmpStr = ResTxt.Substring(StkBeg + 2, StkEnd - StkBeg - 2)
       TmpTxt = TmpStr.Replace("^", " ")
       If (TmpTxt.Length > 0) Then
         ResTxt = ResTxt.Replace("\S" & TmpStr & ";", TmpTxt)
