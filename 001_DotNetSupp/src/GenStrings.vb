@@ -56,6 +56,8 @@ Public Module GenStrings
   Public Sub RemoveDups(ByRef PrcLst As List(Of GenStrings.StringPair))
     Dim SrtLst As List(Of StringPair) = New List(Of StringPair)()
 
+    If PrcLst.Count = 0 Then Exit Sub
+
     PrcLst.Sort(AddressOf StringPairComp)
 
     SrtLst.Add(PrcLst(0))
@@ -217,13 +219,13 @@ Public Module GenStrings
         Case "="
           If DifFlo > 0.00000001 Then HldBol = False
         Case "<"
-          If SecFlo >= FstFlo Then HldBol = False
+          If FstFlo >= SecFlo Then HldBol = False
         Case "<="
-          If SecFlo > FstFlo Then HldBol = False
+          If FstFlo > SecFlo Then HldBol = False
         Case ">"
-          If SecFlo <= FstFlo Then HldBol = False
+          If FstFlo <= SecFlo Then HldBol = False
         Case ">="
-          If SecFlo < FstFlo Then HldBol = False
+          If FstFlo < SecFlo Then HldBol = False
         Case "<>"
           If DifFlo < 0.00000001 Then HldBol = False
         Case "*"
@@ -242,7 +244,7 @@ Public Module GenStrings
         Case ">="
           If StrComp(PriStr, SecStr, CompareMethod.Text) < 0 Then HldBol = False
         Case "<>"
-          If StrComp(PriStr, SecStr, CompareMethod.Text) <> 0 Then HldBol = False
+          If StrComp(PriStr, SecStr, CompareMethod.Text) = 0 Then HldBol = False
         Case "*"
           If InStr(1, PriStr, SecStr, CompareMethod.Text) = 0 Then HldBol = False
       End Select
@@ -274,7 +276,7 @@ Public Module GenStrings
 
   Public Sub ContainsReplace(ByRef PrcStr As String, FndStr As String, RepStr As String)
     If PrcStr.ToUpper.Contains(FndStr.ToUpper) Then
-      PrcStr = PrcStr.Replace(FndStr, RepStr)
+      PrcStr = Strings.Replace(PrcStr, FndStr, RepStr, 1, -1, CompareMethod.Text)
     End If
   End Sub
 
@@ -289,7 +291,12 @@ Public Module GenStrings
       BarAry.Position = 0
 
       Using ComStm As New IO.Compression.GZipStream(BarAry, IO.Compression.CompressionMode.Decompress)
-        ComStm.Read(DcpAry, 0, DcpAry.Length)
+        Dim RedTot As Integer = 0
+        Do While RedTot < DcpAry.Length
+          Dim RedCnt As Integer = ComStm.Read(DcpAry, RedTot, DcpAry.Length - RedTot)
+          If RedCnt = 0 Then Exit Do
+          RedTot += RedCnt
+        Loop
       End Using
       Return Encoding.Unicode.GetString(DcpAry, 0, DcpAry.Length)
     End Using
@@ -324,7 +331,12 @@ Public Module GenStrings
       MemBuf = New MemoryStream(TxtBar)
       EncTrn = EncAlg.CreateDecryptor(KeyBar, IvBar)
       CryStp = New CryptoStream(MemBuf, EncTrn, CryptoStreamMode.Read)
-      CryStp.Read(RetBar, 0, RetBar.Length)
+      Dim RedTot As Integer = 0
+      Do While RedTot < RetBar.Length
+        Dim RedCnt As Integer = CryStp.Read(RetBar, RedTot, RetBar.Length - RedTot)
+        If RedCnt = 0 Then Exit Do
+        RedTot += RedCnt
+      Loop
       MemBuf.Close()
       CryStp.Close()
 
@@ -371,7 +383,7 @@ Public Module GenStrings
       Dim CrySrt As CryptoStream
       Dim EncTrn As ICryptoTransform
       Dim ClnTxt As String = TxtStr.Replace(ControlChars.NullChar, "")
-      Dim HldBar() As Byte = Encoding.UTF8.GetBytes(TxtStr)
+      Dim HldBar() As Byte = Encoding.UTF8.GetBytes(ClnTxt)
       Dim KeyBar() As Byte = Encoding.UTF8.GetBytes(GetHash(KeyStr))
       Dim IvBar() As Byte = {50, 199, 10, 159, 132, 55, 236, 189, 51, 243, 244, 91, 17, 136, 39, 230}
       Dim EncTxt As String
@@ -549,7 +561,7 @@ Public Module GenStrings
       Dim LtPnt As Integer
       Dim RtPnt As Integer
 
-      If DecPnt > 0 Then
+      If DecPnt >= 0 Then
         For LtPnt = DecPnt - 1 To 0 Step -1
           If Not IsNumeric(OrgStr.Substring(LtPnt, 1)) Then Exit For
         Next
@@ -608,13 +620,15 @@ Public Module GenStrings
 
         If PtrOne > 0 And PtrTwo > 0 Then
           PrcStr = Mid(PrcStr, 1, PtrOne - 1) + Mid(PrcStr, PtrMid + 1, PtrTwo - PtrMid - 1) + Mid(PrcStr, PtrTwo + 1, Len(PrcStr) - PtrTwo + 1)
+        Else
+          Exit Do
         End If
       Loop
     Else
       Do While InStr(PrcStr, BegStr, CompareMethod.Binary)
         PtrOne = InStr(PrcStr, BegStr, CompareMethod.Binary)
         PtrTwo = InStr(PtrOne, PrcStr, EndStr, CompareMethod.Binary)
-        PrcStr = Mid(PrcStr, 1, PtrOne - 1) + Mid(PrcStr, PtrOne + 3, PtrTwo - PtrOne - 3) + Mid(PrcStr, PtrTwo + 1, Len(PrcStr) - PtrTwo + 1)
+        PrcStr = Mid(PrcStr, 1, PtrOne - 1) + Mid(PrcStr, PtrOne + Len(BegStr), PtrTwo - PtrOne - Len(BegStr)) + Mid(PrcStr, PtrTwo + 1, Len(PrcStr) - PtrTwo + 1)
       Loop
     End If
 
@@ -634,9 +648,10 @@ Public Module GenStrings
           Dim BegIns As Integer = CType(IIf(RemPrm, BegPnt, BegPnt + BegStr.Length), Integer)
           Dim EndIns As Integer = CType(IIf(RemPrm, EndPnt + EndStr.Length, EndPnt), Integer)
           RetStr = RetStr.Substring(0, BegIns) + RetStr.Substring(EndIns)
+          EndPnt = CType(IIf(RemPrm, BegIns, BegIns + EndStr.Length), Integer)
         End If
 
-        If RetStr.Length > EndPnt Then
+        If EndPnt > -1 AndAlso RetStr.Length > EndPnt Then
           BegPnt = RetStr.IndexOf(BegStr, EndPnt)
         Else
           BegPnt = -1
@@ -653,6 +668,7 @@ Public Module GenStrings
     Dim RetStr As String = CType(OrgStr.Clone, String)
     Do While RetStr.Contains(FndStr)
       RetStr = RetStr.Replace(FndStr, RepStr)
+      If RepStr.Contains(FndStr) Then Exit Do
     Loop
 
     Return RetStr
@@ -757,7 +773,7 @@ Public Module GenStrings
   Public Function SplitLength(SrcStr As String, SplLen As Integer, Optional IncBlk As Boolean = True) As List(Of String)
     Dim PrcLst As List(Of String) = New List(Of String)
 
-    For Ind As Integer = 0 To SrcStr.Length Step SplLen
+    For Ind As Integer = 0 To SrcStr.Length - 1 Step SplLen
       Dim HldStr As String = ""
       If SrcStr.Length >= Ind + SplLen Then
         HldStr = SrcStr.Substring(Ind, SplLen)
@@ -851,7 +867,7 @@ Public Module GenStrings
   Public Function StripEndingZeros(OrgStr As String) As String
     Dim RetStr As String = CType(OrgStr.Clone, String)
 
-    Do While RetStr.EndsWith("0")
+    Do While RetStr.Contains(".") AndAlso RetStr.EndsWith("0")
       RetStr = RetStr.Substring(0, RetStr.Length - 1)
     Loop
 
@@ -1120,6 +1136,14 @@ Public Module GenStrings
     Dim SrcLst As List(Of String) = ToUpper(WrkLst)
     Dim TgtLst As List(Of String) = ToUpper(FndLst)
 
+    If MatTyp = EqualType.All Then
+      For Each CurStr As String In TgtLst
+        If Not SrcLst.Contains(CurStr) Then Return False
+      Next
+
+      Return True
+    End If
+
     For Each CurStr As String In TgtLst
       If SrcLst.Contains(CurStr) Then
         FndBol = True
@@ -1202,7 +1226,7 @@ Public Module GenStrings
 
   Public Sub SortNumericAlpha(ByRef WrkLst As List(Of String))
     If WrkLst.Count > 1 Then
-      Dim TmpSbr As SortedDictionary(Of String, Integer) = New SortedDictionary(Of String, Integer)
+      Dim TmpSbr As SortedDictionary(Of String, List(Of Integer)) = New SortedDictionary(Of String, List(Of Integer))
 
       For CurInd As Integer = 0 To WrkLst.Count - 1
         Dim ResStr As String = ""
@@ -1232,13 +1256,16 @@ Public Module GenStrings
         ResStr = ResStr.Trim
 
         If Not TmpSbr.ContainsKey(ResStr) Then
-          TmpSbr.Add(ResStr, CurInd)
+          TmpSbr.Add(ResStr, New List(Of Integer))
         End If
+        TmpSbr(ResStr).Add(CurInd)
       Next
 
       Dim SrtLst As List(Of String) = New List(Of String)
-      For Each CurVal As KeyValuePair(Of String, Integer) In TmpSbr
-        SrtLst.Add(WrkLst(CurVal.Value))
+      For Each CurVal As KeyValuePair(Of String, List(Of Integer)) In TmpSbr
+        For Each SrtInd As Integer In CurVal.Value
+          SrtLst.Add(WrkLst(SrtInd))
+        Next
       Next
 
       WrkLst = SrtLst
