@@ -48,7 +48,9 @@ Public Class GenVectFont
 		End Get
 		Set
 			_FntBld = Value
+			Dim OldFnt As Font = _FntObj
 			_FntObj = MakeTrueType(_FntNam, _FntBld, _FntIta)
+			If OldFnt IsNot Nothing Then OldFnt.Dispose()
 		End Set
 	End Property
 	''' <summary>
@@ -93,7 +95,9 @@ Public Class GenVectFont
 		End Get
 		Set
 			_FntIta = Value
+			Dim OldFnt As Font = _FntObj
 			_FntObj = MakeTrueType(_FntNam, _FntBld, _FntIta)
+			If OldFnt IsNot Nothing Then OldFnt.Dispose()
 		End Set
 	End Property
 	Public Property Location() As PointX
@@ -114,7 +118,9 @@ Public Class GenVectFont
 		End Get
 		Set
 			_FntNam = Value
+			Dim OldFnt As Font = _FntObj
 			_FntObj = MakeTrueType(_FntNam, _FntBld, _FntIta)
+			If OldFnt IsNot Nothing Then OldFnt.Dispose()
 		End Set
 	End Property
 	Public Property Rotation() As Double
@@ -146,10 +152,11 @@ Public Class GenVectFont
 	Public Sub BuildOutline(ByVal TxtStr As String)
 		If GenStrings.IsValid(TxtStr) Then
 			Dim MvrAmt As Double = 0
+			Dim BldCol As New List(Of List(Of PointX))
 			Using TmpGrf As New GraphicsPath
 				' Measures a capital H at _FntRes to get the cap height in path units; HgtFac maps
 				' it onto Height. If H is 100 units tall and Height is 2.5, HgtFac is 0.025.
-				TmpGrf.AddString("H", New FontFamily(_FntObj.Name), CInt(New FontStyle), _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
+				TmpGrf.AddString("H", _FntObj.FontFamily, CInt(_FntObj.Style), _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
 				MvrAmt = TmpGrf.GetBounds.Height
 			End Using
 			Dim HgtFac As Double = _ResHgt / MvrAmt
@@ -157,7 +164,7 @@ Public Class GenVectFont
 			' before layout.
 			TxtStr = TxtStr.Replace("\P", Environment.NewLine)
 			Using OutGrf As New GraphicsPath
-				OutGrf.AddString(TxtStr, New FontFamily(_FntObj.Name), CInt(New FontStyle), _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
+				OutGrf.AddString(TxtStr, _FntObj.FontFamily, CInt(_FntObj.Style), _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
 				' Turns curves into straight segments so every path point can serve as a polyline
 				' vertex.
 				OutGrf.Flatten()
@@ -186,15 +193,16 @@ Public Class GenVectFont
 							' there, so area and enclosure tests see a closed ring.
 							If Not SupGenPoints.Last(ThsLst).Equals(SupGenPoints.First(ThsLst)) Then ThsLst.Add(ThsLst(0))
 						End If
-						_ResCol.Add(ThsLst)
+						BldCol.Add(ThsLst)
 					Next LifLop
 				End Using
 			End Using
-			_ResCol = ScaleRotate(_ResCol)
+			_ResCol.AddRange(ScaleRotate(BldCol))
 		End If
 	End Sub
 	Public Sub BuildSimple(ByVal TxtStr As String)
 		Dim LocOff As Double = 0
+		Dim BldCol As New List(Of List(Of PointX))
 		' Stroke glyphs are defined on a grid where cap height is 21. With Height 2.1, ChrMap is
 		' 0.1, a space advances 1.05 and the gap after a glyph is 0.525.
 		Dim AllLst As Dictionary(Of String, String) = GetDefinition("SR21")
@@ -234,7 +242,7 @@ Public Class GenVectFont
 							For PntLop As Int32 = 0 To ThsLst.Count - 1
 								ThsSct.Add(ThsLst(PntLop))
 							Next PntLop
-							_ResCol.Add(ThsSct)
+							BldCol.Add(ThsSct)
 							ThsLst.Clear()
 						End If
 					Next PntStr
@@ -244,7 +252,7 @@ Public Class GenVectFont
 				LocOff += SpcHgt
 			End If
 		Next ThsChr
-		_ResCol = ScaleRotate(_ResCol)
+		_ResCol.AddRange(ScaleRotate(BldCol))
 	End Sub
 	Public Sub BuildTriangles()
 		' Needs at least two contours.
@@ -296,13 +304,13 @@ Public Class GenVectFont
 						' removal.
 						For Each ThsCol As List(Of PointX) In InnLst
 							If EnclosesX(ThsCol, ThsTrg(-1)) Then
-								RemLst.Add(TrgLop)
+								If Not RemLst.Contains(TrgLop) Then RemLst.Add(TrgLop)
 							End If
 						Next ThsCol
 					Next TrgLop
-					For Each TrgNdx As Int32 In RemLst
-						TrgLst.RemoveAt(TrgNdx)
-					Next TrgNdx
+					For RemLop As Int32 = RemLst.Count - 1 To 0 Step -1
+						TrgLst.RemoveAt(RemLst(RemLop))
+					Next RemLop
 					_TriLst = TrgLst
 				Next ThsTrk
 			End Using
@@ -337,6 +345,7 @@ Public Class GenVectFont
 		If Not _Disposed Then
 			If Disposing Then
 				Try
+					If _FntObj IsNot Nothing Then _FntObj.Dispose()
 				Catch ex As Exception
 				End Try
 			End If
