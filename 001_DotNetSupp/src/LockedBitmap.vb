@@ -159,6 +159,7 @@ Public Class LockedBitmap
                     SrcBmp.UnlockBits(BmpDat)
                 Catch ex As Exception
                 End Try
+                SrcBmp.Dispose()
             End If
         End If
         ' This is set even when Disposing is False, so a later Dispose(True) skips the
