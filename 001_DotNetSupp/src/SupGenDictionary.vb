@@ -194,16 +194,17 @@ Public Module SupGenDictionary
 	'      Created: 06/24/2010, Ver 3.1.1004.0
     If File.Exists(FilNam) Then
         Using ResIni As New StreamReader(FilNam, System.Text.Encoding.Default)
-            If ResIni.ReadLine.ToUpper().Equals(ReqHdr.ToUpper) Then
-                ' The body runs once before EndOfStream is tested, so the header must be followed
-                ' by at least one key line.
-                Do
+            Dim HdrLin As String = ResIni.ReadLine()
+            If HdrLin IsNot Nothing AndAlso HdrLin.ToUpper().Equals(ReqHdr.ToUpper) Then
+                ' EndOfStream is tested before each key line, so a file with only the header adds
+                ' nothing.
+                Do While Not ResIni.EndOfStream
                     Dim FilKey As String = ResIni.ReadLine()
                     Dim FilVal As String = ResIni.ReadLine()
                     If Not PrcDic.ContainsKey(FilKey) Then
                         PrcDic.Add(FilKey, FilVal)
                     End If
-                Loop While Not ResIni.EndOfStream
+                Loop
             End If
             ResIni.Close()
         End Using
