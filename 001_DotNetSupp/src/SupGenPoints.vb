@@ -118,20 +118,19 @@ Public Module SupGenPoints
             RevChk = CLng(ChkPts(BegInd).X > ChkPts(EndInd).X)
 
             ' ** Make assumption that the point will not be found
-            PntArrIndexX = BegInd - 1
+            PntArrIndexX = -1
 
             ' ** Use the binary search algorithm in searching
             Do
-                ' When no X matches, the result stays at the window start minus one, which is -1
-                ' only for a window starting at 0.
+                ' When no X matches, the result stays at -1.
                 MdlInd = (BegInd + EndInd) \ 2
 
                 If Math.Abs(ChkPts(MdlInd).X - ChkPnt.X) < 0.00000001 Then
                     ' An X match only narrows the window. The linear scan over the remaining
-                    ' window does the full point comparison, always with ConElv False whatever the
-                    ' caller passed. Every entry with a matching X lies inside the window, because
+                    ' window does the full point comparison, with the ConElv the caller passed.
+                    ' Every entry with a matching X lies inside the window, because
                     ' the bounds only moved past smaller or larger X values.
-                    PntArrIndexX = PntArrIndexX(ChkPnt, ChkPts, False, False, BegInd, EndInd)
+                    PntArrIndexX = PntArrIndexX(ChkPnt, ChkPts, False, ConElv, BegInd, EndInd)
                     Exit Do
                 ElseIf (CLng(ChkPts(MdlInd).X < ChkPnt.X) Xor RevChk) <> 0 Then
                     BegInd = MdlInd + 1
@@ -474,7 +473,7 @@ Public Module SupGenPoints
         Dim NumInc As Integer
         Dim EquLen As Double
 
-        For Each ChkPnt As PointX In ChkLst
+        For Each ChkPnt As PointX In ChkLst.GetRange(1, ChkLst.Count - 1)
 
             ' ** Determine the length of the current chain
             TotLen = GenMath.DistanceX(Last(Densified), ChkPnt, False)
@@ -488,8 +487,9 @@ Public Module SupGenPoints
                 EquLen = TotLen / GenInteger.ToDouble(NumInc)
 
                 ' ** Add in the intermediate points
-                For CurDis As Double = EquLen To TotLen - EquLen
-                    Densified.Add(GenMath.PntOnLineX(Last(Densified), ChkPnt, CurDis))
+                Dim BegPnt As PointX = Last(Densified)
+                For CurDis As Double = EquLen To TotLen - EquLen * 0.5 Step EquLen
+                    Densified.Add(GenMath.PntOnLineX(BegPnt, ChkPnt, CurDis))
                 Next CurDis
             End If
 
@@ -499,7 +499,7 @@ Public Module SupGenPoints
         Next ChkPnt
 
         ' ** Make sure the last point is entered into the points sequence
-        Densified.Add(Last(ChkLst))
+        If Not Last(Densified).Equals(Last(ChkLst)) Then Densified.Add(Last(ChkLst))
 
     End Function
 
@@ -698,9 +698,9 @@ Public Module SupGenPoints
 
                 ' ** Order the point array in ascending order using X
                 Dim SrtLst As New List(Of PointX)(ChkPts)
-                ' Each point is only compared with the last one kept, so sorting by X then Y is
-                ' what brings near-duplicates next to each other.
-                SrtLst.Sort(AddressOf PointXByXY)
+                ' Each point is only compared with the last one kept, so sorting by rounded X then
+                ' Y is what brings near-duplicates next to each other.
+                SrtLst.Sort(Function(PntOne As PointX, PntTwo As PointX) PointXByXY(RoundedX(PntOne, 5), RoundedX(PntTwo, 5)))
 
                 ' ** Point to be checked against for duplication and its rounded off equivalent
                 TmpLst.Add(SrtLst.Item(0))
