@@ -87,7 +87,7 @@ Public Class DirTreeX
         If Not (ParNod Is Nothing) AndAlso Not PrcLst.Contains(ParNod.FullPath) Then
             ' The node is recorded as processed below even when hidden, so it is not checked
             ' again.
-            If DirIsShown(ParNod.Name) Then
+            If DirIsValid(ParNod.Name) AndAlso DirIsShown(ParNod.Name) Then
                 'Only add directory if it is shown.
                 Dim ParInf As DirectoryInfo = New DirectoryInfo(ParNod.Name)
                 'Process the sub-directory level.
