@@ -41,7 +41,7 @@ Public Class FaceX
 		_P1 = P1
 		_P2 = P2
 		_P3 = P3
-		_P3 = P1
+		_P4 = P3
 	End Sub
 
 	Public Sub Add(ByVal P1 As PointX, ByVal P2 As PointX, ByVal P3 As PointX, ByVal P4 As PointX)
