@@ -193,19 +193,19 @@ Public Module GenColor
 
         ' Each channel moves by half the range rather than being inverted. For example, 200
         ' becomes 72 and 50 becomes 178.
-        If CurRed > 128 Then
+        If CurRed >= 128 Then
             CurRed -= 128
         Else
             CurRed += 128
         End If
 
-        If CurGrn > 128 Then
+        If CurGrn >= 128 Then
             CurGrn -= 128
         Else
             CurGrn += 128
         End If
 
-        If CurBlu > 128 Then
+        If CurBlu >= 128 Then
             CurBlu -= 128
         Else
             CurBlu += 128
