@@ -24,8 +24,8 @@ Public Module GenCompression
 
         ' The whole source file is read into one buffer. VB array bounds are upper indexes, so
         ' Length - 1 gives exactly Length bytes.
-        Dim OrgFil As IO.FileStream = IO.File.OpenRead(SrcFil)
-        Dim NewFil As IO.FileStream = IO.File.Create(TarZip)
+        Using OrgFil As IO.FileStream = IO.File.OpenRead(SrcFil)
+        Using NewFil As IO.FileStream = IO.File.Create(TarZip)
         Dim buffer(OrgFil.Length - 1) As Byte
 
         OrgFil.Read(buffer, 0, buffer.Length)
@@ -38,6 +38,9 @@ Public Module GenCompression
 
         OrgFil.Close()
         NewFil.Close()
+
+        End Using
+        End Using
 
     End Sub
 
