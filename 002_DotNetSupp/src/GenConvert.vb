@@ -246,7 +246,7 @@ Public Module GenConvert
 
         Else
 
-            If SecInt = 60 And MinInt < 60 Then
+            If Math.Round(SecDbl, NumDec, MidpointRounding.AwayFromZero) >= 60 And MinInt < 60 Then
                 MinInt += 1
                 SecInt = 0
                 SecDbl = 0
@@ -360,7 +360,7 @@ Public Module GenConvert
             ' With up to three digits before the point, the form is D.MMSS, with two digits for
             ' minutes and the rest for seconds. Otherwise it is read as ddmmss with decimal
             ' seconds, e.g. "403015.5" gives 40, 30, "15.5".
-            If LndValPos <= 3 Then
+            If LndValPos <= 3 OrElse (WorVal.StartsWith("-") AndAlso LndValPos <= 4) Then
 
                 LndLngDeg = WorVal.Substring(0, LndValPos)
 
@@ -420,7 +420,7 @@ Public Module GenConvert
 
         ' W or S forces a negative result. A value that is already negative is left as it is, so a
         ' "-" and an S do not cancel.
-        If DegMinSec.Contains("W") Or DegMinSec.Contains("S") Then
+        If DegMinSec.ToUpper.Contains("W") Or DegMinSec.ToUpper.Contains("S") Then
             If FnlVal > 0 Then
                 FnlVal = 0 - FnlVal
             End If
