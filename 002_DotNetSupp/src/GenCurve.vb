@@ -99,6 +99,8 @@ Public Class GenCurve 'User defined type uses PointX
 
     Public Sub New(ChdBeg As PointX, CrvPnt As PointX, ChdEnd As PointX)       ' Construct a Curve Given Three Points
         InitVars()
+        BegPnt = ChdBeg
+        EndPnt = ChdEnd
         Dim P0 As PointX = ChdBeg
         Dim P1 As PointX = ChdEnd
         Dim P2 As PointX = GenMath.PntPolarX(P0, GenMath.AzimuthX(P0, CrvPnt), GenMath.DistanceX(P0, CrvPnt, False) / 2.0#, Double.MinValue)
@@ -113,7 +115,6 @@ Public Class GenCurve 'User defined type uses PointX
         Dim SegInt As Integer = GenMath.PntIntDirDirX(P2, BegRit, P3, EndRit, CenPnt)
         If SegInt = 0 Then SegInt = GenMath.PntIntDirDirX(P2, BegLef, P3, EndLef, CenPnt)
         If SegInt > 0 Then
-            CenPnt.X = 0
             Dim ThreePts As List(Of PointX) = New List(Of PointX) From {P0, CrvPnt, P1}
             ClkWis = SupGenPoints.ClockwiseX(ThreePts)
             IntAng = GenMath.Deg2Rad(GenMath.Angle3Px(CenPnt, P0, P1, ClkWis))
@@ -191,7 +192,7 @@ Public Class GenCurve 'User defined type uses PointX
         Dim RetVal As New List(Of PointX)
         ' Returns an empty list until SolvePoints has run.
         If PtsSol Then
-            Dim BegTot As Double = Radius * 2.0# * GenMath.ArcCosine((Radius - DesMio) / Radius)
+            Dim BegTot As Double = GenMath.Rad2Deg(2.0# * GenMath.ArcCosine((Radius - DesMio) / Radius))
             ' EndAzi is shifted by 360 on the instance itself so the loop runs in the direction of
             ' travel without crossing north.
             If ClkWis Then
