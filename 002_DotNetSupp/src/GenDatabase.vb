@@ -238,17 +238,18 @@ Public Module GenDatabase
 
         ExeNam = GetTempPath() & "dsdbsjet.exe"
         IO.File.WriteAllBytes(ExeNam, My.Resources.DsDbsJetExe)
-        Dim MyPrs As New System.Diagnostics.Process
-        With MyPrs
-            .StartInfo.UseShellExecute = False
-            .StartInfo.RedirectStandardOutput = True
-            .StartInfo.CreateNoWindow = True
-            .StartInfo.Arguments = "/GetFields " & InQuotes(FilNam, """") & " " & InQuotes(TblNam, """")
-            .StartInfo.FileName = ExeNam
-            .Start()
-            .WaitForExit()
-        End With
-        RetByt = MyPrs.StandardOutput.ReadToEnd()
+        Using MyPrs As New System.Diagnostics.Process
+            With MyPrs
+                .StartInfo.UseShellExecute = False
+                .StartInfo.RedirectStandardOutput = True
+                .StartInfo.CreateNoWindow = True
+                .StartInfo.Arguments = "/GetFields " & InQuotes(FilNam, """") & " " & InQuotes(TblNam, """")
+                .StartInfo.FileName = ExeNam
+                .Start()
+                RetByt = .StandardOutput.ReadToEnd()
+                .WaitForExit()
+            End With
+        End Using
         If IsValid(RetByt) Then
             ' This drops the final CR LF, so no empty entry is added at the end.
             RetByt = RetByt.Substring(0, RetByt.Length - 2)
@@ -274,17 +275,18 @@ Public Module GenDatabase
 
         ExeNam = GetTempPath() & "dsdbsjet.exe"
         IO.File.WriteAllBytes(ExeNam, My.Resources.DsDbsJetExe)
-        Dim MyPrs As New System.Diagnostics.Process
-        With MyPrs
-            .StartInfo.UseShellExecute = False
-            .StartInfo.RedirectStandardOutput = True
-            .StartInfo.CreateNoWindow = True
-            .StartInfo.Arguments = "/GetTables " & InQuotes(FilNam, """")
-            .StartInfo.FileName = ExeNam
-            .Start()
-            .WaitForExit()
-        End With
-        RetByt = MyPrs.StandardOutput.ReadToEnd()
+        Using MyPrs As New System.Diagnostics.Process
+            With MyPrs
+                .StartInfo.UseShellExecute = False
+                .StartInfo.RedirectStandardOutput = True
+                .StartInfo.CreateNoWindow = True
+                .StartInfo.Arguments = "/GetTables " & InQuotes(FilNam, """")
+                .StartInfo.FileName = ExeNam
+                .Start()
+                RetByt = .StandardOutput.ReadToEnd()
+                .WaitForExit()
+            End With
+        End Using
         If IsValid(RetByt) Then
             RetByt = RetByt.Substring(0, RetByt.Length - 2)
             RetArr = RetByt.Split(Chr(13) & Chr(10))
@@ -340,18 +342,21 @@ Public Module GenDatabase
             Dim TmpArr As List(Of String)
             TmpArr = New List(Of String)({"NAME", "SOURCE", "NATURAL"})
             For Each OneCol As DataColumn In DatTbl.Columns
-                OneCol.ColumnName = StripSpecial(OneCol.ColumnName, "")
+                Dim NewNam As String = StripSpecial(OneCol.ColumnName, "")
                 Dim BadVal As Boolean = False
-                If OneCol.ColumnName.Length > 10 Then
+                If NewNam.Length > 10 Then
                     BadVal = True
-                ElseIf FldArr.Contains(OneCol.ColumnName) Then
+                ElseIf FldArr.Contains(NewNam) Then
                     BadVal = True
-                ElseIf TmpArr.Contains(OneCol.ColumnName) Then
+                ElseIf TmpArr.Contains(NewNam) Then
+                    BadVal = True
+                ElseIf NewNam <> OneCol.ColumnName AndAlso DatTbl.Columns.Contains(NewNam) Then
                     BadVal = True
                 End If
                 ' Names that are longer than 10 characters, repeated, or in TmpArr are replaced in
                 ' order. For example, the third such column becomes SUBST00003.
-                If BadVal = True Then OneCol.ColumnName = "SUBST" & Format(TmpIdx, "00000") : TmpIdx += 1
+                If BadVal = True Then NewNam = "SUBST" & Format(TmpIdx, "00000") : TmpIdx += 1
+                OneCol.ColumnName = NewNam
                 FldArr.Add(OneCol.ColumnName)
             Next
             FldArr.Clear()
