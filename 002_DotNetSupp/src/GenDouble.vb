@@ -415,7 +415,7 @@ Public Module GenDouble
         ' ChkWgt needs at least as many items as ChkLst, or Item throws. Only NaN values are
         ' skipped, not NaN weights. Example: values {10, 20} with weights {1, 3} give (10 + 60) /
         ' 4 = 17.5.
-        For Indx As UInteger = 0 To ChkLst.Count - 1
+        For Indx As Integer = 0 To ChkLst.Count - 1
             If ChkLst.Item(Indx).Equals(Double.NaN) = False Then
                 ValTot += ChkLst.Item(Indx) * ChkWgt.Item(Indx)
                 WgtTot += ChkWgt.Item(Indx)
