@@ -178,14 +178,14 @@ Public Module GenExcelFunc
         Dim ExgStr As String = RngStr.ToUpper
 
         ' Splitting the Range String into the two range parts
-        Dim LstStr As New List(Of String)(RngStr.Split(":"))
+        Dim LstStr As New List(Of String)(ExgStr.Split(":"))
 
         ' Check if the Range is identified with R and C in Uppercase.
         If LstStr.Item(0).StartsWith("R") AndAlso LstStr.Item(0).Contains("C") AndAlso _
            LstStr.Item(1).StartsWith("R") AndAlso LstStr.Item(1).Contains("C") Then
 
-            ' The input must contain a colon, or Item(1) throws. The R and C test runs on RngStr,
-            ' not on the uppercased copy, so lowercase references come back only uppercased.
+            ' The input must contain a colon, or Item(1) throws. The R and C test runs on the
+            ' uppercased copy, so lowercase references are expanded as well.
             ' Non-numeric parts, such as bracketed relative offsets, make the conversion throw.
             ' Example: "R4C10" gives row 4 and column 10.
             Dim FirRow As Integer = CType(LstStr.Item(0).Substring(1, LstStr.Item(0).IndexOf("C") - 1), Integer)
@@ -193,10 +193,9 @@ Public Module GenExcelFunc
             Dim SecRow As Integer = CType(LstStr.Item(1).Substring(1, LstStr.Item(1).IndexOf("C") - 1), Integer)
             Dim SecCol As Integer = CType(LstStr.Item(1).Substring(LstStr.Item(1).IndexOf("C") + 1), Integer)
 
-            ' Columns above 26 become "A" plus one letter, so 27 gives "AA" and 52 gives "AZ".
-            ' Only columns 1 to 52 yield proper letters.
-            Dim FirLtr As String = CType(IIf(FirCol <= 26, Chr(64 + FirCol), "A" & Chr(64 + FirCol - 26)), String)
-            Dim SecLtr As String = CType(IIf(SecCol <= 26, Chr(64 + SecCol), "A" & Chr(64 + SecCol - 26)), String)
+            ' Columns are turned into letters by ColumnLetter, so 27 gives "AA" and 53 gives "BA".
+            Dim FirLtr As String = ColumnLetter(FirCol)
+            Dim SecLtr As String = ColumnLetter(SecCol)
 
             ExgStr = FirLtr & CType(FirRow, String) & ":" & SecLtr & CType(SecRow, String)
         End If
