@@ -264,6 +264,8 @@ Public Module GenForms
 				Dim DrwPen As New Drawing.Pen(Drawing.Color.FromArgb(255, 45, 174, 242))
 				e.Graphics.FillRectangle(FilBrs, Bounds)
 				e.Graphics.DrawRectangle(DrwPen, Bounds)
+				FilBrs.Dispose()
+				DrwPen.Dispose()
 			End If
 		End Sub
 
@@ -276,6 +278,8 @@ Public Module GenForms
 				Dim DrwPen As New Drawing.Pen(Drawing.Color.FromArgb(255, 45, 174, 242))
 				e.Graphics.FillRectangle(FilBrs, Bounds)
 				e.Graphics.DrawRectangle(DrwPen, Bounds)
+				FilBrs.Dispose()
+				DrwPen.Dispose()
 			End If
 		End Sub
 
@@ -394,10 +398,12 @@ Public Module GenForms
 			Else
 				result = form.ShowDialog()
 			End If
+			Dim RspStr As String = textBox.Text
+			form.Dispose()
 
 			' Cancel and an OK with empty text both return "", so callers cannot tell them apart.
 			If result = DialogResult.OK Then
-				Return textBox.Text
+				Return RspStr
 			Else
 				Return ""
 			End If
