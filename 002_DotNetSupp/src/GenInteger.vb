@@ -243,7 +243,7 @@ Public Module GenInteger
         If KepOrd = True Then
           Dim OutPrp As List(Of Integer) = New List(Of Integer)(OutLst.Count)
           For Each Itm As Integer In ChkLst
-            If OutLst.Contains(Itm) Then
+            If Not OutPrp.Contains(Itm) Then
               OutPrp.Add(Itm)
             End If
           Next Itm
