@@ -50,6 +50,7 @@ Public Module GenMarshal
       For Each ChkPrc As Process In ExlPrc
         If (IsInvalid(ChkPrc.MainWindowTitle) Or ChkPrc.MainWindowTitle = "Microsoft Excel") Then
           ChkPrc.Kill()
+          ChkPrc.WaitForExit()
         End If
       Next ChkPrc
     End If
