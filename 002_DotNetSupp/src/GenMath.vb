@@ -41,8 +41,8 @@ Public Module GenMath
 
     Dim dAns As Double
     Dim dInn As Double = Math.Sqrt(-InVal * InVal + 1)
-    ' When dInn is zero the division is skipped and pi/2 is returned.
-    If Math.Abs(dInn) <> 0 Then dAns = Math.Atan(InVal / dInn) Else dAns = Math.PI / 2
+    ' When dInn is zero the division is skipped and pi/2 is returned with the sign of InVal.
+    If Math.Abs(dInn) <> 0 Then dAns = Math.Atan(InVal / dInn) Else dAns = Math.Sign(InVal) * Math.PI / 2
     Return dAns
 
   End Function
@@ -340,7 +340,8 @@ Public Module GenMath
       ' Build a fictitious projection line
       PntOut = New PointX(BndExt.MaxPoint.X + 10, ChkPnt.Y, 0)
       ' Even-odd rule. A ray runs from ChkPnt to 10 units past the extents at the same Y, and each
-      ' consecutive point pair is one edge. Codes 1 and 4 count as crossings.
+      ' consecutive point pair is one edge. Code 1 counts as a crossing; codes 3 and 4 count only
+      ' when the edge's other endpoint lies above the ray.
       For IntKey As UInt32 = 0 To CUInt(PntTmp.Count - 2)
         ' Get the type of intersection, am 100% sure this could have been done
         ' more efficiently, point lines and what not, just got lazy and threw in
@@ -353,7 +354,8 @@ Public Module GenMath
         ' this insanely basic procedure
         RetKey = PntIntDirDirX(ChkPnt, PntOut, PntTmp(CInt(IntKey)), PntTmp(CInt(IntKey + 1)), PntInt)
         ' If the intersection failed the count, add to the intersection count
-        If RetKey = 1 Or RetKey = 4 Then IntCnt += 1
+        If RetKey = 1 OrElse (RetKey = 3 AndAlso PntTmp(CInt(IntKey + 1)).Y > ChkPnt.Y) OrElse
+            (RetKey = 4 AndAlso PntTmp(CInt(IntKey)).Y > ChkPnt.Y) Then IntCnt += 1
       Next IntKey
       ' Failed intersection counter modulus returns value 1,
       ' adjust return value so point can be tested for boundary penetration
