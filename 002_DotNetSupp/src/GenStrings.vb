@@ -159,19 +159,19 @@ Public Module GenStrings
                         Rtn = False
                     End If
                 Case "<"
-                    If DbTwo >= DbOne Then
+                    If DbOne >= DbTwo Then
                         Rtn = False
                     End If
                 Case "<="
-                    If DbTwo > DbOne Then
+                    If DbOne > DbTwo Then
                         Rtn = False
                     End If
                 Case ">"
-                    If DbTwo <= DbOne Then
+                    If DbOne <= DbTwo Then
                         Rtn = False
                     End If
                 Case ">="
-                    If DbTwo < DbOne Then
+                    If DbOne < DbTwo Then
                         Rtn = False
                     End If
                 Case "<>"
@@ -245,7 +245,7 @@ Public Module GenStrings
     End Function
     Public Sub ContainsReplace(ByRef PrcStr As String, ByVal FndStr As String, ByVal RepStr As String)
         If PrcStr.ToUpper.Contains(FndStr.ToUpper) Then
-            PrcStr = PrcStr.Replace(FndStr, RepStr)
+            PrcStr = Strings.Replace(PrcStr, FndStr, RepStr, 1, -1, CompareMethod.Text)
         End If
     End Sub
     Public Function Decompressed(ByVal ComStr As String) As String
@@ -330,7 +330,7 @@ Public Module GenStrings
     End Function
     Public Function Encrypted(ByVal TxtStr As String, ByVal KeyStr As String) As String
         Try
-            TxtStr.Replace(vbNullChar, "")
+            TxtStr = TxtStr.Replace(vbNullChar, "")
             Dim PlnArr = Text.Encoding.UTF8.GetBytes(TxtStr)
             Dim KeyArr As Byte() = Text.Encoding.UTF8.GetBytes(GetHash(KeyStr))
             Dim InvArr As Byte() = {50, 199, 10, 159, 132, 55, 236, 189, 51, 243, 244, 91, 17, 136, 39, 230}
@@ -464,7 +464,7 @@ Public Module GenStrings
         Dim SttInd As Integer, EndInd As Integer
         If OrgStr.Contains(DecStr) Then
             Dim DecInd As Integer = OrgStr.IndexOf(DecStr)
-            If DecInd > 0 Then
+            If DecInd >= 0 Then
                 SttInd = DecInd - 1
                 While SttInd >= 0
                     If IsNumeric(OrgStr.Substring(SttInd, 1)) = False Then
@@ -526,6 +526,8 @@ Public Module GenStrings
                 PstMid = InStr(PstBeg, PrcStr, MidStr)
                 If PstBeg > 0 And PstEnd > 0 Then
                     PrcStr = Mid$(PrcStr, 1, PstBeg - 1) & Mid$(PrcStr, PstMid + 1, PstEnd - PstMid - 1) & Mid$(PrcStr, PstEnd + 1, Len(PrcStr) - PstEnd + 1)
+                Else
+                    Exit While
                 End If
             End While
         Else
@@ -533,7 +535,7 @@ Public Module GenStrings
             While InStr(PrcStr, BegStr) <> 0
                 Dim PstBeg As Integer = InStr(PrcStr, BegStr)
                 Dim PstEnd As Integer = InStr(PstBeg, PrcStr, EndStr)
-                PrcStr = Mid$(PrcStr, 1, PstBeg - 1) & Mid$(PrcStr, PstBeg + 3, PstEnd - PstBeg - 3) & Mid$(PrcStr, PstEnd + 1, Len(PrcStr) - PstEnd + 1)
+                PrcStr = Mid$(PrcStr, 1, PstBeg - 1) & Mid$(PrcStr, PstBeg + Len(BegStr), PstEnd - PstBeg - Len(BegStr)) & Mid$(PrcStr, PstEnd + 1, Len(PrcStr) - PstEnd + 1)
             End While
         End If
         Return PrcStr
@@ -549,8 +551,8 @@ Public Module GenStrings
                     Dim EndInd As Integer = IIf(RemPrm, EndLoc + EndStr.Length, EndLoc)
                     ReturnVal = ReturnVal.Substring(0, StrInd) & ReturnVal.Substring(EndInd)
                 End If
-                If EndLoc > 0 AndAlso ReturnVal.Length > EndLoc Then
-                    StrLoc = ReturnVal.IndexOf(BegStr, EndLoc)
+                If EndLoc > 0 AndAlso ReturnVal.Length > StrLoc Then
+                    StrLoc = ReturnVal.IndexOf(BegStr, If(RemPrm, StrLoc, StrLoc + BegStr.Length + EndStr.Length))
                 Else
                     StrLoc = -1
                 End If
@@ -565,6 +567,9 @@ Public Module GenStrings
         Dim RtnStr As String = CStr(OrgStr.Clone)
         While RtnStr.Contains(FndStr)
             RtnStr = RtnStr.Replace(FndStr, RepStr)
+            If RepStr.Contains(FndStr) Then
+                Exit While
+            End If
         End While
         Return RtnStr
     End Function
@@ -656,7 +661,7 @@ Public Module GenStrings
     Public Function SplitLength(ByVal SrcStr As String, ByVal SplLen As Integer, Optional ByVal IncBlk As Boolean = True) As List(Of String)
         Dim Rtn As New List(Of String)
         Dim SrcLen As Integer = SrcStr.Length
-        For Y As Integer = 0 To SrcLen Step SplLen
+        For Y As Integer = 0 To SrcLen - 1 Step SplLen
             Dim NewStr As String = ""
             If SrcStr.Length >= Y + SplLen Then
                 NewStr = SrcStr.Substring(Y, SplLen)
@@ -735,7 +740,7 @@ Public Module GenStrings
     End Function
     Public Function StripEndingZeros(ByVal OrgStr As String) As String
         Dim RtnStr As String = CStr(OrgStr.Clone)
-        While RtnStr.EndsWith("0")
+        While RtnStr.Contains(".") AndAlso RtnStr.EndsWith("0")
             RtnStr = RtnStr.Substring(0, RtnStr.Length - 1)
         End While
         If RtnStr.EndsWith(".") Then
@@ -978,6 +983,11 @@ Public Module GenStrings
         For Each FndSng As String In FndArr
             If WrkArr.Contains(FndSng) Then
                 Rtn = True
+                If MatTyp <> EqualType.All Then
+                    Exit For
+                End If
+            ElseIf MatTyp = EqualType.All Then
+                Rtn = False
                 Exit For
             End If
         Next
@@ -1053,7 +1063,7 @@ Public Module GenStrings
     End Sub
     Public Sub SortNumericAlpha(ByRef WrkLst As List(Of String))
         If WrkLst.Count > 1 Then
-            Dim RtnDic As New SortedDictionary(Of String, Integer)
+            Dim RtnDic As New SortedDictionary(Of String, List(Of Integer))
             For X As Integer = 0 To WrkLst.Count - 1
                 Dim NewKey As String = ""
                 Dim NumStr As String = ""
@@ -1076,12 +1086,15 @@ Public Module GenStrings
                 Next
                 NewKey = NewKey.Trim
                 If RtnDic.ContainsKey(NewKey) = False Then
-                    RtnDic.Add(NewKey, X)
+                    RtnDic.Add(NewKey, New List(Of Integer))
                 End If
+                RtnDic(NewKey).Add(X)
             Next
             Dim RtnLst As New List(Of String)
-            For Each KeyVal As KeyValuePair(Of String, Integer) In RtnDic
-                RtnLst.Add(WrkLst(KeyVal.Value))
+            For Each KeyVal As KeyValuePair(Of String, List(Of Integer)) In RtnDic
+                For Each Ind As Integer In KeyVal.Value
+                    RtnLst.Add(WrkLst(Ind))
+                Next
             Next
             WrkLst = RtnLst
         End If
