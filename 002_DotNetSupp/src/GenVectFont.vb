@@ -47,6 +47,7 @@ Public Class GenVectFont
         End Get
         Set(FntBld As Boolean)
             _FntBld = FntBld
+            _FntObj.Dispose()
             _FntObj = MakeTrueType(_FntNam, _FntBld, _FntIta)
         End Set
     End Property
@@ -76,10 +77,11 @@ Public Class GenVectFont
     Public Sub BuildOutline(TxtStr As String)
         If GenStrings.IsValid(TxtStr) Then
             Dim FntHgt As Double = 0
-            Using ChkObj As New GraphicsPath
+            Dim BldCol As New List(Of List(Of PointX))
+            Using ChkObj As New GraphicsPath, ChkFam As New FontFamily(_FntObj.Name)
                 ' GenericTypographic is used here and in the main AddString, so both measurements
                 ' share the same layout and the scale ratio holds.
-                ChkObj.AddString("H", New FontFamily(_FntObj.Name), FontStyle.Regular, _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
+                ChkObj.AddString("H", ChkFam, _FntObj.Style, _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
                 FntHgt = ChkObj.GetBounds.Height
             End Using
             ' Scales the text so that the cap height of "H", measured with the same font size and
@@ -89,8 +91,8 @@ Public Class GenVectFont
             ' A literal "\P" in the text is treated as a paragraph break and becomes a real line
             ' break.
             TxtStr = TxtStr.Replace("\P", Environment.NewLine)
-            Using GrfPth As New GraphicsPath
-                GrfPth.AddString(TxtStr, New FontFamily(_FntObj.Name), FontStyle.Regular, _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
+            Using GrfPth As New GraphicsPath, GrfFam As New FontFamily(_FntObj.Name)
+                GrfPth.AddString(TxtStr, GrfFam, _FntObj.Style, _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
                 ' Flatten replaces curves with straight segments, so every subpath can be read as
                 ' a plain point list.
                 GrfPth.Flatten()
@@ -126,13 +128,13 @@ Public Class GenVectFont
                                 SubCol.Add(SubCol(0))
                             End If
                         End If
-                        _ResCol.Add(SubCol)
+                        BldCol.Add(SubCol)
                     Next SubPth
                 End Using
             End Using
             ' Alignment runs only after all subpaths are read, because the offsets depend on the
             ' full extents.
-            _ResCol = ScaleRotate(_ResCol)
+            _ResCol.AddRange(ScaleRotate(BldCol))
         End If
     End Sub
     ''' <summary>
@@ -142,6 +144,7 @@ Public Class GenVectFont
     ''' </summary>
     Public Sub BuildSimple(TxtStr As String)
         Dim XCrTot As Double = 0
+        Dim BldCol As New List(Of List(Of PointX))
         Dim SpcDic As Dictionary(Of String, String) = GetDefinition("SR21")
         Dim ChrScl As Double = _ResHgt / 21
         Dim SpcWid As Double = 10.5 * ChrScl
@@ -180,7 +183,7 @@ Public Class GenVectFont
                             For CrrPnt As Integer = 0 To ChrLst.Count - 1
                                 PlyLst.Add(ChrLst(CrrPnt))
                             Next CrrPnt
-                            _ResCol.Add(PlyLst)
+                            BldCol.Add(PlyLst)
                             ChrLst.Clear()
                         End If
                     Next XYPrs
@@ -188,7 +191,7 @@ Public Class GenVectFont
                 End If
             End If
         Next ChrStr
-        _ResCol = ScaleRotate(_ResCol)
+        _ResCol.AddRange(ScaleRotate(BldCol))
     End Sub
     ''' <summary>
     ''' Splits the filled outline into triangles. Positive-area polylines are treated as outer
@@ -269,6 +272,7 @@ Public Class GenVectFont
         End Get
         Set(FntIta As Boolean)
             _FntIta = FntIta
+            _FntObj.Dispose()
             _FntObj = MakeTrueType(_FntNam, _FntBld, _FntIta)
         End Set
     End Property
@@ -286,6 +290,7 @@ Public Class GenVectFont
         End Get
         Set(FntNam As String)
             _FntNam = FntNam
+            _FntObj.Dispose()
             _FntObj = MakeTrueType(_FntNam, _FntBld, _FntIta)
         End Set
     End Property
@@ -341,6 +346,7 @@ Public Class GenVectFont
     Protected Overridable Sub Dispose(Disposing As Boolean)
         If Not _Disposed Then
             If Disposing Then
+                _FntObj.Dispose()
 
             End If
         End If
@@ -389,7 +395,7 @@ Public Class GenVectFont
                 ChrDic.Add("=", "0,12 18,12 * 0,6 18,6 *")
                 ChrDic.Add(">", "0,18 16,9 0,0 *")
                 ChrDic.Add("?", "0,16 0,17 1,19 2,20 4,21 8,21 10,20 11,19 12,17 12,15 11,13 10,12 6,10 6,7 * 6,2 5,1 6,0 7,1 6,2 *")
-                ChrDic.Add("@", "14,8 13,6 11,5 8,5 6,6 5,8 5,11 6,14 7,15 9,16 12,16 14,15 15,13 15,10 14,8 14,6 16,5 18,5 20,7 21,10 21,12 20,15 19,17 17,19 15,20 12,21 9,21 6,20 4,19 2,17 1,15 0,12 0,9 1,6 2,4 4,26,1 9,0 12,0 15,1 17,2 18,3 *")
+                ChrDic.Add("@", "14,8 13,6 11,5 8,5 6,6 5,8 5,11 6,14 7,15 9,16 12,16 14,15 15,13 15,10 14,8 14,6 16,5 18,5 20,7 21,10 21,12 20,15 19,17 17,19 15,20 12,21 9,21 6,20 4,19 2,17 1,15 0,12 0,9 1,6 2,4 4,2 6,1 9,0 12,0 15,1 17,2 18,3 *")
                 ChrDic.Add("A", "0,0 8,21 16,0 * 3,7 13,7 *")
                 ChrDic.Add("Ã", "0,0 8,17 16,0 * 4,8 12,8 * 3,19 5,21, 7,21, 9,19 11,19 13,21 *")
                 ChrDic.Add("B", "0,0 0,21 9,21 12,20 13,19 14,17 14,15 13,13 12,12 9,11 12,10 13,9 14,7 14,4 13,2 12,1 9,0 0,0 * 0,11 9,11 *")
