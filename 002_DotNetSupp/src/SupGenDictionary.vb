@@ -174,9 +174,9 @@ Public Module SupGenDictionary
 
             Using SrcTxt As New StreamReader(FilNam, System.Text.Encoding.Default)
 
-                If SrcTxt.ReadLine.ToUpper.Equals(ReqHdr.ToUpper) Then
+                If Not SrcTxt.EndOfStream AndAlso SrcTxt.ReadLine.ToUpper.Equals(ReqHdr.ToUpper) Then
 
-                    Do
+                    Do Until SrcTxt.EndOfStream
 
                         NamStr = SrcTxt.ReadLine
                         TypStr = SrcTxt.ReadLine
@@ -185,7 +185,7 @@ Public Module SupGenDictionary
                             PrcDic.Add(NamStr, TypStr)
                         End If
 
-                    Loop Until SrcTxt.EndOfStream
+                    Loop
 
                 End If
 
