@@ -1,4 +1,5 @@
 Imports EntitySupport
+Imports System.Linq
 
 ''' <summary>
 ''' Module of function to generated specific points based on a set of criteria
@@ -105,9 +106,8 @@ Public Module SupGenPoints
             ' -1, so AscOrd is 0 for ascending X and -1 for descending. Equal end X values count
             ' as ascending.
             AscOrd = CLng((CBool(ChkPts(LowInd).X > ChkPts(HghInd).X)))
-            ' If no X match is found, the result stays at LowInd - 1. That is -1 only when the
-            ' search starts at index 0.
-            PntArrIndexX = LowInd - 1
+            ' If no X match is found, the result stays at -1.
+            PntArrIndexX = -1
 
             Do
                 ' Only X is compared during the search, so the array must be sorted by X for this
@@ -423,7 +423,7 @@ Public Module SupGenPoints
         ' An empty list throws here.
         Densified.Add(First(ChkLst)) 'First point should always be added
 
-        For Each ThrPnt As PointX In ChkLst
+        For Each ThrPnt As PointX In ChkLst.Skip(1)
             ' Gaps are measured in plan only, without elevation.
             Dim AdjDis As Double = GenMath.DistanceX(Last(Densified), ThrPnt, False)
 
@@ -446,7 +446,7 @@ Public Module SupGenPoints
             Densified.Add(ThrPnt)
         Next ThrPnt
 
-        Densified.Add(Last(ChkLst)) 'Last point should always be added
+        If Not Last(Densified).Equals(Last(ChkLst)) Then Densified.Add(Last(ChkLst)) 'Last point should always be added
     End Function 'Densify
 
     ''' <summary>
