@@ -34,9 +34,8 @@ Module UpdateSupp
             result = WebDownload(RemFil, LocFil)
         Else
             Try
-                ' Copy without overwrite throws if the local file exists, leaving the result
-                ' False.
-                File.Copy(RemFil, LocFil)
+                ' Copy with overwrite replaces the local file if it exists.
+                File.Copy(RemFil, LocFil, True)
                 result = True
 
             Catch ex As Exception
@@ -48,9 +47,13 @@ Module UpdateSupp
 
     Public Function WebDownload(ByVal WebUri As String, LocFil As String) As Boolean
         Try
-            ' DownloadFile won't overwrite by default, so the old local file is removed first.
-            File.Delete(LocFil)
-            My.Computer.Network.DownloadFile(WebUri, LocFil)
+            ' DownloadFile won't overwrite by default, so it goes to a fresh temporary file
+            ' that then replaces the old local file.
+            Dim TmpFil As String = Path.GetTempFileName()
+            File.Delete(TmpFil)
+            My.Computer.Network.DownloadFile(WebUri, TmpFil)
+            File.Copy(TmpFil, LocFil, True)
+            File.Delete(TmpFil)
             Return True
         Catch ex As Exception
             Return False
