@@ -405,7 +405,7 @@ Public Module SupExtEditor
     End Sub
     Public Sub DrawCircle(ByVal CurEdt As Editor, ByVal CenPnt As Point3d, ByVal RadDis As Double, Optional ByVal DrwCol As Integer = 7)
         'Draws a Circle
-        Dim CirObj As Circle = New Circle(CenPnt, New Vector3d(0, 0, 0), RadDis)
+        Dim CirObj As Circle = New Circle(CenPnt, New Vector3d(0, 0, 1), RadDis)
         CirObj.ColorIndex = DrwCol
         DrawAdd(ActEdt, CirObj)
     End Sub
@@ -643,6 +643,7 @@ Public Module SupExtEditor
         'Opens an AutoCAD Drawing
         DwgOpen = False
         Application.AcadApplication.Documents.Open(DwgNam, False)
+        DwgOpen = True
         If SetAct = True Then Activate(ActEdt, DwgNam)
     End Function
 
@@ -691,9 +692,15 @@ Public Module SupExtEditor
     Public Function Extents(ByVal CurEdt As Editor, ByVal OidLst As List(Of ObjectId)) As Extents3d
         'Get Drawing Selection Set Extents
         Extents = New Extents3d
+        Dim HasExt As Boolean = False
         For Each SelOid As ObjectId In OidLst
             Dim SelEnt As Entity = SelOid.GetObject(OpenMode.ForRead, False, True)
-            Extents.AddExtents(SelEnt.GeometricExtents)
+            If HasExt Then
+                Extents.AddExtents(SelEnt.GeometricExtents)
+            Else
+                Extents = SelEnt.GeometricExtents
+                HasExt = True
+            End If
         Next
     End Function
 
@@ -830,7 +837,7 @@ Public Module SupExtEditor
             ' working area.
             If IsVisible = False Then
                 Dim CadRec As Rectangle = WindowsRect(ActEdt)
-                Dim NewPnt As New System.Drawing.Point(CadRec.Width \ 2 - FrmObj.Width \ 2, CadRec.Height \ 2 - FrmObj.Height \ 2)
+                Dim NewPnt As New System.Drawing.Point(CadRec.Left + CadRec.Width \ 2 - FrmObj.Width \ 2, CadRec.Top + CadRec.Height \ 2 - FrmObj.Height \ 2)
                 FrmObj.Location = NewPnt
             End If
         End If
@@ -896,11 +903,12 @@ Public Module SupExtEditor
                     ' between the asterisk and the first comma, and the description starts two
                     ' characters after the comma.
                     If RdaBuf.StartsWith("*") Then
-                        ' A header line with no comma makes IndexOf return -1, and Substring
-                        ' then throws.
+                        ' A header line with no comma takes the whole line as the name and
+                        ' has an empty description.
                         Dim ComIdx As Integer = RdaBuf.IndexOf(",")
+                        If ComIdx < 0 Then ComIdx = RdaBuf.Length
                         Dim HatKey As String = RdaBuf.Substring(1, ComIdx - 1).Trim
-                        Dim HatDsc As String = RdaBuf.Substring(ComIdx + 2).Trim
+                        Dim HatDsc As String = If(ComIdx + 2 <= RdaBuf.Length, RdaBuf.Substring(ComIdx + 2).Trim, "")
                         ' Files are read in search order, with the drawing folder first. The
                         ' first definition of a name wins, and names are compared
                         ' case-sensitively.
@@ -1230,8 +1238,8 @@ Public Module SupExtEditor
                     Dim CurLdr As Leader = CType(CurEnt, Leader)
                     Dim GscOid As ObjectId = CurLdr.Annotation
                     If GscOid.IsValid Then
-                        Dim CurGsc As MText = GscOid.GetObject(OpenMode.ForRead)
-                        If GenStrings.IsValid(CurGsc.Text) Then
+                        Dim CurGsc As MText = TryCast(GscOid.GetObject(OpenMode.ForRead), MText)
+                        If CurGsc IsNot Nothing AndAlso GenStrings.IsValid(CurGsc.Text) Then
                             Dim PntAnn As New PntLabType
                             PntAnn.LabOid = CurGsc.ObjectId
                             PntAnn.PntLoc = CurLdr.StartPoint
@@ -1253,11 +1261,12 @@ Public Module SupExtEditor
                                 PntAnn.LabStr = CurGsc.Text.Replace(vbCrLf, " ")
                                 Try
                                     ' The position is the first vertex of leader 0, and the
-                                    ' first vertex of leader 1 if that fails. The label is
-                                    ' added even when the fallback throws as well.
+                                    ' first vertex of the first listed leader line if that
+                                    ' fails. The label is added even when the fallback
+                                    ' throws as well.
                                     PntAnn.PntLoc = CurLdr.GetFirstVertex(0)
                                 Catch ex As Autodesk.AutoCAD.Runtime.Exception
-                                    PntAnn.PntLoc = CurLdr.GetFirstVertex(1)
+                                    PntAnn.PntLoc = CurLdr.GetFirstVertex(CInt(CurLdr.GetLeaderLineIndexes(CInt(CurLdr.GetLeaderIndexes()(0)))(0)))
                                 Finally
                                     VisibleLabels.Add(PntAnn)
                                 End Try
@@ -1455,7 +1464,7 @@ Public Module SupExtEditor
             If WrkStr.StartsWith("3DPOLY") Then
                 CurStr = SupExtPoint3d.ToStringXYZ(PrcPnt, "") & vbCr
             ElseIf WrkStr.StartsWith("AECCDRAWFEATURELINE") Then
-                CurStr = SupExtPoint3d.ToStringXY(PrcPnt, "") & vbCr & PrcPnt.Z.ToString & vbCr
+                CurStr = SupExtPoint3d.ToStringXY(PrcPnt, "") & vbCr & PrcPnt.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCr
             ElseIf WrkStr.StartsWith("MLINE") Then
                 CurStr = SupExtPoint3d.ToStringXY(PrcPnt, "") & vbCr
             ElseIf WrkStr.StartsWith("PLINE") Then
@@ -1504,6 +1513,7 @@ Public Module SupExtEditor
         Save = False
         Try
             GetObject(ComAppString(ActEdt)).Documents(Path.GetFileName(DwgNam)).Save()
+            Save = True
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             Save = False
         End Try
@@ -1545,6 +1555,10 @@ Public Module SupExtEditor
                 SaveFormat = "2018"
             Case 23
                 SaveFormat = "2018"
+            Case 24
+                SaveFormat = "2018"
+            Case 25
+                SaveFormat = "2018"
         End Select
     End Function
 
@@ -1553,6 +1567,10 @@ Public Module SupExtEditor
         'By Default the 2000 , 2004 and 2007 Formats are Available
         SaveFormats = New List(Of String)(New String() {"2000", "2004", "2007"})
         Select Case Application.Version.Major
+            Case 18
+                SaveFormats.AddRange(New String() {"2010"})
+            Case 19
+                SaveFormats.AddRange(New String() {"2010", "2013"})
             Case 20
                 SaveFormats.AddRange(New String() {"2010", "2013"})
             Case 21
@@ -1843,10 +1861,16 @@ Public Module SupExtEditor
     Public Sub ZoomObjects(ByVal CurEdt As Editor, ByVal OidLst As List(Of ObjectId))
         'Zoom to a list of object ids
         Dim DwgExt As New Extents3d
+        Dim HasExt As Boolean = False
         For Each EntOid As ObjectId In OidLst
             Try
                 Dim CurObj As Entity = EntOid.GetObject(OpenMode.ForRead)
-                DwgExt.AddExtents(CurObj.GeometricExtents)
+                If HasExt Then
+                    DwgExt.AddExtents(CurObj.GeometricExtents)
+                Else
+                    DwgExt = CurObj.GeometricExtents
+                    HasExt = True
+                End If
             Catch ex As Autodesk.AutoCAD.Runtime.Exception
                 If EntOid.IsNull Then
                     EchoString(ActEdt, "DS > Object is null")
