@@ -312,7 +312,7 @@ Module AliCmdUtils
                                             msModel, BlcRec, PntLoc, SupExtDatabase.ActDbs.Textsize, 0,
                                             New Dictionary(Of String, String) From {
                                                 {"STATION", SotSta.ToString(MapDefault.AliStaFmt)},
-                                                {"OFFSET", SotOff.ToString(DNS.GenFormat.FormatStr(SupExtDatabase.ActDbs.Lunits, False))}})
+                                                {"OFFSET", SotOff.ToString(DNS.GenFormat.FormatStr(SupExtDatabase.ActDbs.Luprec, False))}})
                                 Oids.Add(BlcRef.ObjectId)
                             ElseIf PrcMod = "Leader" Then
                                 If SupExtPoint3d.IsValid(PntLdr) = False Then
@@ -558,7 +558,7 @@ Module AliCmdUtils
                     Dim LspSend As String = ""
                     ' Easting comes before northing, as X,Y. The carriage return acts as Enter, so
                     ' a waiting point prompt takes this as typed coordinates.
-                    LspSend &= PntEst.ToString & "," & PntNum.ToString
+                    LspSend &= PntEst.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & PntNum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                     LspSend &= Chr(13)
                     SupExtEditor.SendCommand(SupExtEditor.ActEdt, LspSend, False, True, True)
                 End If
@@ -611,7 +611,7 @@ Module AliCmdUtils
                                     Using TR As ACDB.Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                                         Dim acDb As Acdbmgd.Database = SupExtDatabase.ActDbs
                                         SupExtDatabase.RegAppAdd(acDb, "DSMW_CENREL")
-                                        Dim rbXdata As New ACDB.ResultBuffer
+                                        Using rbXdata As New ACDB.ResultBuffer
                                         rbXdata.Add(New ACDB.TypedValue(1001, "DSMW_CENREL"))
                                         rbXdata.Add(New ACDB.TypedValue(1000, ResNam.StringResult))
                                         rbXdata.Add(New ACDB.TypedValue(1005, AliInfo.HorOid.Handle))
@@ -620,6 +620,7 @@ Module AliCmdUtils
                                         ' This replaces any earlier DSMW_CENREL tag, so re-tagging
                                         ' a polyline moves it to the new name and alignment.
                                         EntFig.XData = rbXdata
+                                        End Using
                                         TR.Commit()
                                     End Using
                                     RelFigs.Add(ResNam.StringResult, ResPno.ObjectId)
