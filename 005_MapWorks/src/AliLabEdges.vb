@@ -38,6 +38,7 @@ Public Class AliLabEdges
             'delete old labels
             Dim PtsGrp As List(Of SurveyPoint) = Points.GetGroup(GrpLst.Text)
 
+            AliInf = Alignments.GetInfo(AliLst.Text)
             If DelOld.Checked Then
 
                 Dim DelLst As New List(Of ObjectId)
@@ -52,8 +53,8 @@ Public Class AliLabEdges
                     For Each ObjId As ObjectId In ObjRes.Value.GetObjectIds
                         For Each Rbf As TypedValue In CType(ObjId.GetObject(OpenMode.ForRead), Entity).GetXDataForApplication(RegCode)
                             ' A label matches by upper-cased alignment name in an ASCII string or
-                            ' by alignment handle. AliInf here comes from the last list selection
-                            ' or pick.
+                            ' by alignment handle. AliInf here comes from the alignment named in
+                            ' the list.
                             If Rbf.TypeCode = DxfCode.ExtendedDataAsciiString AndAlso Rbf.Value = AliInf.AliNam.ToUpper Then
                                 SupExtObjectId.CheckAdd(DelLst, ObjId)
                             ElseIf Rbf.TypeCode = DxfCode.ExtendedDataHandle AndAlso HandleEquals(Rbf, AliInf.HorOid) Then
@@ -222,7 +223,7 @@ Public Class AliLabEdges
     ''' <summary>
     ''' Selecting the whole text on focus lets typing replace the old value.
     ''' </summary>
-    Private Sub FieldGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TplRgt.GotFocus, TplLbl.GotFocus, MaxRgt.GotFocus, MaxLft.GotFocus, OfsRgt.GotFocus, OfsLft.GotFocus
+    Private Sub FieldGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TplRgt.GotFocus, TplLft.GotFocus, MaxRgt.GotFocus, MaxLft.GotFocus, OfsRgt.GotFocus, OfsLft.GotFocus
         If TypeOf sender Is TextBox Then
             CType(sender, TextBox).SelectAll()
         Else
