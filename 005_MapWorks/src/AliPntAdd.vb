@@ -27,6 +27,11 @@ Public Class AliPntAdd
 
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
 
+        If StaInc.Value = 0 Then
+            MsgBox("Station Increment Must Be Greater Than Zero", MsgBoxStyle.Exclamation, Nothing)
+            Exit Sub
+        End If
+
         If WrkGrd.RowCount > 0 Then
 
             Dim StaBeg = GenDouble.RoundBy(BegSta.Value, StaInc.Value)
@@ -142,10 +147,13 @@ Public Class AliPntAdd
 
             Using Trans = ActDbs.TransactionManager.StartTransaction
 
-                AliInf = Alignments.GetInfo(Oid)
+                Dim NewInf As Alignments.AlignInfo = Alignments.GetInfo(Oid)
                 ' Setting the text selects the matching list entry, which raises
                 ' SelectedIndexChanged and reloads the station range.
-                If AliInf.HorOid.IsValid Then AliLst.Text = AliInf.AliNam
+                If NewInf.HorOid.IsValid Then
+                    AliInf = NewInf
+                    AliLst.Text = AliInf.AliNam
+                End If
 
             End Using
 
