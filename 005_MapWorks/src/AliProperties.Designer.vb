@@ -89,7 +89,7 @@ Partial Class AliProperties
         PrmLyo.ColumnCount = 2
         PrmLyo.ColumnStyles.Add(New ColumnStyle())
         PrmLyo.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100F))
-        PrmLyo.Controls.Add(AliDes, 0, 1)
+        PrmLyo.Controls.Add(AliDes, 1, 1)
         PrmLyo.Controls.Add(LblNam, 0, 0)
         PrmLyo.Controls.Add(AliNam, 1, 0)
         PrmLyo.Controls.Add(LblSta, 0, 2)
