@@ -37,6 +37,10 @@ Public Class AliSample
             Dim BegSta As Double = AddBeg.Text.ToDouble
             Dim EndSta As Double = AddEnd.Text.ToDouble
             Dim AddIncV As Double = AddInc.Text.ToDouble
+            If AddIncV = 0 Then
+                MsgBox("Increment must be greater than zero!", vbExclamation, Me.Text)
+                Exit Sub
+            End If
             For CurSta As Double = BegSta To EndSta Step AddIncV
                 ' Stations at or beyond the alignment end are dropped. With BegSta 1000 and TotLen
                 ' 500, station 1500 is not added.
@@ -68,9 +72,10 @@ Public Class AliSample
         If Res.Status = PromptStatus.OK Then
             Dim AliOid As ObjectId = Res.ObjectId
             Using ActDbs.TransactionManager.StartTransaction
-                ' AliInf is replaced before validity is checked.
-                AliInf = Alignments.GetInfo(AliOid)
-                If AliInf.HorOid.IsValid Then
+                ' AliInf is replaced only when the picked entity is a valid alignment.
+                Dim NewInf As Alignments.AlignInfo = Alignments.GetInfo(AliOid)
+                If NewInf.HorOid.IsValid Then
+                    AliInf = NewInf
                     ' Setting the text of a drop-down list selects the matching entry. This raises
                     ' AliLst_SelectedIndexChanged, which refills both grids.
                     AliLst.Text = AliInf.AliNam
@@ -241,6 +246,7 @@ Public Class AliSample
         For CurRow As Integer = 0 To FigGrd.RowCount - 1
             FigGrd.Item(0, CurRow).Value = True
         Next
+        BuildColumns()
     End Sub
     Private Sub StaAdd_Click(sender As Object, e As EventArgs) Handles StaAdd.Click
         GenDataGrid.RowAdd(StaGrd)
