@@ -39,6 +39,10 @@ Public Class AliStation
         Dim Ofs As String = "AliStaOfs"
 
         Dim MinInvl As Double = GenStrings.ToDouble(MinInt.Text)
+        If (MinInvl = 0) Then
+            MsgBox("Minor Interval Must Be Greater Than Zero", MsgBoxStyle.Exclamation, Me.Text)
+            Exit Sub
+        End If
         Dim MajInvl As Double = GenStrings.ToDouble(MajInt.Text)
         Dim DrwSc1 As Double = GenStrings.ToDouble(DrwScl.Text)
         ' These locals shadow the BegSta and EndSta text boxes inside this sub, so the stations
@@ -103,9 +107,9 @@ Public Class AliStation
                 ' Steps from the rounded begin to the rounded end, inclusive. For example, 50 to
                 ' 200 step 50 gives 50, 100, 150, 200.
                 For Itr As Double = IntVal To EndVal Step StpVal
-                    StaLst.Add(Itr)
+                    If (Not StaLst.Contains(Itr)) Then StaLst.Add(Itr)
                 Next
-                StaLst.Add(AliInf.EndSta)
+                If (Not StaLst.Contains(AliInf.EndSta)) Then StaLst.Add(AliInf.EndSta)
 
                 'CREATE BLOCK REFERENCES
                 For Each StaNum As Double In StaLst
@@ -428,9 +432,10 @@ Public Class AliStation
         If (AliRes.Status = PromptStatus.OK) Then
             Dim AliOid As ObjectId = AliRes.ObjectId
             Using Tx1 As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
-                AliInf = Alignments.GetInfo(AliOid)
+                Dim NewInf As Alignments.AlignInfo = Alignments.GetInfo(AliOid)
                 ' The list and info change only when the picked entity resolves to an alignment.
-                If (AliInf.HorOid.IsValid) Then
+                If (NewInf.HorOid.IsValid) Then
+                    AliInf = NewInf
                     ' On a drop-down list, setting Text selects the matching item. When the index
                     ' changes, that raises SelectedIndexChanged, which reloads the info by name.
                     AliLst.Text = AliInf.AliNam
@@ -527,7 +532,7 @@ Public Class AliStation
     End Sub
 
     Private Sub TblCpy_Click(sender As Object, e As EventArgs) Handles TbrCpy.Click
-        GenDataGrid.RowDelete(WrkGrd)
+        GenDataGrid.Copy(WrkGrd)
     End Sub
 
     Private Sub TblExl_Click(sender As Object, e As EventArgs) Handles TbrExl.Click
