@@ -343,7 +343,7 @@ Partial Public Class AppCommand
                 Using DefVec As New GenVectFont
                     DefVec.Align = CInt(TextObj.Attachment)
                     DefVec.Bold = GenStrings.ToBoolean(FntAry(0))
-                    DefVec.Italic = GenStrings.ToBoolean(FntAry(4))
+                    DefVec.Italic = GenStrings.ToBoolean(FntAry(2))
                     DefVec.Height = TextObj.TextHeight
                     DefVec.Location = TextObj.Location.ToPointX
                     DefVec.Rotation = GenDouble.ToDegrees(TextObj.Rotation)
@@ -886,7 +886,7 @@ Partial Public Class AppCommand
                 ' When no station and offset can be computed, the label keeps its old text.
                 If MapWorks.Alignments.StationOffset(AliOid, PntEnt.Y, PntEnt.X, StaVal, OfsVal) Then
                     Dim StaTxt As String = StaVal.ToString(MapDefault.AliStaFmt)
-                    Dim OfsTxt As String = CStr(OfsVal.ToString(GenFormat.FormatStr(SupExtDatabase.ActDbs.Lunits, False)))
+                    Dim OfsTxt As String = CStr(OfsVal.ToString(GenFormat.FormatStr(SupExtDatabase.ActDbs.Luprec, False)))
                     If TypeOf NewEnt Is BlockReference Then
                         Dim StaSta As BlockReference = CType(NewEnt, BlockReference)
                         Dim SiteAtt As Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(StaSta)
