@@ -743,8 +743,8 @@ Partial Public Class AppCommand
 		If VersionValid() Then
 
 
-			' The palette set is built on the first run only. Later runs do nothing, not even set
-			' Visible, so a closed palette stays closed.
+			' The palette set is built on the first run only. Later runs only set Visible, so a
+			' closed palette is shown again.
 			If FltEdt Is Nothing Then
 
 				' The fixed GUID lets the host keep this palette set's docking and size between
@@ -776,6 +776,8 @@ Partial Public Class AppCommand
 				FltEdt.KeepFocus = True
 
 			End If
+
+			FltEdt.Visible = True
 
 		End If
 
