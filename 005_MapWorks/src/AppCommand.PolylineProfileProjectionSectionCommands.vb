@@ -197,7 +197,7 @@ Partial Public Class AppCommand
                 ' Builds the reply as "X,Y,Z" plus a carriage return, so the active point prompt
                 ' takes it as typed input. For example, a fix of 1000.5, 2000.25, 10 sends
                 ' "1000.5,2000.25,10" followed by Enter.
-                Dim stGps As String = AppSupport.AppLstGps.X.ToString & "," & AppSupport.AppLstGps.Y.ToString & "," & AppSupport.AppLstGps.Z.ToString & vbCr
+                Dim stGps As String = AppSupport.AppLstGps.X.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & AppSupport.AppLstGps.Y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & AppSupport.AppLstGps.Z.ToString(System.Globalization.CultureInfo.InvariantCulture) & vbCr
                 SupExtEditor.SendCommand(SupExtEditor.ActEdt(), stGps, False, True, True)
             End If
         Else
