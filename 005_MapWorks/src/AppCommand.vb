@@ -77,8 +77,9 @@ Partial Public Class AppCommand
     End Sub
 
     Public Shared Sub ObjectUpdate(OidCol As List(Of ObjectId))
-        ' The flag stays set for the whole batch and is cleared only after the regen.
+        ' The flag stays set for the whole batch and is cleared when the batch ends.
         AppSupport.AppUpdAct = True
+        Try
         DelLst.Clear()
         SwpDic.Clear()
         ' Locking lets the database be written when this is called from outside a command.
@@ -112,8 +113,10 @@ Partial Public Class AppCommand
         ' Regenerate so the swapped objects redraw.
         Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Editor.Regen()
         Autodesk.AutoCAD.ApplicationServices.Core.Application.UpdateScreen()
+        Finally
         AppSupport.AppUpdLst.Clear()
         AppSupport.AppUpdAct = False
+        End Try
     End Sub
 
 End Class
