@@ -27,6 +27,15 @@ Partial Public Class AppProject
 
     Private Sub MainForm_HandleDestroyed(sender As Object, e As System.EventArgs) Handles Me.HandleDestroyed
 
+        '-- Keep the system events while the handle is only being recreated
+        If Me.RecreatingHandle Then Exit Sub
+
+        '-- Release the system events
+        RemoveHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+        RemoveHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
+        RemoveHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
+        RemoveHandler Application.SystemVariableChanged, AddressOf SysVarChanged
+
     End Sub
 
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -45,6 +54,7 @@ Partial Public Class AppProject
 
         '-- Set the system events
         AddHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+        AddHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
         AddHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
         AddHandler Application.SystemVariableChanged, AddressOf SysVarChanged
 
@@ -128,6 +138,9 @@ Partial Public Class AppProject
 
         ' Clicking any node clears the status text.
         StaLbl.Text = ""
+
+        '-- Make the clicked node the selected one, for right clicks too
+        Me.PrjTre.SelectedNode = e.Node
 
         '-- Set which context menu is visible based on node type
         Select Case e.Node.Name
@@ -273,11 +286,12 @@ Partial Public Class AppProject
                                     If AttNamLst.Contains(AttRef.Tag) Then
                                         ' The list and the dictionary are filled in step, so the
                                         ' sorted list can be mapped back to each block's ObjectId.
-                                        PntNamLst.Add(AttRef.TextString)
-                                        ' Point texts must be unique across all point blocks,
-                                        ' because Dictionary.Add raises an ArgumentException on a
-                                        ' repeated key and ends the whole fill.
-                                        PntNamDic.Add(AttRef.TextString, PntImgRef.ObjectId)
+                                        ' A repeated point text is listed once, under the
+                                        ' first block that carries it.
+                                        If Not PntNamDic.ContainsKey(AttRef.TextString) Then
+                                            PntNamLst.Add(AttRef.TextString)
+                                            PntNamDic.Add(AttRef.TextString, PntImgRef.ObjectId)
+                                        End If
                                         ' Only the first attribute whose tag is in the list names
                                         ' the block, and the rest are skipped.
                                         Exit For
