@@ -34,6 +34,14 @@ Public Class AppSetForm
 
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
 
+        If Not AutNumOk() Then
+
+            MsgBox("Scale and rotation must be numbers", vbExclamation, Me.Text)
+
+            Exit Sub
+
+        End If
+
         ' Set the application equal to the form contents
 
         MapDefault.AliStaFmt = SetObj.AliStaFmt
@@ -135,8 +143,8 @@ Public Class AppSetForm
             ' RowCount 4 gives rows 0 to 2.
             For i As Integer = 0 To DrtGrd.RowCount - 2
 
-                Dim FndRaw As String = DrtGrd(0, i).Value.ToString.Trim
-                Dim RepFul As String = DrtGrd(1, i).Value.ToString.Trim
+                Dim FndRaw As String = Convert.ToString(DrtGrd(0, i).Value).Trim
+                Dim RepFul As String = Convert.ToString(DrtGrd(1, i).Value).Trim
 
                 ' Keys are compared after trimming. The first row with a given Find text wins, and
                 ' later duplicates are dropped without notice.
@@ -162,20 +170,20 @@ Public Class AppSetForm
 
             For i As Integer = 0 To AutGrd.RowCount - 2
 
-                Dim FndRaw As String = AutGrd("AutFnd", i).Value.ToString.Trim
+                Dim FndRaw As String = Convert.ToString(AutGrd("AutFnd", i).Value).Trim
 
                 If Not Points.AutDic.ContainsKey(FndRaw)
 
                     Dim AutRec As New Points.PointFormat
 
-                    AutRec.VisSta = AutGrd("AutVis", i).Value.ToString.Trim
-                    AutRec.InsLay = AutGrd("AutIns", i).Value.ToString.Trim
-                    AutRec.InsCol = AutGrd("AutCol", i).Value.ToString.Trim
-                    AutRec.PntLay = AutGrd("AutPnt", i).Value.ToString.Trim
-                    AutRec.ElvLay = AutGrd("AutElv", i).Value.ToString.Trim
-                    AutRec.DesLay = AutGrd("AutDes", i).Value.ToString.Trim
-                    ' CDbl parses with the current culture. Text that is not a number raises an
-                    ' exception here, before AutDic is filled and before the file is written.
+                    AutRec.VisSta = Convert.ToString(AutGrd("AutVis", i).Value).Trim
+                    AutRec.InsLay = Convert.ToString(AutGrd("AutIns", i).Value).Trim
+                    AutRec.InsCol = Convert.ToString(AutGrd("AutCol", i).Value).Trim
+                    AutRec.PntLay = Convert.ToString(AutGrd("AutPnt", i).Value).Trim
+                    AutRec.ElvLay = Convert.ToString(AutGrd("AutElv", i).Value).Trim
+                    AutRec.DesLay = Convert.ToString(AutGrd("AutDes", i).Value).Trim
+                    ' CDbl parses with the current culture. AutNumOk has already checked these
+                    ' cells before anything was changed.
                     AutRec.SclFac = CDbl(AutGrd("AutScl", i).Value.ToString.Trim)
                     AutRec.RotAng = CDbl(AutGrd("AutRot", i).Value.ToString.Trim)
 
@@ -197,6 +205,28 @@ Public Class AppSetForm
         Me.Close()
 
     End Sub
+
+    Private Function AutNumOk() As Boolean
+
+        Dim Seen As New HashSet(Of String)
+
+        For i As Integer = 0 To AutGrd.RowCount - 2
+
+            If Seen.Add(Convert.ToString(AutGrd("AutFnd", i).Value).Trim) Then
+
+                Try
+                    Dim Tst As Double = CDbl(Convert.ToString(AutGrd("AutScl", i).Value).Trim) + CDbl(Convert.ToString(AutGrd("AutRot", i).Value).Trim)
+                Catch ex As InvalidCastException
+                    Return False
+                End Try
+
+            End If
+
+        Next
+
+        Return True
+
+    End Function
 
     Private Sub Cancel_Click(sender As Object, e As EventArgs) Handles Cancel.Click
 
@@ -610,8 +640,8 @@ Public Class AppSetForm
 
                     For i As Integer = 0 To DrtGrd.RowCount - 2
 
-                        Dim FndRaw As String = DrtGrd(0, i).Value.ToString.Trim
-                        Dim RepFul As String = DrtGrd(1, i).Value.ToString.Trim
+                        Dim FndRaw As String = Convert.ToString(DrtGrd(0, i).Value).Trim
+                        Dim RepFul As String = Convert.ToString(DrtGrd(1, i).Value).Trim
 
                         If Not DesDic.ContainsKey(FndRaw)
 
