@@ -17,6 +17,8 @@ Public Class AppXmlExport
                                     False)
             ' Lets the echoed message show before the export, which can take a while.
             GenSystem.DoEvents()
+            ' Numbers are written with the invariant culture so the decimal separator is a point.
+            Dim InvCul As System.Globalization.CultureInfo = System.Globalization.CultureInfo.InvariantCulture
             ' The transaction must stay open while alignment and parcel objects are read with
             ' GetObject. It is committed only after the file has been written and closed.
             Using Tx As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
@@ -38,7 +40,7 @@ Public Class AppXmlExport
                                         "readOnly='false'>") 'Document Element
                     ' The project name is the output file name without its extension.
                     FilStrWrt.WriteLine("<Project name='" &
-                                        IO.Path.GetFileNameWithoutExtension(FilNam.Text) &
+                                        System.Security.SecurityElement.Escape(IO.Path.GetFileNameWithoutExtension(FilNam.Text)) &
                                         "'/>") 'Required Element
                     FilStrWrt.WriteLine(StrDup(2, " ") &
                                         "<Units>")
@@ -97,9 +99,9 @@ Public Class AppXmlExport
                             ' indexes.
                             Dim Pnts As List(Of Point3d) = Vertex3dList.Points(Vtxs)
                             FilStrWrt.WriteLine(StrDup(4, " ") &
-                                                "<Alignment name='" & Nam &
-                                                "' staStart='" & AliInf.BegSta.ToString &
-                                                "' length='" & AliInf.TotLen.ToString & "'>")
+                                                "<Alignment name='" & System.Security.SecurityElement.Escape(Nam) &
+                                                "' staStart='" & AliInf.BegSta.ToString(InvCul) &
+                                                "' length='" & AliInf.TotLen.ToString(InvCul) & "'>")
                             FilStrWrt.WriteLine(StrDup(6, " ") &
                                                 "<CoordGeom>")
                             ' Each pass writes the segment from vertex Idx to Idx+1, so N vertices
@@ -117,9 +119,9 @@ Public Class AppXmlExport
                                     ' LandXML lists coordinates northing first, so Y is written
                                     ' before X, each with eight decimals.
                                     FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                        "<Start>" & GenStrPnt.Y.ToString("F8") & " " & GenStrPnt.X.ToString("F8") & "</Start>")
+                                                        "<Start>" & GenStrPnt.Y.ToString("F8", InvCul) & " " & GenStrPnt.X.ToString("F8", InvCul) & "</Start>")
                                     FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                        "<End>" & GenEndPnt.Y.ToString("F8") & " " & GenEndPnt.X.ToString("F8") & "</End>")
+                                                        "<End>" & GenEndPnt.Y.ToString("F8", InvCul) & " " & GenEndPnt.X.ToString("F8", InvCul) & "</End>")
                                     FilStrWrt.WriteLine(StrDup(8, " ") &
                                                         "</Line>")
                                 Else
@@ -138,14 +140,14 @@ Public Class AppXmlExport
                                                                 "cw",
                                                                 "ccw") &
                                                             "' radius='" &
-                                                            GenCirArc.Radius.ToString &
+                                                            GenCirArc.Radius.ToString(InvCul) &
                                                             "' crvType='arc'>")
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                            "<Start>" & GenStrPnt.Y.ToString("F8") & " " & GenStrPnt.X.ToString("F8") & "</Start>")
+                                                            "<Start>" & GenStrPnt.Y.ToString("F8", InvCul) & " " & GenStrPnt.X.ToString("F8", InvCul) & "</Start>")
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                            "<Center>" & GenCirArc.Center.Y.ToString("F8") & " " & GenCirArc.Center.X.ToString("F8") & "</Center>")
+                                                            "<Center>" & GenCirArc.Center.Y.ToString("F8", InvCul) & " " & GenCirArc.Center.X.ToString("F8", InvCul) & "</Center>")
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                            "<End>" & GenEndPnt.Y.ToString("F8") & " " & GenEndPnt.X.ToString("F8") & "</End>")
+                                                            "<End>" & GenEndPnt.Y.ToString("F8", InvCul) & " " & GenEndPnt.X.ToString("F8", InvCul) & "</End>")
                                         FilStrWrt.WriteLine(StrDup(8, " ") &
                                                             "</Curve>")
                                     End Using
@@ -170,9 +172,9 @@ Public Class AppXmlExport
                             Dim Vtxs As List(Of Vertex3d) = GenFigures.GetData(ParInf.PlnObj)
                             Dim Pnts As List(Of Point3d) = Vertex3dList.Points(Vtxs)
                             FilStrWrt.WriteLine(StrDup(4, " ") &
-                                                "<Parcel name='" & Nam &
-                                                "' area='" & ParInf.AreVal.ToString &
-                                                "' desc='" & ParInf.DesVal & "'>")
+                                                "<Parcel name='" & System.Security.SecurityElement.Escape(Nam) &
+                                                "' area='" & ParInf.AreVal.ToString(InvCul) &
+                                                "' desc='" & System.Security.SecurityElement.Escape(ParInf.DesVal) & "'>")
                             FilStrWrt.WriteLine(StrDup(6, " ") &
                                                 "<CoordGeom>")
                             ' Parcels always close. The last vertex pairs with Pnts(0), and its
@@ -191,9 +193,9 @@ Public Class AppXmlExport
                                     FilStrWrt.WriteLine(StrDup(8, " ") &
                                                         "<Line>")
                                     FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                        "<Start>" & StrPnt.Y.ToString("F8") & " " & StrPnt.X.ToString("F8") & "</Start>")
+                                                        "<Start>" & StrPnt.Y.ToString("F8", InvCul) & " " & StrPnt.X.ToString("F8", InvCul) & "</Start>")
                                     FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                        "<End>" & EndPnt.Y.ToString("F8") & " " & EndPnt.X.ToString("F8") & "</End>")
+                                                        "<End>" & EndPnt.Y.ToString("F8", InvCul) & " " & EndPnt.X.ToString("F8", InvCul) & "</End>")
                                     FilStrWrt.WriteLine(StrDup(8, " ") &
                                                         "</Line>")
                                 Else
@@ -207,14 +209,14 @@ Public Class AppXmlExport
                                                                 "cw",
                                                                 "ccw") &
                                                             "' radius='" &
-                                                            GenCirArc.Radius.ToString &
+                                                            GenCirArc.Radius.ToString(InvCul) &
                                                             "' crvType='arc'>")
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                            "<Start>" & StrPnt.Y.ToString("F8") & " " & StrPnt.X.ToString("F8") & "</Start>")
+                                                            "<Start>" & StrPnt.Y.ToString("F8", InvCul) & " " & StrPnt.X.ToString("F8", InvCul) & "</Start>")
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                            "<Center>" & GenCirArc.Center.Y.ToString("F8") & " " & GenCirArc.Center.X.ToString("F8") & "</Center>")
+                                                            "<Center>" & GenCirArc.Center.Y.ToString("F8", InvCul) & " " & GenCirArc.Center.X.ToString("F8", InvCul) & "</Center>")
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
-                                                            "<End>" & EndPnt.Y.ToString("F8") & " " & EndPnt.X.ToString("F8") & "</End>")
+                                                            "<End>" & EndPnt.Y.ToString("F8", InvCul) & " " & EndPnt.X.ToString("F8", InvCul) & "</End>")
                                         FilStrWrt.WriteLine(StrDup(8, " ") &
                                                             "</Curve>")
                                     End Using
@@ -259,11 +261,11 @@ Public Class AppXmlExport
                                 Dim GenSurPnt As SurveyPoint = SrtPnts.Item(Pnt)
                                 FilStrWrt.WriteLine(StrDup(4, " ") &
                                                     "<CgPoint " &
-                                                    "name='" & GenSurPnt.Point & "' " &
-                                                    "code='" & GenSurPnt.RawDescription.Replace("'", "") & "'>" &
-                                                    GenSurPnt.Northing.ToString("F8") & " " &
-                                                    GenSurPnt.Easting.ToString("F8") & " " &
-                                                    GenSurPnt.Elevation.ToString("F6") &
+                                                    "name='" & System.Security.SecurityElement.Escape(GenSurPnt.Point) & "' " &
+                                                    "code='" & System.Security.SecurityElement.Escape(GenSurPnt.RawDescription.Replace("'", "")) & "'>" &
+                                                    GenSurPnt.Northing.ToString("F8", InvCul) & " " &
+                                                    GenSurPnt.Easting.ToString("F8", InvCul) & " " &
+                                                    GenSurPnt.Elevation.ToString("F6", InvCul) &
                                                     "</CgPoint>")
                             End If
                         Next
@@ -275,10 +277,10 @@ Public Class AppXmlExport
                         For Each Nam As String In PntLst.SelectedItems
                             If Not Nam.ToUpper.Equals("_ALL POINTS") Then
                                 FilStrWrt.WriteLine(StrDup(2, " ") &
-                                                    "<CgPoints name='" & Nam & "'>")
+                                                    "<CgPoints name='" & System.Security.SecurityElement.Escape(Nam) & "'>")
                                 For Each Mark As String In Points.RangeList(Points.GroupRange(Nam))
                                     FilStrWrt.WriteLine(StrDup(4, " ") &
-                                              "<CgPoint pntRef='" & Mark & "'></CgPoint>")
+                                              "<CgPoint pntRef='" & System.Security.SecurityElement.Escape(Mark) & "'></CgPoint>")
                                 Next
                                 FilStrWrt.WriteLine(StrDup(2, " ") &
                                                     "</CgPoints>")
@@ -301,8 +303,8 @@ Public Class AppXmlExport
                                     Dim GenGrdSur As New GridSurface
                                     GenGrdSur.LoadGrid(KeyNam)
                                     Dim GenSurExt As Extents3d = GenGrdSur.Extents
-                                    FilStrWrt.WriteLine(StrDup(4, " ") & "<Surface name='" & Nam & "'>")
-                                    FilStrWrt.WriteLine(StrDup(6, " ") & "<Definition surfType='grid' elevMax='" & GenSurExt.MaxPoint.Z.ToString & "' elevMin='" & GenSurExt.MinPoint.Z.ToString & "'>")
+                                    FilStrWrt.WriteLine(StrDup(4, " ") & "<Surface name='" & System.Security.SecurityElement.Escape(Nam) & "'>")
+                                    FilStrWrt.WriteLine(StrDup(6, " ") & "<Definition surfType='grid' elevMax='" & GenSurExt.MaxPoint.Z.ToString(InvCul) & "' elevMin='" & GenSurExt.MinPoint.Z.ToString(InvCul) & "'>")
                                     FilStrWrt.WriteLine(StrDup(8, " ") & "<Pnts>")
                                     ' Point ids start at 1 because the face lists below refer to
                                     ' points by these ids.
@@ -327,7 +329,7 @@ Public Class AppXmlExport
                                                 ' double quotes before formatting, so the values
                                                 ' themselves are not touched. Northing and easting
                                                 ' get three decimals and elevation gets four.
-                                                FilStrWrt.WriteLine(String.Format((StrDup(10, " ") & "<P id='{0}'>{1} {2} {3}</P>").Replace("'", Chr(34)), PntIdx, NrtVal.ToString("0.000"), EstVal.ToString("0.000"), ElvVal.ToString("0.0000")))
+                                                FilStrWrt.WriteLine(String.Format((StrDup(10, " ") & "<P id='{0}'>{1} {2} {3}</P>").Replace("'", Chr(34)), PntIdx, NrtVal.ToString("0.000", InvCul), EstVal.ToString("0.000", InvCul), ElvVal.ToString("0.0000", InvCul)))
                                                 GenPntRcd.Add(New GenInteger.IntegerPair(Row, Col), PntIdx)
                                                 PntIdx += 1
                                             End If
@@ -341,13 +343,15 @@ Public Class AppXmlExport
                                     ' written above have an entry.
                                     For Row As UInteger = 0 To GenGrdSur.NumRow - 2
                                         For Col As UInteger = 0 To GenGrdSur.NumCol - 2
-                                            Dim Id1 As Integer = GenPntRcd(New GenInteger.IntegerPair(Row + 0, Col + 0))
-                                            Dim Id2 As Integer = GenPntRcd(New GenInteger.IntegerPair(Row + 0, Col + 1))
-                                            Dim Id3 As Integer = GenPntRcd(New GenInteger.IntegerPair(Row + 1, Col + 1))
-                                            Dim Id4 As Integer = GenPntRcd(New GenInteger.IntegerPair(Row + 1, Col + 0))
-                                            ' Corners are listed in order around the cell: (r,c),
-                                            ' (r,c+1), (r+1,c+1), (r+1,c).
-                                            FilStrWrt.WriteLine(String.Format(StrDup(10, " ") & "<F>{0} {1} {2} {3}</F>", Id1, Id2, Id3, Id4))
+                                            Dim Id1, Id2, Id3, Id4 As Integer
+                                            If GenPntRcd.TryGetValue(New GenInteger.IntegerPair(Row + 0, Col + 0), Id1) AndAlso
+                                               GenPntRcd.TryGetValue(New GenInteger.IntegerPair(Row + 0, Col + 1), Id2) AndAlso
+                                               GenPntRcd.TryGetValue(New GenInteger.IntegerPair(Row + 1, Col + 1), Id3) AndAlso
+                                               GenPntRcd.TryGetValue(New GenInteger.IntegerPair(Row + 1, Col + 0), Id4) Then
+                                                ' Corners are listed in order around the cell: (r,c),
+                                                ' (r,c+1), (r+1,c+1), (r+1,c).
+                                                FilStrWrt.WriteLine(String.Format(StrDup(10, " ") & "<F>{0} {1} {2} {3}</F>", Id1, Id2, Id3, Id4))
+                                            End If
                                         Next
                                     Next
                                     FilStrWrt.WriteLine(StrDup(8, " ") & "</Faces>")
@@ -362,14 +366,14 @@ Public Class AppXmlExport
                                     Dim GenPnts As List(Of Point3d) = GenTinSur.Points
                                     Dim GenTris As List(Of TinSupport.TinTriangle) = GenTinSur.GetTriangleIds
                                     FilStrWrt.WriteLine(StrDup(4, " ") &
-                                                        "<Surface name='" & Nam & "' desc='" & GenTinSur.Description & "'>")
+                                                        "<Surface name='" & System.Security.SecurityElement.Escape(Nam) & "' desc='" & System.Security.SecurityElement.Escape(GenTinSur.Description) & "'>")
                                     FilStrWrt.WriteLine(StrDup(6, " ") &
                                                         "<SourceData>")
                                     FilStrWrt.WriteLine(StrDup(6, " ") &
                                                         "</SourceData>")
                                     FilStrWrt.WriteLine(StrDup(6, " ") &
-                                                        "<Definition surfType='TIN' elevMax='" & GenSurExt.MaxPoint.Z.ToString &
-                                                        "' elevMin='" & GenSurExt.MinPoint.Z.ToString & "'>")
+                                                        "<Definition surfType='TIN' elevMax='" & GenSurExt.MaxPoint.Z.ToString(InvCul) &
+                                                        "' elevMin='" & GenSurExt.MinPoint.Z.ToString(InvCul) & "'>")
                                     FilStrWrt.WriteLine(StrDup(8, " ") &
                                                         "<Pnts>")
                                     ' Ids are the list position plus one, which matches the
@@ -377,7 +381,7 @@ Public Class AppXmlExport
                                     ' The point order must not change between the two loops.
                                     For Idx As Integer = 0 To GenPnts.Count - 1
                                         Dim GenPnt As Point3d = GenPnts(Idx)
-                                        Dim PntTxt As String = String.Format("{0} {1} {2}", GenPnt.Y, GenPnt.X, GenPnt.Z)
+                                        Dim PntTxt As String = String.Format(InvCul, "{0} {1} {2}", GenPnt.Y, GenPnt.X, GenPnt.Z)
                                         FilStrWrt.WriteLine(StrDup(10, " ") &
                                                             "<P " & "id='" & Format(Idx + 1, "") & "'>" & PntTxt & "</P>")
                                     Next
