@@ -174,10 +174,11 @@ Public Module CircularArcBy
     'Solve For Theta
     'Newtons Method
 
-    Dim Theta0 As Double = 1.0
+    Dim Theta0 As Double = Math.PI
     Dim Theta1 As Double = 0.0
 
-    ' Newton step for f(θ) = sin θ − kθ with f′(θ) = cos θ − k, started at θ = 1 rad. Two steps
+    ' Newton step for f(θ) = sin θ − kθ with f′(θ) = cos θ − k, started at θ = π rad, where f is
+    ' concave and falling, so steps close on the root from above. Two steps
     ' are taken so their results can be compared.
     Theta0 = Theta0 - ((Math.Sin(Theta0) - ChdOvrLen * Theta0) / (Math.Cos(Theta0) - ChdOvrLen))
     Theta1 = Theta0 - ((Math.Sin(Theta0) - ChdOvrLen * Theta0) / (Math.Cos(Theta0) - ChdOvrLen))
