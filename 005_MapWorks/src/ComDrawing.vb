@@ -180,9 +180,9 @@ Module ComDrawing
                                             EndIdx = BegIdx
                                             BegIdx = SwpIdx
                                         End If
-                                        ' The loop stops before EndIdx, so the vertex at the later
-                                        ' index gets no label.
-                                        For VtxIdx As Int32 = BegIdx To EndIdx - 1
+                                        ' The loop includes EndIdx, so both picked vertices get a
+                                        ' label.
+                                        For VtxIdx As Int32 = BegIdx To EndIdx
                                             GenVertexLabel(ProPln.GetPoint3dAt(VtxIdx))
                                         Next VtxIdx
                                     End If
