@@ -22,7 +22,9 @@ Module ComPipes
   Const PipThrSig As String = "DSMW_PIPE3D"
 
   Public Function NetworkAdd(NetNam As String) As ObjectId
-    Dim NetGrp = If(Not SupExtGroup.GroupList("").Contains(NetNam), SupExtGroup.GroupAdd(NetPre & NetNam, "Added " & Now.ToString()), SupExtGroup.GroupByName(NetNam))
+    ' A name picked from NetworkDictionary already carries the prefix.
+    Dim GrpNam = If(NetNam.ToUpper.StartsWith(NetPre), NetNam, NetPre & NetNam)
+    Dim NetGrp = If(Not SupExtGroup.GroupList("").Contains(GrpNam), SupExtGroup.GroupAdd(GrpNam, "Added " & Now.ToString()), SupExtGroup.GroupByName(GrpNam))
     Return NetGrp.ObjectId
   End Function
 
@@ -134,12 +136,18 @@ Module ComPipes
   Public Function NetworkExtents(NetOid As ObjectId) As Extents3d
     ' An empty group returns a default Extents3d.
     Dim NetExt As New Extents3d
+    Dim NetFst = True
     Dim NetGrp = DirectCast(NetOid.GetObject(OpenMode.ForRead), Group)
     Dim NetCol = New List(Of ObjectId)(NetGrp.GetAllEntityIds)
 
     For Each EtyVal In NetCol
       Dim EtyEnt = DirectCast(EtyVal.GetObject(OpenMode.ForRead), Entity)
-      NetExt.AddExtents(EtyEnt.GeometricExtents)
+      If NetFst Then
+        NetExt = EtyEnt.GeometricExtents
+        NetFst = False
+      Else
+        NetExt.AddExtents(EtyEnt.GeometricExtents)
+      End If
     Next
 
     Return NetExt
@@ -235,7 +243,7 @@ Module ComPipes
 
     NewMle.SetExtended(AttDbs, "DSMW_XDATA")
 
-    DirectCast(NetOid.GetObject(OpenMode.ForRead), Group).Append(NewMle.ObjectId)
+    DirectCast(NetOid.GetObject(OpenMode.ForWrite), Group).Append(NewMle.ObjectId)
 
     Return NewMle.ObjectId
   End Function
@@ -311,12 +319,16 @@ Module ComPipes
       PipInf.BegOid = LnkBuf(2).Value.ToString.ObjMix2Oid
       PipInf.EndOid = LnkBuf(3).Value.ToString.ObjMix2Oid
 
-      ' Both handles must resolve to block references, and an open transaction is needed.
-      Dim PipAtr1 = SupExtBlockRef.GetAttributes(PipInf.BegOid.GetObject(OpenMode.ForRead))
-      If PipAtr1.ContainsKey("NAME") Then PipInf.BegStr = PipAtr1.Item("NAME")
+      ' Each handle that is set must resolve to a block reference, and an open transaction is needed.
+      If PipInf.BegOid.IsValid Then
+        Dim PipAtr1 = SupExtBlockRef.GetAttributes(PipInf.BegOid.GetObject(OpenMode.ForRead))
+        If PipAtr1.ContainsKey("NAME") Then PipInf.BegStr = PipAtr1.Item("NAME")
+      End If
 
-      Dim PipAtr2 = SupExtBlockRef.GetAttributes(PipInf.EndOid.GetObject(OpenMode.ForRead))
-      If PipAtr2.ContainsKey("NAME") Then PipInf.EndStr = PipAtr2.Item("NAME")
+      If PipInf.EndOid.IsValid Then
+        Dim PipAtr2 = SupExtBlockRef.GetAttributes(PipInf.EndOid.GetObject(OpenMode.ForRead))
+        If PipAtr2.ContainsKey("NAME") Then PipInf.EndStr = PipAtr2.Item("NAME")
+      End If
 
       Dim AttDbs = MleObj.GetExtended("DSMW_XDATA")
 
@@ -406,7 +418,7 @@ Module ComPipes
     PipAtt.Add("SMPELV", StrDat.SmpElv)
     PipAtt.Add("TYPNAM", StrDat.TypNam)
     StrRef.SetExtended(PipAtt, "DSMW_XDATA")
-    DirectCast(NetOid.GetObject(OpenMode.ForRead), Group).Append(StrRef.ObjectId)
+    DirectCast(NetOid.GetObject(OpenMode.ForWrite), Group).Append(StrRef.ObjectId)
 
     Return StrRef.ObjectId
 
