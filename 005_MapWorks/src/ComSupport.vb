@@ -40,14 +40,13 @@ Module ComSupport
         Dim PthCln As New Clipper2Lib.Clipper64
         '
         For Each PntLst As List(Of Point3d) In PntCol
-            Dim IntLst As New List(Of Integer)
+            Dim IntLst As New List(Of Long)
             For Each TemPnt As Point3d In PntLst
                 ' Coordinates are shifted to the combined minimum corner and scaled to 0.0001-unit
                 ' integers. For example, X 500123.45678 with minimum 500000 becomes 1234568 and
-                ' comes back as 500123.4568. CInt throws OverflowException once an offset passes
-                ' about 214748 units.
-                IntLst.Add(CInt((TemPnt.X - PntExt.MinPoint.X) * Factor))
-                IntLst.Add(CInt((TemPnt.Y - PntExt.MinPoint.Y) * Factor))
+                ' comes back as 500123.4568. Offsets are held as 64-bit integers.
+                IntLst.Add(CLng((TemPnt.X - PntExt.MinPoint.X) * Factor))
+                IntLst.Add(CLng((TemPnt.Y - PntExt.MinPoint.Y) * Factor))
             Next
             PthCln.AddSubject(Clipper2Lib.Clipper.MakePath(IntLst.ToArray))
         Next
@@ -143,15 +142,15 @@ Module ComSupport
                 '  Check the maximum side threshold ...
                 '
                 If TriHlp.MaxSide <= EdgMax Then
-                    Dim IntLst As New List(Of Integer)
+                    Dim IntLst As New List(Of Long)
                     ' Same 0.0001-unit quantisation as WrapPaths, measured from the triangle list
-                    ' extents. Offsets past about 214748 units overflow CInt and throw.
-                    IntLst.Add(CInt((TriHlp.PointA.X - ModExt.MinPoint.X) * Factor))
-                    IntLst.Add(CInt((TriHlp.PointA.Y - ModExt.MinPoint.Y) * Factor))
-                    IntLst.Add(CInt((TriHlp.PointB.X - ModExt.MinPoint.X) * Factor))
-                    IntLst.Add(CInt((TriHlp.PointB.Y - ModExt.MinPoint.Y) * Factor))
-                    IntLst.Add(CInt((TriHlp.PointC.X - ModExt.MinPoint.X) * Factor))
-                    IntLst.Add(CInt((TriHlp.PointC.Y - ModExt.MinPoint.Y) * Factor))
+                    ' extents, held as 64-bit integers.
+                    IntLst.Add(CLng((TriHlp.PointA.X - ModExt.MinPoint.X) * Factor))
+                    IntLst.Add(CLng((TriHlp.PointA.Y - ModExt.MinPoint.Y) * Factor))
+                    IntLst.Add(CLng((TriHlp.PointB.X - ModExt.MinPoint.X) * Factor))
+                    IntLst.Add(CLng((TriHlp.PointB.Y - ModExt.MinPoint.Y) * Factor))
+                    IntLst.Add(CLng((TriHlp.PointC.X - ModExt.MinPoint.X) * Factor))
+                    IntLst.Add(CLng((TriHlp.PointC.Y - ModExt.MinPoint.Y) * Factor))
                     PthCln.AddSubject(Clipper2Lib.Clipper.MakePath(IntLst.ToArray))
                 End If
             Next
@@ -902,7 +901,7 @@ Module ComSupport
             '
             '  We need to build the world file ...
             '
-            Using NewStream As New IO.FileStream(ImgFil, IO.FileMode.Open)
+            Using NewStream As New IO.FileStream(ImgFil, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 Using NewImage As System.Drawing.Bitmap = System.Drawing.Image.FromStream(NewStream)
                     '
                     '  Look for the code = 33922
