@@ -64,7 +64,7 @@ Public Module ComSurFileIO
         Dim RetVal As Boolean = ReadTinFile(FilNam, TinHed, Edges, Tris, Points)
 
         If RetVal Then
-            For CrtFac As UInteger = 0 To CUInt(TinHed.NumTri - 1)
+            For CrtFac As Integer = 0 To CInt(TinHed.NumTri - 1)
                 ' Id1 to Id3 are indexes into the point array read from the same file.
                 Dim PntOne As Point3d = Points(Tris(CrtFac).Id1)
                 Dim PntTwo As Point3d = Points(Tris(CrtFac).Id2)
