@@ -330,7 +330,7 @@ Partial Class ComSysSelect
         Me.PrmLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
         Me.PrmLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.PrmLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.0!))
-        Me.PrmLyo.Controls.Add(Me.SysUni, 8, 0)
+        Me.PrmLyo.Controls.Add(Me.SysUni, 7, 0)
         Me.PrmLyo.Controls.Add(Me.Label1, 6, 0)
         Me.PrmLyo.Controls.Add(Me.SysRef, 5, 0)
         Me.PrmLyo.Controls.Add(Me.RefLbl, 4, 0)
