@@ -98,7 +98,7 @@ Public Class ComSysSelect
             ' Setting the category fires its handler, which refills the grid before this loop
             ' searches it.
             CatLst.Text = Project.FindCategory(PasVal.Text)
-            For R1 As Integer = 1 To WrkGrd.RowCount - 1
+            For R1 As Integer = 0 To WrkGrd.RowCount - 1
                 If WrkGrd.Rows(R1).Cells(0).Value = PasVal.Text Then
                     WrkGrd.CurrentCell = WrkGrd(0, R1)
                     WrkGrd.Rows(R1).Selected = True
@@ -199,6 +199,7 @@ Public Class ComSysSelect
     End Sub
 
     Private Sub WktSho_Click(sender As Object, e As EventArgs) Handles WktSho.Click
+        If WrkGrd.CurrentCell Is Nothing Then Exit Sub
         Dim Wkt As String = Project.WktInfo(WrkGrd.Rows(WrkGrd.CurrentCell.RowIndex).Cells(0).Value)
         If GenStrings.IsValid(Wkt) Then
             ' Uses a fixed name, so each click overwrites the previous file.
@@ -209,6 +210,7 @@ Public Class ComSysSelect
     End Sub
 
     Private Sub XmlSho_Click(sender As Object, e As EventArgs) Handles XmlSho.Click
+        If WrkGrd.CurrentCell Is Nothing Then Exit Sub
         Dim Xml As String = Project.XmlInfo(WrkGrd.Rows(WrkGrd.CurrentCell.RowIndex).Cells(0).Value)
         If GenStrings.IsValid(Xml) Then
             Dim Fil As String = System.IO.Path.GetTempPath + "tempfile.xml"
