@@ -55,7 +55,7 @@ Public Class ComWebElev
                     For bldPts As Integer = qryRow To qryMax
                         ' Adds the separator only between pairs, never before the first one.
                         qryCrt &= IIf(qryCrt.Length <> 0, ",", "")
-                        qryCrt &= GeoPts(bldPts).Y.ToString & "," & GeoPts(bldPts).X.ToString
+                        qryCrt &= GeoPts(bldPts).Y.ToString(Globalization.CultureInfo.InvariantCulture) & "," & GeoPts(bldPts).X.ToString(Globalization.CultureInfo.InvariantCulture)
                     Next
                     Dim qryRes As String = DotNetSupp.GenSystem.WebProcess(ServiceUrl("BingUrl", "http://dev.virtualearth.net/REST/v1/Elevation/List") & "?points=" & qryCrt & "&output=xml&key=" & _ApiKey)
                     If DotNetSupp.GenStrings.IsValid(qryRes) Then
@@ -87,7 +87,7 @@ Public Class ComWebElev
                     Dim qryCrt As String = ""
                     For bldPts As Integer = qryRow To qryMax
                         qryCrt &= IIf(qryCrt.Length <> 0, "|", "")
-                        qryCrt &= GeoPts(bldPts).Y.ToString & "," & GeoPts(bldPts).X.ToString
+                        qryCrt &= GeoPts(bldPts).Y.ToString(Globalization.CultureInfo.InvariantCulture) & "," & GeoPts(bldPts).X.ToString(Globalization.CultureInfo.InvariantCulture)
                     Next
                     Dim qryStr As String = ServiceUrl("GoogleUrl", "https://maps.googleapis.com/maps/api/elevation/xml") & "?locations=" & qryCrt & "&sensor=false"
                     ' A key is optional here, unlike Bing, which skips the whole lookup without
@@ -122,7 +122,7 @@ Public Class ComWebElev
                     Dim qryCrt As String = ""
                     For bldPts As Integer = qryRow To qryMax
                         qryCrt &= IIf(qryCrt.Length <> 0, "|", "")
-                        qryCrt &= GeoPts(bldPts).Y.ToString & "," & GeoPts(bldPts).X.ToString
+                        qryCrt &= GeoPts(bldPts).Y.ToString(Globalization.CultureInfo.InvariantCulture) & "," & GeoPts(bldPts).X.ToString(Globalization.CultureInfo.InvariantCulture)
                     Next
                     Dim qryRes As String = DotNetSupp.GenSystem.WebProcess(ServiceUrl("OpenElevUrl", "https://api.open-elevation.com/api/v1/lookup") & "?locations=" & qryCrt)
                     If DotNetSupp.GenStrings.IsValid(qryRes) Then
@@ -146,7 +146,7 @@ Public Class ComWebElev
                 SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Evaluating: ", GeoPts.Count)
                 For Each usePnt As Point3d In GeoPts
                     Dim baseStr As String = ServiceUrl("UsgsUrl", "http://nationalmap.gov/epqs/pqs.php") & "?x=[x]&y=[y]&units=Meters&output=xml"
-                    Dim fullStr As String = baseStr.Replace("[x]", usePnt.X.ToString).Replace("[y]", usePnt.Y.ToString)
+                    Dim fullStr As String = baseStr.Replace("[x]", usePnt.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y]", usePnt.Y.ToString(Globalization.CultureInfo.InvariantCulture))
                     Dim xmlRes As String = DotNetSupp.GenSystem.WebProcess(fullStr)
                     If DotNetSupp.GenStrings.IsValid(xmlRes) Then
                         RtnLst.Add(DotNetSupp.GenStrings.ToDouble(DotNetSupp.GenStrings.Extract(xmlRes, "<Elevation>", "</Elevation>")))
@@ -237,6 +237,7 @@ Public Class ComWebElev
                         Next
                         useRlt -= rltHgt
                     Next
+                    imgTil.Dispose()
                 End If
             Next
         Next
