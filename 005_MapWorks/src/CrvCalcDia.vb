@@ -137,10 +137,12 @@ Public Class CrvCalcDia
                 Dim ImgAtt As New ImageAttributes()
                 ImgAtt.SetColorMatrix(ColMat)
                 g.DrawImage(CrvVue.InitialImage, New Rectangle(0, 0, CrvVue.InitialImage.Width, CrvVue.InitialImage.Height), 0, 0, CrvVue.InitialImage.Width, CrvVue.InitialImage.Height, GraphicsUnit.Pixel, ImgAtt)
+                ImgAtt.Dispose()
                 CrvVue.BackColor = Color.Black
                 CrvVue.BackgroundImageLayout = ImageLayout.Center
                 CrvVue.BackgroundImage = CType(InvImg.Clone, Image)
             End Using
+            InvImg.Dispose()
 
             'Set labels...
             LabLen.BackColor = Color.Black : LabLen.ForeColor = Color.LightSkyBlue
