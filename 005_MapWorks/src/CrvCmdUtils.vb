@@ -381,7 +381,7 @@ Public Module CrvCmdUtils
             ' their intersection, the vertex the arc sits in.
             If ExtMath.PntIntDirDir(CrvEnd1, CrdPnt1, CrvEnd2, AflPnt2, CrdPnt) = 0 Then
               '    Parallel so use halfway
-              If Math.Abs(ExtMath.Azimuth(CrvEnd1, CrdPnt1) - ExtMath.Azimuth(CrvEnd2, AflPnt2)) > 1.0 Then GenSystem.SwapWith(CrvEnd2, AflPnt2)
+              If Math.Abs(Math.IEEERemainder(ExtMath.Azimuth(CrvEnd1, CrdPnt1) - ExtMath.Azimuth(CrvEnd2, AflPnt2), 360.0)) > 1.0 Then GenSystem.SwapWith(CrvEnd2, AflPnt2)
               ' The swap above makes both segments run the same way. Halfway between the far ends
               ' and halfway between the near ends then gives two points on the line midway between
               ' them.
@@ -390,8 +390,8 @@ Public Module CrvCmdUtils
             Else
               ' After these two swaps each segment runs from its CrvEnd toward the intersection.
               ' Azimuths within 1 degree count as the same direction.
-              If Math.Abs(ExtMath.Azimuth(CrvEnd1, CrdPnt1) - ExtMath.Azimuth(CrvEnd1, CrdPnt)) > 1.0 Then GenSystem.SwapWith(CrvEnd1, CrdPnt1)
-              If Math.Abs(ExtMath.Azimuth(CrvEnd2, AflPnt2) - ExtMath.Azimuth(CrvEnd2, CrdPnt)) > 1.0 Then GenSystem.SwapWith(CrvEnd2, AflPnt2)
+              If Math.Abs(Math.IEEERemainder(ExtMath.Azimuth(CrvEnd1, CrdPnt1) - ExtMath.Azimuth(CrvEnd1, CrdPnt), 360.0)) > 1.0 Then GenSystem.SwapWith(CrvEnd1, CrdPnt1)
+              If Math.Abs(Math.IEEERemainder(ExtMath.Azimuth(CrvEnd2, AflPnt2) - ExtMath.Azimuth(CrvEnd2, CrdPnt), 360.0)) > 1.0 Then GenSystem.SwapWith(CrvEnd2, AflPnt2)
               Dim PntAng As Double = ExtMath.AngleInt(CrdPnt, CrvEnd1, CrvEnd2)
               ' When vertex, first end and second end do not turn clockwise, the segments are
               ' exchanged together with their picked points. This keeps the first segment on the
