@@ -15,6 +15,10 @@ Public Class DisOrdByLayer
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
             EchoString(ActEdt, "DS> Storing XRecord Dictionary ... ", False)
             GenSystem.DoEvents()
+            ' Stored orders deleted in the list are removed from the drawing.
+            For Each Key As String In XRecordKeys(ActDbs, DicNam)
+                If WrkDic.ContainsKey(Key) = False Then XRecordDelete(ActDbs, DicNam, Key)
+            Next
             For Each Itm As KeyValuePair(Of String, String) In WrkDic
                 Dim XreKey = Itm.Key
                 ' Each list is held as one comma-joined string, so a layer name is cut at every
@@ -128,7 +132,7 @@ Public Class DisOrdByLayer
                                     ValStr &= IIf(GenStrings.IsValid(ValStr), ",", "")
                                     ValStr &= RezAry(ItmNmr).Value
                                 Next
-                                WrkDic.Add(Key, ValStr)
+                                WrkDic(Key) = ValStr
                             End If
                         End If
                     Next
@@ -188,7 +192,7 @@ Public Class DisOrdByLayer
             Dim bt = CType(MdlDat.BlockTableId.GetObject(OpenMode.ForWrite), BlockTable)
             Dim btr = CType(bt(BlockTableRecord.ModelSpace).GetObject(OpenMode.ForWrite), BlockTableRecord)
             For Each ObjId As ObjectId In btr
-                Dim ThsEnt = CType(Trans.GetObject(ObjId, OpenMode.ForWrite), Entity)
+                Dim ThsEnt = CType(Trans.GetObject(ObjId, OpenMode.ForRead), Entity)
                 Dim StrTmp = ThsEnt.Layer
                 If Not (SrtLst.Contains(StrTmp)) Then
                     SrtLst.Add(StrTmp)
@@ -362,6 +366,7 @@ Public Class DisOrdByLayer
     End Sub
 
     Private Sub OrdLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles OrdLst.SelectedIndexChanged
+        If OrdLst.SelectedIndex < 0 Then Exit Sub
         LayLst.Items.Clear()
         ' Saved layers that still exist come first, checked, in their saved order, and repeats are
         ' skipped. Saved names that are no longer layers are dropped, so the next save omits them.
