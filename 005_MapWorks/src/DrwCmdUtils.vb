@@ -619,6 +619,8 @@ Module DrwCmdUtils
             'Options
             EchoString(ActEdt, $"DS> Extend [{sExtSeg}], Polygons [{sDrwPol}], Report [{sGenRep}], Trim [{sTrmSeg}]", True)
             Dim pneOpt As New PromptEntityOptions(vbNewLine & "DS> Boundary Polyline: ")
+            pneOpt.SetRejectMessage(vbNewLine & "DS> Must be a polyline.")
+            pneOpt.AddAllowedClass(GetType(Polyline), True)
             pneOpt.Keywords.Add("Extend")
             pneOpt.Keywords.Add("Polygons")
             pneOpt.Keywords.Add("Report")
@@ -814,6 +816,7 @@ Module DrwCmdUtils
                                         pntFLst = pOffLy.Points(New PointParms(dOfs))
                                     End If
                                 End If
+                                plyE.Erase()
                             Next
 
                             tm.Commit()
@@ -827,8 +830,11 @@ Module DrwCmdUtils
                     ZoomWindow(ActEdt, ex3.MinPoint, ex3.MaxPoint, 0.05F)
 
                     'Easier To Query Instead Of Change
+                    Dim oCmdEcho As Object = AcApp.GetSystemVariable("CMDECHO")
+                    Dim oNoMutt As Object = AcApp.GetSystemVariable("NOMUTT")
                     AcApp.SetSystemVariable("CMDECHO", 0)
                     AcApp.SetSystemVariable("NOMUTT", 1)
+                    Try
 
                     'Build Point List
                     Dim pLst As New List(Of Point3d)
@@ -860,8 +866,11 @@ Module DrwCmdUtils
                                             tm.AddNewlyCreatedDBObject(poly, True)
                                             ext3DLst.Add(poly.GeometricExtents)
                                             oIdPnt.Add(poly.ObjectId)
+                                        Else
+                                            poly.Dispose()
                                         End If
                                     Next
+                                    regObj.Dispose()
                                 ElseIf TypeOf oObj Is Polyline Then
                                     Dim poly As Polyline = oObj
                                     If ext3DLst.Contains(poly.GeometricExtents) = False Then
@@ -869,6 +878,8 @@ Module DrwCmdUtils
                                         tm.AddNewlyCreatedDBObject(poly, True)
                                         ext3DLst.Add(poly.GeometricExtents)
                                         oIdPnt.Add(poly.ObjectId)
+                                    Else
+                                        poly.Dispose()
                                     End If
                                 End If
                             Next
@@ -882,8 +893,10 @@ Module DrwCmdUtils
 
                     'Reset
                     ActEdt.ZoomPrevious()
-                    AcApp.SetSystemVariable("NOMUTT", 0)
-                    AcApp.SetSystemVariable("CMDECHO", 1)
+                    Finally
+                    AcApp.SetSystemVariable("NOMUTT", oNoMutt)
+                    AcApp.SetSystemVariable("CMDECHO", oCmdEcho)
+                    End Try
 
                     'Turn On Control Points
                     Using tm As Transaction = ActDbs.TransactionManager.StartTransaction
