@@ -81,6 +81,11 @@ Public Class DrwMapGrid
             DialogResult = Windows.Forms.DialogResult.None
             Exit Sub
         End If
+        If GenStrings.ToDouble(HorInt.Text) = 0 Or GenStrings.ToDouble(VerInt.Text) = 0 Then
+            MsgBox("Grid Interval Must Not Be Zero", Microsoft.VisualBasic.MsgBoxStyle.Exclamation, Text)
+            DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
+        End If
         Dim ValEb, ValNb, ValEt, ValNt, LinEs, LinSe, LinNs, LinNe As Double '       Line Defs
         ' All grid geometry is built relative to the lower-left window corner, so the block's own
         ' origin is that corner. A window from E 1000 to 1300 gives local X values 0 to 300, while
@@ -289,6 +294,7 @@ DrwNrt:         LinEs = Nth - WinNbg                                            
         ' prompts end.
         Call SupExtEditor.FormHide(SupExtEditor.ActEdt, Me, False)                   'Form Hide
         Dim SnpMod As Short = ActApp.GetSystemVariable("SNAPMODE")                   'Store Setting
+        Try
         Call ActApp.SetSystemVariable("SNAPMODE", CShort(1))                         'Turn Snap On
         ' Snap spacing is set to the two intervals, so the picked corners are a whole number of
         ' intervals apart.
@@ -311,9 +317,11 @@ DrwNrt:         LinEs = Nth - WinNbg                                            
                 HghNor.Text = Format(UpRgth.Value.Y, "0.00")                         'Northing Text
             End If                                                                   'Cancel
         End If                                                                       'Cancel
+        Finally
         ' Snap mode goes back to its stored value whether the picks succeed or are cancelled.
         Call ActApp.SetSystemVariable("SNAPMODE", SnpMod)                            'Restore
         Call SupExtEditor.FormShow(SupExtEditor.ActEdt, Me, False)                   'Form Show
+        End Try
     End Sub
     ''' <summary>
     ''' A disabled box takes the form's back colour so it reads as inactive; enabling it restores
