@@ -68,6 +68,7 @@ Public Sub Parking()
                         StaWid = DrwParkFrm.StaWid.Value
                         StrWid = DrwParkFrm.StrWid.Value
                     End If
+                    DrwParkFrm.Dispose()
                     DrwParkFrm = Nothing
                 Case "REPORT"
                     SupExtEditor.ActEdt().WriteMessage(vbLf & "DS> Select Parking Blocks ...")
@@ -204,10 +205,9 @@ Public Sub Parking()
                                     End If
                                 End If
                             Next
-                            ' Both lengths are rounded to whole numbers before the integer
-                            ' division. A 100 row with width 9 gives 11 stalls, or 22 for a double
-                            ' row.
-                            Dim StaCnt As Integer = CLng(RowLen) \ CLng(StaWid)
+                            ' The count is the number of whole steps in the row. A 100 row with
+                            ' 90° stalls of width 9 gives 11 stalls, or 22 for a double row.
+                            Dim StaCnt As Integer = CInt(Math.Floor(RowLen / RowAdj))
                             ' The area is row length times stall width: 100 × 9 = 900, or 1800 for
                             ' a double row.
                             Dim StaArea = RowLen * StaWid
