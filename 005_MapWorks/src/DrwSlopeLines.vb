@@ -51,9 +51,9 @@ Public Class DrwSlopeLines
           Dim StaEqu As Boolean = StaInc >= 0
 
           Dim StaVal As Double = StaBeg
-          ' Positive or zero spacing walks up from BegSta to EndSta and negative spacing walks
-          ' down. For example, 0 to 100 at 20 gives 0, 20, 40, 60, 80, 100.
-          While If(StaEqu, StaVal <= StaEnd, StaVal >= StaEnd)
+          ' Positive spacing walks up from BegSta to EndSta and negative spacing walks
+          ' down. Zero spacing adds no stations here. For example, 0 to 100 at 20 gives 0, 20, 40, 60, 80, 100.
+          While StaInc <> 0 AndAlso If(StaEqu, StaVal <= StaEnd, StaVal >= StaEnd)
             ' The check uses exact Double equality, so it only drops a station that exactly
             ' matches one already listed, such as the begin or end station added above.
             If Not StaLst.Contains(StaVal) Then StaLst.Add(StaVal)
@@ -282,6 +282,7 @@ Public Class DrwSlopeLines
     FormHide(ActEdt, Me, False)
     Dim PesOpt As New AcEdt.PromptEntityOptions(vbLf & "DS> Primary Object:")
     PesOpt.SetRejectMessage(vbLf & "DS> Selection Error !")
+    PesOpt.AddAllowedClass(GetType(AcDbs.Curve), False)
     Dim PerSel As AcEdt.PromptEntityResult = ActEdt.GetEntity(PesOpt)
     If PerSel.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
       PriOid = PerSel.ObjectId
@@ -302,6 +303,7 @@ Public Class DrwSlopeLines
     FormHide(ActEdt, Me, False)
     Dim PesOpt As New AcEdt.PromptEntityOptions(vbLf & "DS> Secondary Object:")
     PesOpt.SetRejectMessage(vbLf & "DS> Selection Error !")
+    PesOpt.AddAllowedClass(GetType(AcDbs.Curve), False)
     Dim PerSel As AcEdt.PromptEntityResult = ActEdt.GetEntity(PesOpt)
     If PerSel.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
       SecOid = PerSel.ObjectId
