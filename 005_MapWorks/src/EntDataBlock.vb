@@ -29,6 +29,7 @@ Public Class EntDataBlock
                             Dim ColDat As String = ColTrg.Substring(0, ColTrg.IndexOf("("))
                             Dim ColLst As String = ColTrg.Replace($"{ColDat}(", "").Replace(")", "")
                             Dim ColTyp As New List(Of String)(ColLst.Split(","))
+                            Dim ColNew As New List(Of String)(ColTyp)
 
                             Dim BlkTbl As BlockTableRecord = SupExtDatabase.ActDbs.BlockRecByName(ColSrc, OpenMode.ForRead)
                             Dim AttCol As New Dictionary(Of String, ObjectId)
@@ -38,17 +39,17 @@ Public Class EntDataBlock
                                 If TypeOf DbObj Is AttributeDefinition Then
                                     Dim AttDef As AttributeDefinition = DbObj
                                     AttCol.Add(AttDef.Tag, AttDef.ObjectId)
-                                    ' After this loop ColTyp holds only the fields the block has
-                                    ' no definition for yet; the reference loop below works only
-                                    ' on these names.
-                                    ColTyp.Remove(AttDef.Tag)
+                                    ' After this loop ColNew holds only the fields the block has
+                                    ' no definition for yet; ColTyp keeps all names for the
+                                    ' reference loop below.
+                                    ColNew.Remove(AttDef.Tag)
 
                                 End If
                             Next
 
                             ' The block record is opened for write only when there is a definition
                             ' to add.
-                            If ColTyp.Count > 0 Then
+                            If ColNew.Count > 0 Then
 
                                 BlkTbl.UpgradeOpen()
 
@@ -70,7 +71,7 @@ Public Class EntDataBlock
                                 ' of the block's contents.
                                 Dim BlkPos As Point3d = BlkExt.UpperRight(False)
 
-                                For Each ColNam As String In ColTyp
+                                For Each ColNam As String In ColNew
                                     Using AttDef As New AttributeDefinition
                                         AttDef.SetDatabaseDefaults()
                                         AttDef.ColorIndex = 0
@@ -82,7 +83,7 @@ Public Class EntDataBlock
                                         ' Each next definition is 1.2 × height lower, e.g. 1.2
                                         ' units for height 1.0; Z is set to 0.
                                         BlkPos = New Point3d(BlkPos.X, BlkPos.Y - (AttDef.Height * 1.2), 0)
-                                        ' Every name left in ColTyp gets an entry here, so the
+                                        ' Every name left in ColNew gets an entry here, so the
                                         ' lookup for a missing attribute below always finds its
                                         ' definition.
                                         AttCol.Add(ColNam, AttDef.ObjectId)
@@ -295,7 +296,7 @@ Public Class EntDataBlock
                             FwdGrd.Rows.Add(New Object() {ObjBlr.Name, $"{TblNam(0)}({DatFld.Joined(",")})"})
                             ObjNam.Add(ObjBlr.Name)
                         End If
-                        FwdDic.Add(ObjIdn, DatDic)
+                        FwdDic(ObjIdn) = DatDic
                     End If
                 Next
 
