@@ -87,7 +87,8 @@ Public Module EntDataCmds
                             curve.Erase()
                             curve.Dispose()
                         Catch ex As Exception
-
+                            SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Unable to break object: " & ex.Message, True)
+                            Exit Sub
                         End Try
                     End If
                 End If
@@ -182,7 +183,7 @@ Public Module EntDataCmds
 
                     'Remove Field Names
                     If rRes.StringResult = "Yes" Then
-                        EntityData.TableRemove(tables(0), id)
+                        EntityData.TableRemove(sTable, id)
                     ElseIf rRes.StringResult = "No" Then
                         ' Field names are kept and every value is blanked, e.g. {Name:"A",
                         ' Depth:"3"} becomes {Name:"", Depth:""}.
@@ -311,6 +312,7 @@ Public Module EntDataCmds
 
                 'Get Table List
                 Dim tables As List(Of String) = EntityData.TableList(id)
+                Dim added As New List(Of DBObject)
 
                 ' Each object has its own Try, so one that cannot be exploded leaves the rest of
                 ' the selection running and stays in the drawing.
@@ -331,6 +333,7 @@ Public Module EntDataCmds
                             ' needs as its target.
                             ms.AppendEntity(CType(newobj, Entity))
                             tr.AddNewlyCreatedDBObject(newobj, True)
+                            added.Add(newobj)
 
                             'Add Table Data
                             For Each table As String In tables
@@ -348,7 +351,10 @@ Public Module EntDataCmds
                     End If
 
                 Catch ex As Exception
-
+                    For Each obj As DBObject In added
+                        obj.Erase()
+                    Next
+                    SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Unable to explode object: " & ex.Message, True)
                 End Try
 
             Next
@@ -414,9 +420,8 @@ Public Module EntDataCmds
                             'Compare Key and Values
                             'Add ObjectID if Found
                             If Key Like fRes.StringResult AndAlso Value.ToUpper.Contains(vRes.StringResult.ToUpper) Then
-                                ' An object is added once for every matching field in every table,
-                                ' so the reported count can exceed the number of distinct objects.
-                                Serids.Add(id)
+                                ' An object is added only once, however many of its fields match.
+                                If Not Serids.Contains(id) Then Serids.Add(id)
                             End If
                         Next
                     End If
