@@ -196,7 +196,7 @@ Public Class EntDataCont
                                     ' Names that are not in the table are ignored. When two
                                     ' records share a name, the later one wins.
                                     For Each FldVal As TxtRec In TxtRecs
-                                        If FldDic.ContainsKey(FldVal.FldNam) Then
+                                        If FldVal.FldNam IsNot Nothing AndAlso FldDic.ContainsKey(FldVal.FldNam) Then
                                             FldDic(FldVal.FldNam) = FldVal.FldVal
                                             FndVal = True
                                         End If
