@@ -341,13 +341,13 @@ Public Class EntDataDraw
                                             If GenStrings.IsValid(StrRot) Then
                                                 If StrRot = "{ANGLE}" Then
                                                     If Pts.Count >= 2 Then
-                                                        Mtx.Rotation = GenMath.Rad2Deg(ExtMath.AngleMath(Pts(0), Pts(1)))
+                                                        Mtx.Rotation = ExtMath.AngleMath(Pts(0), Pts(1))
                                                     End If
                                                 Else
                                                     If StrRot.Length > 2 And StrRot.StartsWith("[") And StrRot.EndsWith("]") Then
                                                         Mtx.Rotation = Dic.Item(Mid(StrRot, 2, Len(StrRot) - 2))
                                                     Else
-                                                        Mtx.Rotation = StrRot
+                                                        Mtx.Rotation = Deg2Rad(ToDouble(StrRot))
                                                     End If
                                                 End If
                                             End If
