@@ -79,6 +79,11 @@ Public Class EntDataFloat
         'Remove add document event handler
         RemoveHandler Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.DocumentCreated, AddressOf DocCreated
 
+        'Remove selection event handlers from open documents
+        For Each acDoc As Document In Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager
+            RemoveHandler acDoc.ImpliedSelectionChanged, AddressOf SelChanged
+        Next
+
         'Save settings
         GenRegistry.RegPutValue("MapWorks", ObjKey, "SynAtt", SynAtt.Checked)
 
@@ -99,9 +104,11 @@ Public Class EntDataFloat
 
         'Set documents events for initial document
         With Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager
-            ' The document open when the panel loads was created earlier, so DocumentCreated never
-            ' fires for it.
-            AddDocEvents(.MdiActiveDocument)
+            ' The documents open when the panel loads were created earlier, so DocumentCreated never
+            ' fires for them.
+            For Each acDoc As Document In .Cast(Of Document)().ToList()
+                AddDocEvents(acDoc)
+            Next
         End With
 
         'Retrieve values from registry
@@ -147,13 +154,17 @@ Public Class EntDataFloat
                 'Check grid
                 If WrkGrd.Rows.Count > 0 Then
 
-                    ' Keys compare without case, so two rows whose names differ only in case make
-                    ' Add throw; add and insert refuse such names for the same reason.
+                    ' Keys compare without case and names are trimmed, so two rows whose names differ
+                    ' only in case or outer spaces are refused here, as add and insert refuse them.
                     Dim acDic As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
                     'Build dictionary and reset cells color
                     For J As Integer = 0 To WrkGrd.Rows.Count - 1
                         Dim sKey As String = WrkGrd.Rows(J).Cells(0).Value.ToString.Trim
+                        If acDic.ContainsKey(sKey) Then
+                            MsgBox("Field Already Exists: " & sKey, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Text)
+                            Exit Sub
+                        End If
                         Dim sVal As String = ""
                         ' A cell with no value is stored as an empty string.
                         If WrkGrd.Rows(J).Cells(1).Value <> Nothing Then sVal = WrkGrd.Rows(J).Cells(1).Value.ToString.Trim
@@ -227,7 +238,7 @@ Public Class EntDataFloat
 
             For J As Integer = 0 To WrkGrd.Rows.Count - 1
                 ' Same case-insensitive match the save dictionary uses.
-                If WrkGrd.Item(0, J).Value.ToString.ToUpper = FldNam.ToUpper Then
+                If WrkGrd.Item(0, J).Value.ToString.Trim.ToUpper = FldNam.Trim.ToUpper Then
                     Index = J
                     Exit For
                 End If
@@ -267,13 +278,16 @@ Public Class EntDataFloat
             Dim Index As Integer = -1
 
             For J As Integer = 0 To WrkGrd.Rows.Count - 1
-                If WrkGrd.Item(0, J).Value.ToString.ToUpper = FldNam.ToUpper Then
+                If WrkGrd.Item(0, J).Value.ToString.Trim.ToUpper = FldNam.Trim.ToUpper Then
                     Index = J
                     Exit For
                 End If
             Next
 
-            If Index = -1 Then
+            If Index = -1 AndAlso WrkGrd.CurrentRow Is Nothing Then
+                WrkGrd.Rows.Add(New Object() {FldNam, ""})
+                WrkGrd.FirstDisplayedScrollingRowIndex = WrkGrd.RowCount - 1
+            ElseIf Index = -1 Then
                 ' Inserting at the current row pushes it down one, so the new row sits at
                 ' CurrentRow.Index - 1; e.g. current row 3 becomes 4 and the new field is row 3.
                 WrkGrd.Rows.Insert(WrkGrd.CurrentRow.Index, 1)
