@@ -190,7 +190,7 @@ Public Class EntDataProp
         Using Tra As Transaction = ActDbs.TransactionManager.StartTransaction
             Dim FldLst As List(Of System.Data.DataColumn) = EntityData.FieldList(TblNam.Text)   'Collect Table Fields ...
 
-            Using TblCol As DataGridViewComboBoxColumn = WrkGrd.Columns("DatFld")
+            Dim TblCol As DataGridViewComboBoxColumn = WrkGrd.Columns("DatFld")
                 TblCol.Items.Clear()
 
                 For Each EntDatCol As System.Data.DataColumn In FldLst
@@ -198,15 +198,13 @@ Public Class EntDataProp
                 Next
 
                 TblCol.Sorted = True
-            End Using
 
             Tra.Commit()
         End Using
 
-        Using FldCol As DataGridViewComboBoxColumn = WrkGrd.Columns("ObjPrp")
+        Dim FldCol As DataGridViewComboBoxColumn = WrkGrd.Columns("ObjPrp")
             FldCol.Items.Clear()
             FldCol.Items.AddRange(New String() {"Color", "Diameter", "Elevation", "EndPointZ", "Layer", "Length2D", "Length3D", "Linetype", "NodeZ", "Radius", "StartPointZ", "Thickness"})
-        End Using
     End Sub
 
     Private Sub TbrPrt_Click(sender As Object, e As EventArgs) Handles TbrPrt.Click
