@@ -92,8 +92,8 @@ Public Class EntDataTable
                             Dim key As String = txt.Substring(0, idx)
                             Dim val As String = txt.Substring(idx + 1)
                             ' Keys compare ignoring case, so two columns whose names differ only
-                            ' by case make Add throw.
-                            ovr.Add(key, val)                       'Add to our list of overrides
+                            ' by case share one entry.
+                            ovr(key) = val                          'Add to our list of overrides
                         Next
                         Dim typ As Integer = dat(5 + has).Value     'Get Link(s) by type
                         Dim ids As String = dat(6 + has).Value      'Get associated linked object handle
@@ -103,13 +103,13 @@ Public Class EntDataTable
                             Case 1                          'All DxfTyp's in a group
                                 Dim gid As ObjectId = SupExtObjectId.ObjMix2Oid(ids)
                                 Dim gds As Dictionary(Of ObjectId, String) = SupExtDictionary.Reversed(GrpDic)
-                                If gds.ContainsKey(gid) Then LnkNam.Text = gds(gid)
                                 LnkGrp.Checked = True
+                                If gds.ContainsKey(gid) Then LnkNam.Text = gds(gid)
                             Case 2                          'All DxfTyp's in a Layer
                                 Dim lid As ObjectId = SupExtObjectId.ObjMix2Oid(ids)
                                 Dim lds As Dictionary(Of ObjectId, String) = SupExtDictionary.Reversed(LayDic)
-                                If lds.ContainsKey(lid) Then LnkNam.Text = lds(lid)
                                 LnkLay.Checked = True
+                                If lds.ContainsKey(lid) Then LnkNam.Text = lds(lid)
                         End Select
                     End If
 
@@ -119,6 +119,7 @@ Public Class EntDataTable
                 ' row, which serves as the reference row.
                 Dim hdr As Integer = HeaderRow(tbl)
                 Dim rfr As Integer = tbl.Rows.Count - 1
+                WrkGrd.Rows.Clear()
 
                 For col = 0 To tbl.Columns.Count - 1
                     Dim nam As String = tbl.Cells(hdr, col).TextString
@@ -382,7 +383,7 @@ Public Class EntDataTable
 
     Private Sub WrkGrd_CurrentCellDirtyStateChanged(sender As Object, e As EventArgs) Handles WrkGrd.CurrentCellDirtyStateChanged
         If WrkGrd.IsCurrentCellDirty Then
-            If WrkGrd.CurrentCell.RowIndex > 0 Then
+            If WrkGrd.CurrentCell.RowIndex >= 0 Then
                 ' Commits combo edits at once, so the type change is seen now rather than when the
                 ' cell is left.
                 WrkGrd.CommitEdit(DataGridViewDataErrorContexts.Commit)
