@@ -63,9 +63,13 @@ Module EntityData
             PmtSelRes = ActEdt.SelectAll(RegAppNamFlt)
             ' Value is Nothing when no object matches; the data set then stays without tables.
             If PmtSelRes.Value IsNot Nothing Then
-                ' Selected ids are appended to the list passed in, so the caller's list grows, and
-                ' an id passed in that also carries the data appears twice.
-                OidLst.AddRange(PmtSelRes.Value.GetObjectIds)
+                ' Selected ids are added to a copy of the list passed in, and an id that is
+                ' already in the list is not added again.
+                OidLst = New List(Of ObjectId)(OidLst)
+                Dim OidSet As New HashSet(Of ObjectId)(OidLst)
+                For Each SelOid As ObjectId In PmtSelRes.Value.GetObjectIds
+                    If OidSet.Add(SelOid) Then OidLst.Add(SelOid)
+                Next
                 '
                 DatTab = GetDataTable("XD¦" & XdaNam.ToUpper, OidLst, False)
                 RetVal.Tables.Add(DatTab)
@@ -329,7 +333,7 @@ Module EntityData
         Dim RetVal As Boolean
         RetVal = False
         Dim Ent As Entity
-        Ent = ObjOid.GetObject(OpenMode.ForWrite)
+        Ent = ObjOid.GetObject(OpenMode.ForRead)
         Dim Knd As String
         Knd = DatKey.Substring(0, 2)
         Dim SubKey As String
@@ -392,6 +396,7 @@ Module EntityData
                     End If
                 Next
                 Ent.SetExtended(XDatDic, XdaNam)
+                RetVal = True
 #End Region
         End Select
         Return RetVal
