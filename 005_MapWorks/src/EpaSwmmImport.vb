@@ -197,8 +197,10 @@ Partial Public Class EpaSwmmImport
         For Each ConPar As KeyValuePair(Of String, StringPair) In ConDic
           Dim incIds As New List(Of ObjectId)
           Dim VtxLst As New List(Of Point3d)
-          ' Both end nodes of every conduit must be in [COORDINATES], otherwise this lookup throws
-          ' a KeyNotFoundException.
+          ' A conduit is skipped unless both of its end nodes are in [COORDINATES].
+          If Not (CrdDic.ContainsKey(ConPar.Value.Item1) AndAlso CrdDic.ContainsKey(ConPar.Value.Item2)) Then
+            Continue For
+          End If
           VtxLst.Add(CrdDic(ConPar.Value.Item1))
           If VtxDic.ContainsKey(ConPar.Key) Then
             For Each VtxPnt As Point3d In VtxDic(ConPar.Key)
