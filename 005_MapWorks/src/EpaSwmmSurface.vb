@@ -19,6 +19,7 @@ Public Class EpaSwmmSurface
     ''' </summary>
     Private KeyDic As New Dictionary(Of String, Integer)
     Private StrLst As New List(Of String)
+    Private FrmTxt As String = ""
     Private ValLst As New List(Of String) From {"Node Summary", "Node Depth Summary", "Node Inflow Summary", "Node Surcharge Summary"}
 #Region "Main Form"
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
@@ -66,7 +67,7 @@ Public Class EpaSwmmSurface
                 If GenPts.Checked = True Then
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Posting Points to Drawing ... ", False)
                     GenSystem.DoEvents()
-                    Points.Add(MpwPnts, False, GenStrings.StripSpecial(Path.GetFileNameWithoutExtension(RepFil.Text), ""))
+                    Points.Add(MpwPnts, False, PntGrp.Text)
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Posting Points to Drawing ... Done.", True)
                     GenSystem.DoEvents()
                 End If
@@ -122,7 +123,7 @@ Public Class EpaSwmmSurface
             Select Case CType(SelFil.ShowDialog, MsgBoxResult)
                 Case DialogResult.OK
                     ReadInputFile(SelFil.FileName)
-                    Me.Text = Me.Text & " (" & PntGrd.RowCount & ") Points"
+                    Me.Text = FrmTxt & " (" & PntGrd.RowCount & ") Points"
                     InpFil.Text = SelFil.FileName
             End Select
         End Using
@@ -160,6 +161,7 @@ Public Class EpaSwmmSurface
         SurNam.Text = GenDateTime.DateTimeKey(Nothing)
         PntGrp.Text = SurNam.Text
         CalElv.Enabled = False
+        FrmTxt = Me.Text
     End Sub
     Private Sub RepSel_Click(sender As Object, e As EventArgs) Handles RepSel.Click
         Using SelFil As New OpenFileDialog
@@ -286,6 +288,7 @@ Public Class EpaSwmmSurface
             RawTxt.ResumeLayout()
             LinDic.Clear()
             SecLst.Items.Clear()
+            CalElv.Enabled = False
             ' Splitting on Environment.NewLine undoes AppendLine, so StrLst index i is line i of
             ' the file, counted from zero.
             StrLst = New List(Of String)(FilVar.ToString.Split(Environment.NewLine, StringSplitOptions.None))
