@@ -346,7 +346,7 @@ Public Class ExtCurveX
         ' PtsSol is only set by the point constructors; otherwise the list is empty.
         If PtsSol Then
             ' Solve.
-            Dim ArcAng As Double = Radius * 2 * ArcCosine((Radius - DesMio) / Radius)
+            Dim ArcAng As Double = Rad2Deg(2 * ArcCosine((Radius - DesMio) / Radius))
             ' EndAzi is unwrapped by 360 so stepping never crosses the 0/360 seam; this changes
             ' the public EndAzi field.
             If ClkWis Then
