@@ -37,7 +37,11 @@ Public Module ExtProperties
                 Dim aryKey As New List(Of String)(Itm.Key.Split("|"))
                 ' A column is created only the first time its name appears in a table. Its type
                 ' and caption come from the first entity that has it.
-                If Not DatTbl.Columns.Contains(aryKey(0)) Then
+                Dim colFnd As Boolean = False
+                For Each ColChk As DataColumn In DatTbl.Columns
+                    If String.Equals(ColChk.ColumnName, aryKey(0)) Then colFnd = True
+                Next
+                If Not colFnd Then
                     Dim DatCol As New DataColumn
                     DatCol.ColumnName = aryKey(0)
                     ' Add data type
@@ -251,6 +255,22 @@ Public Module ExtProperties
                                                     SupExtObjectId.CheckAdd(OidsChg, Oid)
                                                     ttlVal += 1
                                                 End If
+                                            Case "Boolean"
+                                                Dim curVal As Boolean = CallByName(Ent, prpNam, CallType.Get)
+                                                Dim nxtVal As Boolean = Row(tblIdx)
+                                                If nxtVal <> curVal Then
+                                                    CallByName(Ent, prpNam, CallType.Set, nxtVal)
+                                                    SupExtObjectId.CheckAdd(OidsChg, Oid)
+                                                    ttlVal += 1
+                                                End If
+                                            Case "Int32"
+                                                Dim curVal As Integer = CallByName(Ent, prpNam, CallType.Get)
+                                                Dim nxtVal As Integer = Row(tblIdx)
+                                                If nxtVal <> curVal Then
+                                                    CallByName(Ent, prpNam, CallType.Set, nxtVal)
+                                                    SupExtObjectId.CheckAdd(OidsChg, Oid)
+                                                    ttlVal += 1
+                                                End If
                                         End Select
                                     End If
 
@@ -258,8 +278,14 @@ Public Module ExtProperties
                                     Dim BlkRef As BlockReference = Ent
                                     Dim dctAtt = SupExtBlockRef.GetAttributes(BlkRef)
                                     If dctAtt.ContainsKey(prpNam) Then
-                                        dctAtt(prpNam) = Row(tblIdx).ToString
+                                        Dim curStr As String = If(dctAtt(prpNam) IsNot Nothing, dctAtt(prpNam).ToString, "")
+                                        Dim newStr As String = Row(tblIdx).ToString
+                                        dctAtt(prpNam) = newStr
                                         SupExtBlockRef.SetAttributes(BlkRef, dctAtt)
+                                        If Not newStr.Equals(curStr) Then
+                                            SupExtObjectId.CheckAdd(OidsChg, Oid)
+                                            ttlVal += 1
+                                        End If
                                     End If
                                 End If
                             End If
@@ -282,6 +308,7 @@ Public Module ExtProperties
         ' make changed Oids selected
         If OidsChg.Count > 0 Then SupExtEditor.SetSelection(SupExtEditor.ActEdt, OidsChg)
 
+        Succeeded = True
         Return Succeeded
     End Function
 
