@@ -14,6 +14,8 @@ Public Class ExtSelectCls
 
     Private IsInit As Boolean = True
     Private TagLst As New List(Of String)
+    ' Placeholder held in DesTxt between setup entries, so the next entry always changes the text.
+    Private Const NoDes As String = ChrW(&HFFFF)
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
         Me.DialogResult = DialogResult.OK
         Me.Close()
@@ -50,6 +52,8 @@ Public Class ExtSelectCls
             SelNon.Enabled = False
             SelAll.Enabled = False
         End If
+        ' Leading empty descriptions raise no change event while DesTxt is still empty.
+        If TagLst.Count < LstBox.Items.Count Then TagLst.InsertRange(0, Enumerable.Repeat("", LstBox.Items.Count - TagLst.Count))
         ' IsInit must be cleared before DesTxt is emptied, or the reset would be stored as a
         ' description.
         IsInit = False
@@ -72,7 +76,12 @@ Public Class ExtSelectCls
     End Sub
     Private Sub DesTxt_TextChanged(sender As Object, e As EventArgs) Handles DesTxt.TextChanged
         ' Stores descriptions only during setup. Later changes are display only.
-        If IsInit Then TagLst.Add(DesTxt.Text)
+        If IsInit Then
+            TagLst.Add(DesTxt.Text)
+            IsInit = False
+            DesTxt.Text = NoDes
+            IsInit = True
+        End If
     End Sub
 
     Public Sub SetDarkMode(UseBlu As Boolean)
