@@ -69,7 +69,7 @@ Partial Module FigCmdUtils
                                     Dim _TarAre As Double = _DblRes.Value
                                     ' When the target matches the current value within 1e-8, no
                                     ' transform is applied and the figure is left untouched.
-                                    If Not GenDouble.FuzzEqual(_TarAre, _CurAre, 10 ^ -8) Then
+                                    If Not GenDouble.FuzzEqual(_TarAre, _CurAre, 10 ^ -8) AndAlso Not _CurAre = 0 Then
                                         ' Area grows with the square of the scale factor, so the
                                         ' factor is the square root of the area ratio. For
                                         ' example, going from 100 to 400 gives a factor of 2.
@@ -131,8 +131,8 @@ Partial Module FigCmdUtils
                         ' vertex 3 with vertex 2 as base.
                         Dim _Remain As Double = _VerInd - Fix(_VerInd) : Dim _SndIdx As Integer : Dim _FstIdx As Integer
                         ' A pick exactly on a vertex moves that vertex and uses the previous
-                        ' vertex as the base.
-                        If _Remain = 0 Then
+                        ' vertex as the base, or the next vertex when it is the first one.
+                        If _Remain = 0 AndAlso Fix(_VerInd) > 0 Then
                             _SndIdx = Fix(_VerInd) - 0 : _FstIdx = Fix(_VerInd) - 1
                         ElseIf _Remain < 0.5 Then
                             _SndIdx = Fix(_VerInd) + 0 : _FstIdx = Fix(_VerInd) + 1
@@ -262,6 +262,8 @@ Partial Module FigCmdUtils
                         If _ValPrc Then
                             Using _Trans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                                 For Each _ObjIdeLoo As ObjectId In _SelRes.Value.GetObjectIds
+                                    ' Multilines pass the filter but are not curves, so they are skipped.
+                                    If Not TypeOf _ObjIdeLoo.GetObject(OpenMode.ForRead) Is Curve Then Continue For
                                     Dim _CurAre As Double = SupExtCurve.Area2D(_ObjIdeLoo.GetObject(OpenMode.ForRead))
                                     ' The figure is measured in plan. A minimum above the maximum
                                     ' selects nothing.
@@ -329,6 +331,8 @@ Partial Module FigCmdUtils
                         If _ValPrc Then
                             Using _Trans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                                 For Each _ObjIdeLoo As ObjectId In _SelRes.Value.GetObjectIds
+                                    ' Multilines pass the filter but are not curves, so they are skipped.
+                                    If Not TypeOf _ObjIdeLoo.GetObject(OpenMode.ForRead) Is Curve Then Continue For
                                     Dim _CurLen As Double = SupExtCurve.Length2D(_ObjIdeLoo.GetObject(OpenMode.ForRead))
                                     If _CurLen >= _LstElm1 AndAlso _CurLen <= _LstElm2 Then _ObjIdeColl.Add(_ObjIdeLoo)
                                 Next
@@ -382,8 +386,8 @@ Partial Module FigCmdUtils
                                                 ' A figure matches only when every vertex has the
                                                 ' same code, so a figure that straddles the surface
                                                 ' matches none of these three.
-                                                Case "Above" : If GenInteger.AllEquals(_CurSegRec, 1) Then _ObjIdeColl.Add(_ObjIdeLoo)
-                                                Case "Below" : If GenInteger.AllEquals(_CurSegRec, -1) Then _ObjIdeColl.Add(_ObjIdeLoo)
+                                                Case "Above" : If GenInteger.AllEquals(_CurSegRec, -1) Then _ObjIdeColl.Add(_ObjIdeLoo)
+                                                Case "Below" : If GenInteger.AllEquals(_CurSegRec, 1) Then _ObjIdeColl.Add(_ObjIdeLoo)
                                                 Case "Draped" : If GenInteger.AllEquals(_CurSegRec, 0) Then _ObjIdeColl.Add(_ObjIdeLoo)
                                             End Select
                                         End If
