@@ -117,6 +117,7 @@ Partial Module FigCmdUtils
 
         '--------------------------------------------------------------------------------------------------------get next location
         Dim NxtPntLst As New List(Of Point3d)
+        NxtPntLst.Add(New Point3d(StrPntRes.Value.X, StrPntRes.Value.Y, StrElvRes.Value))
 
         Dim NxtPntPmt As PromptPointOptions = New PromptPointOptions(vbCrLf & "DS> Next Location:")
         NxtPntPmt.AllowNone = True
