@@ -92,7 +92,9 @@ Partial Module FigCmdUtils
 								pAngOpt.BasePoint = Pt1
 								pAngOpt.UseBasePoint = True
 								Dim pAngRes As PromptDoubleResult = ActEdt.GetAngle(pAngOpt)
-								Ang = GenMath.Math2Azimuth(pAngRes.Value)
+								If pAngRes.Status = PromptStatus.OK Then
+									Ang = GenMath.Math2Azimuth(pAngRes.Value)
+								End If
 							Case "CLOSE"
 								Done = True
 								Op = 1
@@ -226,7 +228,9 @@ Partial Module FigCmdUtils
 								For Each VtxId As ObjectId In Fig2d
 									If VtxId.IsErased = False Then
 										Dim Vtx2d As Vertex2d = VtxId.GetObject(OpenMode.ForRead)
-										VtxCol.Add(Vtx2d.Position)
+										If Vtx2d.VertexType <> Vertex2dType.SplineCtlVertex Then
+											VtxCol.Add(Vtx2d.Position)
+										End If
 									End If
 								Next
 								Dim Fig2dN As Polyline = SupExtBlockRec.AddLwPolyline(ActSpc, VtxCol, Nothing)
@@ -375,7 +379,8 @@ Partial Module FigCmdUtils
 					Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
 						Dim BtrMs As BlockTableRecord = ModelSpace(ActDbs, OpenMode.ForWrite)
 						For Each ObjId As ObjectId In pSelRes.Value.GetObjectIds
-							Dim Fig As Curve = ObjId.GetObject(OpenMode.ForRead)
+							Dim Fig As Curve = TryCast(ObjId.GetObject(OpenMode.ForRead), Curve)
+							If Fig Is Nothing Then Continue For
 							Dim Ent As Entity = ObjId.GetObject(OpenMode.ForWrite)
 							' Keying by distance along the curve keeps vertices in station order.
 							' A point at a distance that is already present is dropped, so an
