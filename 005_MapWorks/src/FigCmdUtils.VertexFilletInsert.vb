@@ -263,9 +263,9 @@ Nested:
                                 '
                                 Dim Maximum As Double = Double.MinValue
                                 ' Keyed by plan distance along the figure so the rebuilt
-                                ' vertices come out in order. Add throws on a duplicate key,
-                                ' so a distance equal to an existing vertex's distance, such
-                                ' as 0.0 at the first vertex, fails.
+                                ' vertices come out in order. A distance equal to an existing
+                                ' vertex's distance, such as 0.0 at the first vertex, adds no
+                                ' new vertex.
                                 Dim Vertices As New SortedDictionary(Of Double, Vertex3d)
                                 Dim TObj As Autodesk.AutoCAD.DatabaseServices.Entity = BPEORes.ObjectId.GetObject(Autodesk.AutoCAD.DatabaseServices.OpenMode.ForWrite)
                                 Dim DBFig As List(Of Vertex3d) = GenFigures.GetData(TObj)
@@ -297,7 +297,7 @@ Nested:
                                     ' the figure's elevation; this relies on both curves
                                     ' sharing the same parameter ranges.
                                     Dim Insert As New Vertex3d(Curve.GetPointAtParameter(TParam))
-                                    Vertices.Add(PDRInsDis.Value, Insert)
+                                    If Not Vertices.ContainsKey(PDRInsDis.Value) Then Vertices.Add(PDRInsDis.Value, Insert)
                                     SupExtEditor.DrawDot(SupExtEditor.ActEdt, Insert.Point, 8)
                                     ' Vertex order now follows the sorted distances; the
                                     ' existing Vertex3d objects are reused.
@@ -401,7 +401,7 @@ Nested:
                                 ' elevation rather than the figure's.
                                 Dim TPoint2 As Autodesk.AutoCAD.Geometry.Point3d = Curve.GetPointAtDist(TDist2)
                                 SupExtEditor.DrawDot(SupExtEditor.ActEdt, TPoint2, 8)
-                                Vertices.Add(TDist2, New Vertex3d(TPoint2))
+                                If Not Vertices.ContainsKey(TDist2) Then Vertices.Add(TDist2, New Vertex3d(TPoint2))
                                 '
                                 DBFig.Clear()
                                 For Each Vertex In Vertices
