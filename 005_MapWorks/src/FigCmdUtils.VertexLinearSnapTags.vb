@@ -78,8 +78,10 @@ Partial Module FigCmdUtils
               ' as the azimuths.
               Dim az2 As Double = GenMath.AzimuthNormal(GenDouble.Add(Azimuth(P1, P0), 180))
               Dim az1 As Double = Azimuth(P1, P2)
+              Dim dAz As Double = Math.Abs(az2 - az1)
+              If dAz > 180 Then dAz = 360 - dAz
 
-              If GenDouble.FuzzEqual(az2, az1, pdr.Value) Then L.Add(i)
+              If GenDouble.FuzzEqual(dAz, 0, pdr.Value) Then L.Add(i)
 
             End If
 
@@ -344,6 +346,10 @@ Partial Module FigCmdUtils
               Dim typ() As Short = Nothing
               Dim dum() As Object = Nothing
               SupExtEntity.XdataGet(Mtx, g_s_XDAPPL, typ, dum)
+              If dum Is Nothing OrElse dum.Length < 3 Then
+                SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Selected Mtext Is Not A Tag !!!", True)
+                GoTo NextAction
+              End If
 
               'Get figure from extended data and determine the elevation from selected figure
               'for selected vertex in mtext. Note elevation is list from zero
