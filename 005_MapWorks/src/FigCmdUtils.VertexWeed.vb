@@ -74,6 +74,8 @@ Partial Module FigCmdUtils
                         Next
                         GenFigures.SetData(entObj, nwVtx)
                         stpWed += lstPnt.Count
+                    Else
+                        stpWed += lstPnt.Count
                     End If
                 Next
                 trx.Commit()
