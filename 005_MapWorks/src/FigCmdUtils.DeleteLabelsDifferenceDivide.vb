@@ -106,6 +106,8 @@ Partial Module FigCmdUtils
         SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
         Dim aSCP As String = "FigDifCmd"
         Dim aPrmt1 As New PromptEntityOptions(vbCrLf & "DS> Select Primary Figure:")
+        aPrmt1.SetRejectMessage(vbLf & "DS> Selection Error !")
+        aPrmt1.AddAllowedClass(GetType(Curve), False)
         Dim aFltTyp As New List(Of TypedValue)
         aFltTyp.Add(New TypedValue(DxfCode.Start, "ARC,LINE,MLINE,POLYLINE,LWPOLYLINE,SPLINE"))
         Dim aResSlc1 As PromptEntityResult = SupExtEditor.ActEdt.GetEntity(aPrmt1)
@@ -123,6 +125,8 @@ Partial Module FigCmdUtils
                 Select Case aRes.StringResult
                     Case "Figure"
                         Dim aPrmt2 As New PromptEntityOptions(vbCrLf & "DS> Select Secondary Figure:")
+                        aPrmt2.SetRejectMessage(vbLf & "DS> Selection Error !")
+                        aPrmt2.AddAllowedClass(GetType(Curve), False)
                         Dim aFltTyp2 As New List(Of TypedValue)
                         aFltTyp2.Add(New TypedValue(DxfCode.Start, "ARC,LINE,MLINE,POLYLINE,LWPOLYLINE,SPLINE"))
                         Dim aResSlc2 As PromptEntityResult = SupExtEditor.ActEdt.GetEntity(aPrmt2)
