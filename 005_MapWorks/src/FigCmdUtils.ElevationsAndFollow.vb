@@ -383,6 +383,8 @@ Partial Module FigCmdUtils
             ' pick was cancelled.
             SupExtEditor.DrawClear(SupExtEditor.ActEdt)
          End If
+
+         cadApp.SetSystemVariable("OSMODE", curOsmd)
       End If
 
    End Sub
