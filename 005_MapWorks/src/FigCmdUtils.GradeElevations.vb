@@ -20,7 +20,7 @@ Partial Module FigCmdUtils
         prE_Ent.SetRejectMessage(vbLf & "DS> Selection Error !")
         prE_Ent.AddAllowedClass(GetType(Polyline3d), True)
         prE_Ent.AddAllowedClass(GetType(Line), True)
-        prE_Ent.AddAllowedClass(GetType(Polyline3d), True)
+        prE_Ent.AddAllowedClass(GetType(Polyline), True)
         prE_Ent.AddAllowedClass(GetType(Spline), True)
 
         Dim prR_Ent As PromptEntityResult = ActEdt.GetEntity(prE_Ent)
