@@ -126,12 +126,12 @@ Partial Module FigCmdUtils
                     Else
                         arrLayIds(oEntWrk.Layer).Add(oIdeEnt)
                     End If
-                    intThi += arrLayIds.Count
+                    intThi += 1
                 Next
                 EchoString(ActEdt, "DS> Separating Object Layers ... Done.", True)
             Else
                 arrLayIds.Add("ALL", New List(Of ObjectId)(arrIdsWrk))
-                intThi += arrLayIds.Count
+                intThi += arrIdsWrk.Count
             End If
 
             '' Process each layer from first to last
@@ -259,6 +259,7 @@ Partial Module FigCmdUtils
                                 varIdeCur = 0
                             End If
                         Next
+                        If varIdeCur > 0 Then arrPnts.Add(arrPnts3dFul(varIdeImj))
                     Case "Elevation"
                         Dim oElvOpt As New PromptDoubleOptions(vbCrLf & "DS> Elevation:")
                         Dim oElvRes As PromptDoubleResult = ActEdt.GetDouble(oElvOpt)
