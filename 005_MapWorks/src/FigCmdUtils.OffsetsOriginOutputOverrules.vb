@@ -61,9 +61,11 @@ Partial Module FigCmdUtils
 
             For Each ObjId As AcDbMgd.ObjectId In slcRes.Value.GetObjectIds
 
-                ' The selection filter limits the picks to linework, so the cast to Curve relies
-                ' on it. GetObject needs the transaction opened above.
-                Dim curObj As AcDbMgd.Curve = ObjId.GetObject(AcDbMgd.OpenMode.ForRead)
+                ' The selection filter also admits multilines, which are not curves, so those
+                ' are skipped. GetObject needs the transaction opened above.
+                Dim curObj As AcDbMgd.Curve = TryCast(ObjId.GetObject(AcDbMgd.OpenMode.ForRead), AcDbMgd.Curve)
+
+                If curObj Is Nothing Then Continue For
 
                 ' "Both" makes two offsets per figure, one for each flow direction. Otherwise the
                 ' chosen keyword text is passed through unchanged.
@@ -183,7 +185,9 @@ Partial Module FigCmdUtils
 
                     Dim curNme As String = GenFigures.GetNameDesc(curObj).Item1
 
-                    Dim curCur As AcDbMgd.Curve = curObj
+                    Dim curCur As AcDbMgd.Curve = TryCast(curObj, AcDbMgd.Curve)
+
+                    If curCur Is Nothing Then Continue For
 
                     ' Each figure starts with a header row holding only its name. Its vertex rows
                     ' follow.
