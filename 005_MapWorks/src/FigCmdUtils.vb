@@ -13,6 +13,8 @@ Partial Module FigCmdUtils
 
         SupExtEditor.DrawClear(SupExtEditor.ActEdt)
         Dim prompt1 As New PromptEntityOptions(vbCrLf & "Select Segment:")
+        prompt1.SetRejectMessage(vbLf & "DS> Selection Error !")
+        prompt1.AddAllowedClass(GetType(Curve), False)
         Dim pte As PromptEntityResult = SupExtEditor.ActEdt.GetEntity(prompt1)
         If pte.Status <> PromptStatus.OK Then Exit Sub
 
@@ -47,8 +49,8 @@ Partial Module FigCmdUtils
                 SupExtEditor.DrawDot(SupExtEditor.ActEdt, verts(segKeys(1)).Point, 8)
 
                 SupExtEditor.DrawDot(SupExtEditor.ActEdt, verts(segKeys(3)).Point, 8)
-                SupExtEditor.DrawPointer(SupExtEditor.ActEdt, verts(segKeys(2)).Point, firAzm, 8)
-                SupExtEditor.DrawPointer(SupExtEditor.ActEdt, verts(segKeys(2)).Point, firAzm + 180, 8)
+                SupExtEditor.DrawPointer(SupExtEditor.ActEdt, verts(segKeys(2)).Point, secAzm, 8)
+                SupExtEditor.DrawPointer(SupExtEditor.ActEdt, verts(segKeys(2)).Point, secAzm + 180, 8)
                 SupExtEditor.DrawDot(SupExtEditor.ActEdt, verts(segKeys(2)).Point, 8)
             End If
 
@@ -193,7 +195,11 @@ Partial Module FigCmdUtils
                     Try
                         ' The region is built only as a test and disposed at once; any AutoCAD
                         ' runtime error while building it marks the figure.
-                        Region.CreateFromCurves(curves).Dispose()
+                        Using regions As DBObjectCollection = Region.CreateFromCurves(curves)
+                            For Each obj As DBObject In regions
+                                obj.Dispose()
+                            Next
+                        End Using
                     Catch ex As Autodesk.AutoCAD.Runtime.Exception
                         depict.Add(New KeyValuePair(Of String, Extents3d)("Region\PCheck\PFailed", ent.GeometricExtents))
                     End Try
@@ -248,7 +254,8 @@ Partial Module FigCmdUtils
                 ' later one fails.
                 Using trans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                     Dim ent As Entity = CType(oid.GetObject(OpenMode.ForRead), Entity)
-                    Dim crv As Curve = CType(ent, Curve)
+                    Dim crv As Curve = TryCast(ent, Curve)
+                    If crv Is Nothing Then Continue For
                     ' Break points fall at whole multiples of the distance up to the 2D length. A
                     ' 100-unit curve with distance 30 breaks at 30, 60 and 90, and a distance
                     ' longer than the curve adds no points.
@@ -297,6 +304,7 @@ Partial Module FigCmdUtils
                 If srfrec.ValRes Then
                     'Add Break at intersect of surfaces.
                     For Each oid As ObjectId In prosel.Value.GetObjectIds
+                        pnts.Clear()
                         Dim ent As Entity = CType(oid.GetObject(OpenMode.ForRead), Entity)
                         Dim verts As List(Of Point3d) = Vertex3dList.Points(GenFigures.GetData(ent))
                         For i As Integer = 0 To verts.Count - 2
