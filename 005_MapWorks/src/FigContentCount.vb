@@ -166,9 +166,14 @@ Public Class FigContentCount
                     ' The hex handle is the key into the "Handle" column of both data tables.
                     Dim FHnd As String = Fig.Handle.Value.ToString("X")
                     Dim FPts As List(Of Point3d) = SupExtEntity.Points(Fig.GetObject(OpenMode.ForRead), New PointParms(-1))
-                    ' Each figure must have a row in the figure table, because row (0) is read
-                    ' without a check. Figures that share a name are merged into one result row.
-                    Dim FNam As String = CStr(FigDat.Select("Handle = '" & FHnd & "'")(0).Item(FigFld.Text))
+                    ' Figures with no row in the figure table are skipped. Figures that share a
+                    ' name are merged into one result row.
+                    Dim FigRow() As System.Data.DataRow = FigDat.Select("Handle = '" & FHnd & "'")
+                    If FigRow.Length = 0 Then
+                        ProgressBump(ActEdt)
+                        Continue For
+                    End If
+                    Dim FNam As String = CStr(FigRow(0).Item(FigFld.Text))
 
                     For Each Con As ObjectId In ConCol
                         Dim CHnd As String = Con.Handle.Value.ToString("X")
