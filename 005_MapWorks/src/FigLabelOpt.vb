@@ -112,7 +112,11 @@ Public Class FigLabelOpt
         End If
 
 
-        If Not IsNumeric(MinVal.Text) OrElse Not IsNumeric(MaxVal.Text) Then
+        If Not IsNumeric(MinVal.Text) OrElse Not IsNumeric(MaxVal.Text) OrElse Not IsNumeric(IntVal.Text) Then
+            Return
+        End If
+
+        If ToDouble(IntVal.Text) = 0 Then
             Return
         End If
 
@@ -142,7 +146,7 @@ Public Class FigLabelOpt
 
             ' Progress is 0 at the min value and 1 at the max. With swatches 96 and 240 and a
             ' range of 10 to 50, the value 30 gives 0.5, so red is 96 + 144 × 0.5 = 168.
-            Dim dblProg As Double = (dblVal - dblMin) / (dblMax - dblMin)
+            Dim dblProg As Double = If(dblMax = dblMin, 0, (dblVal - dblMin) / (dblMax - dblMin))
 
             WrkGrd.Item(0, newRow).Value = dblVal.ToString("f2")
             WrkGrd.Item(1, newRow).Value = CType(iniClrMin.R + (dblClrRed * dblProg), Integer)
@@ -370,9 +374,9 @@ Public Class FigLabelOpt
             Dim RowOne As DataGridViewRow = CType(x, DataGridViewRow)
             Dim RowTwo As DataGridViewRow = CType(y, DataGridViewRow)
 
-            If RowOne.Cells(0).Value > RowTwo.Cells(0).Value Then
+            If CDbl(RowOne.Cells(0).Value) > CDbl(RowTwo.Cells(0).Value) Then
                 Return 1
-            ElseIf RowOne.Cells(0).Value < RowTwo.Cells(0).Value Then
+            ElseIf CDbl(RowOne.Cells(0).Value) < CDbl(RowTwo.Cells(0).Value) Then
                 Return -1
             Else
                 Return 0
