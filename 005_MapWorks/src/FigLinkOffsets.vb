@@ -114,7 +114,8 @@ Public Class FigLinkOffsets
                     Dim RetDbs As Database = ActDbs()
                     If HasAppId(RetDbs, "DSMW_FEALNKOFS") = True Then
 
-                        Dim XRgs As Array = ActFig.GetXDataForApplication("DSMW_FEALNKOFS").AsArray
+                        Dim XRbf As ResultBuffer = ActFig.GetXDataForApplication("DSMW_FEALNKOFS")
+                        Dim XRgs As Array = If(XRbf Is Nothing, New TypedValue() {}, XRbf.AsArray)
 
                         If XRgs.Length > 0 Then
 
@@ -201,7 +202,11 @@ Public Class FigLinkOffsets
 
                 Next
 
-                ATrUpd.Commit()
+                If OffLst.Count = WrkGrd.RowCount - 1 Then
+                    ATrUpd.Commit()
+                Else
+                    MsgBox("Offset Failed, No Changes Saved", MsgBoxStyle.Exclamation, Me.Text)
+                End If
 
             End Using
 
@@ -233,7 +238,7 @@ Public Class FigLinkOffsets
 
                         Dim HorVal As Double = CDbl(WrkGrd.Item(0, InxOne).Value)
                         Dim VerVal As Double = CDbl(WrkGrd.Item(1, InxOne).Value)
-                        If GenDouble.Add(HorVal, VerVal).Equals(0.0) = False Then
+                        If OffLst.Item(InxOne).IsNull = False Then
 
                             OffXdr.Add(New TypedValue(1040, HorVal))
                             OffXdr.Add(New TypedValue(1040, VerVal))
