@@ -20,7 +20,7 @@ Public Class FigSubdivide
         If BndPln.Checked Then
             SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", OidLst.Count)
             For Each Oid As ObjectId In OidLst
-                BndProcess(Oid)
+                If Not BndProcess(Oid) Then NonRec = True
                 SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
             Next
             SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
@@ -69,7 +69,7 @@ Public Class FigSubdivide
                                 ' BndProcess acts only on exactly four vertices, so the boundary's
                                 ' vertex cleanup has to run before it.
                                 SupExtPolyline.RemoveInline(PL)
-                                BndProcess(EntOidPst)
+                                If Not BndProcess(EntOidPst) Then NonRec = True
                             End If
                             Trn.Commit()
                         End Using
@@ -219,6 +219,8 @@ Public Class FigSubdivide
                         Next
                     Next
                 End If
+            Else
+                BndProcess = False
             End If
             Trn.Commit()
         End Using
@@ -274,7 +276,7 @@ Public Class FigSubdivide
         SupExtEditor.ActEdt.WriteMessage(vbLf & "DS> Select Figures ...")
         Dim Fltr As New List(Of TypedValue)
         ' Type 0 filters by entity name.
-        Fltr.Add(New TypedValue(0, "ARC,LINE,MLINE,POLYLINE,LWPOLYLINE,SPLINE"))
+        Fltr.Add(New TypedValue(0, "LWPOLYLINE"))
         Dim Filter As New SelectionFilter(Fltr.ToArray)
         Dim SsPrp As PromptSelectionResult
         SsPrp = SupExtEditor.ActEdt.GetSelection(Filter)
