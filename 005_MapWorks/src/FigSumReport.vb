@@ -75,7 +75,11 @@ Public Class FigSumReport
                 For Each FigNam As String In Me.FigLst.SelectedItems
                     Dim FigOid As ObjectId = NamDic(FigNam)
                     Dim FigEnt As Entity = CType(FigOid.GetObject(OpenMode.ForRead), Entity)
-                    FigExt.AddExtents(FigEnt.GeometricExtents)
+                    If FigLst.Count = 0 Then
+                        FigExt = FigEnt.GeometricExtents
+                    Else
+                        FigExt.AddExtents(FigEnt.GeometricExtents)
+                    End If
                     FigLst.Add(FigOid)
                 Next
                 SupExtEditor.FormHide(SupExtEditor.ActEdt(), Me, False)
@@ -151,7 +155,7 @@ Public Class FigSumReport
             ' Field keys listed here get text or integer columns; every other checked field gets a
             ' Double column.
             Dim IntLst As New List(Of String)({"FigVtxCnt:"})
-            Dim StrLst As New List(Of String)({"FigClsFlg:", "FigDesTxt:", "FigVtxDir:"})
+            Dim StrLst As New List(Of String)({"FigClsFlg:", "FigDesTxt:", "FigVtxDir:", "FigVtxClk:"})
             For LopFld As Integer = 0 To FldGrd.RowCount - 1
                 ' Grid columns are 0 key, 1 include toggle, 2 header.
                 If FldGrd.Item(1, LopFld).Value = True Then
@@ -195,7 +199,7 @@ Public Class FigSumReport
                             Select Case FldNam
                                 Case "FigDesTxt:"
                                     RowDtr.Item(FldGrd.Item(2, LopFld).Value) = FigPrp("FigDes").ToString
-                                Case "FigVtxDir:"
+                                Case "FigVtxDir:", "FigVtxClk:"
                                     RowDtr.Item(FldGrd.Item(2, LopFld).Value) = FigPrp("VtxClk").ToString
                                 Case "FigClsFlg:"
                                     RowDtr.Item(FldGrd.Item(2, LopFld).Value) = FigPrp("FigCls").ToString
@@ -379,8 +383,13 @@ Public Class FigSumReport
                         FigNam = GenDateTime.DateTimeKey(Nothing)
                         GenSystem.DoEvents()
                     End If
-                    ' Both Add calls throw on a name or id already present, so every list entry
-                    ' must be unique.
+                    ' A repeated name gets a numbered suffix, so every list entry is unique.
+                    Dim BasNam As String = FigNam
+                    Dim DupCnt As Integer = 1
+                    Do While NamDic.ContainsKey(FigNam)
+                        DupCnt += 1
+                        FigNam = BasNam & " (" & DupCnt & ")"
+                    Loop
                     NamDic.Add(FigNam, FigOid)
                     OidDic.Add(FigOid, FigNam)
                     FigLst.Items.Add(FigNam)
@@ -481,6 +490,10 @@ Public Class FigSumReport
 
     Private Sub TbrTbl_Click(sender As Object, e As EventArgs) Handles TbrTbl.Click
 
+        If RepTbl Is Nothing Then
+            MsgBox("No Report Data Generated", vbOKOnly + vbExclamation, Me.Text)
+            Return
+        End If
         SupExtEditor.FormHide(SupExtEditor.ActEdt(), Me, False)
         Using DtgTbl As New DataGridView
             GenDataGrid.FillFromData(DtgTbl, RepTbl)
