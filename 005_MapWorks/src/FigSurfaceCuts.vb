@@ -93,7 +93,11 @@ Public Class FigSurfaceCuts
                     Dim Ent As Entity = EntOid.GetObject(ForRead)
                     ' The extents grow to cover every selected figure, so a single zoom shows them
                     ' all.
-                    EntExt.AddExtents(Ent.GeometricExtents)
+                    If OidLst.Count = 0 Then
+                        EntExt = Ent.GeometricExtents
+                    Else
+                        EntExt.AddExtents(Ent.GeometricExtents)
+                    End If
                     OidLst.Add(EntOid)
                 Next
                 FormHide(ActEdt, Me, False)
@@ -131,10 +135,8 @@ Public Class FigSurfaceCuts
                     Dim Figure As Entity = FigOid.GetObject(ForRead)
                     Dim FigPts As List(Of Point3d) = SupExtEntity.Points(Figure, New PointParms(-1))
                     Dim NamDsc As StringPair = GetNameDesc(Figure)
-                    ' FigDsc is keyed by the name GetNameDesc returns, while FigDic is keyed by
-                    ' the list entry. Dictionary.Add throws if two selected figures give the same
-                    ' name.
-                    FigDsc.Add(NamDsc.Item1, NamDsc.Item2)
+                    ' FigDsc and FigDic are both keyed by the list entry, which is unique.
+                    FigDsc.Add(FigNam, NamDsc.Item2)
                     FigDic.Add(FigNam, FigPts)
                     StaLab.Text = "Evaluating Figure (" & FigNam & ") ... "
                     ' This lets the status label repaint while each figure is read.
@@ -276,9 +278,14 @@ Public Class FigSurfaceCuts
                             FigNam = DateTimeKey(Nothing)
                             DoEvents()
                         End If
-                        ' Dictionary.Add throws if two visible figures share a name. The list
-                        ' entry is the only way back to the ObjectId, so every name must be
-                        ' unique.
+                        ' A repeated name gets a numbered suffix. The list entry is the only way
+                        ' back to the ObjectId, so every name must be unique.
+                        Dim BasNam As String = FigNam
+                        Dim DupCnt As Integer = 1
+                        Do While NamDic.ContainsKey(FigNam)
+                            DupCnt += 1
+                            FigNam = BasNam & " (" & DupCnt & ")"
+                        Loop
                         NamDic.Add(FigNam, Oid)
                         OidDic.Add(Oid, FigNam)
                         FigLst.Items.Add(FigNam)
@@ -394,6 +401,10 @@ Public Class FigSurfaceCuts
     End Sub
 
     Private Sub TbrTbl_Click(sender As Object, e As EventArgs) Handles TbrTbl.Click
+        If RepTbl Is Nothing Then
+            MsgBox("No Report Data Generated", vbExclamation + vbOKOnly, Text)
+            Return
+        End If
         FormHide(ActEdt, Me, False)
         Using DatGrd As New DataGridView
             FillFromData(DatGrd, RepTbl)
