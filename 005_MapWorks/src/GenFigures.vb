@@ -123,7 +123,8 @@ Public Module GenFigures
                     ' spline point at the mid parameter. For a circular arc, bulge = sagitta /
                     ' (chord / 2). For example, chord 10 with the curve 2.5 off the chord midpoint
                     ' gives 0.5. The last vertex keeps bulge 0, and with fewer than two points the
-                    ' loop does not run.
+                    ' loop does not run. Control points are not on the curve, so they keep bulge 0.
+                    If Spl.HasFitData Then
                     For Idx As Integer = 0 To FigLst.Count - 2
                         Dim BegPnt As Point3d = FigLst(Idx + 0).Point
                         Dim BegPar As Double = Spl.GetParameterAtPoint(BegPnt)
@@ -147,6 +148,7 @@ Public Module GenFigures
 
                         FigLst(Idx).Bulge = Incng
                     Next
+                    End If
 
                 Case TypeOf Ent Is Trace
                     Dim Trc As Trace = DirectCast(Ent, Trace)
@@ -179,10 +181,11 @@ Public Module GenFigures
                 GetNameDesc = New StringPair(InsImg.Name(), "")
             Case Else
                 Dim ChkXdt As Dictionary(Of String, String) = SupExtEntity.GetExtended(ChkEnt, "DSMW_XDATA")
-                ' Only one value is taken. When NAME exists, the description stays empty.
+                ' Each value is taken when present.
                 If ChkXdt.ContainsKey("NAME") Then
                     GetNameDesc.Item1 = ChkXdt("NAME")
-                ElseIf ChkXdt.ContainsKey("DESC") Then
+                End If
+                If ChkXdt.ContainsKey("DESC") Then
                     GetNameDesc.Item2 = ChkXdt("DESC")
                 End If
         End Select
@@ -430,7 +433,20 @@ Public Module GenFigures
 
         Select Case PrcEnt.GetType.Name
             Case "Face"
-                SetElevList(DirectCast(PrcEnt, Face), ElvLst)
+                Dim Fce As Face = DirectCast(PrcEnt, Face)
+                Dim Pnts = SupExtFace.UniquePoints(Fce)
+                For VtxIdx As Short = 0 To 3
+                    Dim VtxPnt As Point3d = Fce.GetVertexAt(VtxIdx)
+                    Dim PntIdx As Integer = 0
+                    For Each Pnt As Point3d In Pnts
+                        If Pnt.IsEqualTo(VtxPnt) Then
+                            SetElevAbsolute(VtxPnt, ElvLst(PntIdx))
+                            Exit For
+                        End If
+                        PntIdx += 1
+                    Next
+                    Fce.SetVertexAt(VtxIdx, VtxPnt)
+                Next
 
             Case "Line"
                 Dim Lin As Line = DirectCast(PrcEnt, Line)
@@ -685,6 +701,7 @@ Public Module GenFigures
                         Next
                     Else
                         Dim VtxCnt As Integer = NewVtx.Count
+                        If Not FuzzEquals(Last(NewVtx).Point, First(AddFig).Point) Then VtxCnt += 1
 
                         For VtxIdx As Integer = 0 To AddFig.Count - 1
                             ' Without a meeting point, points are appended, skipping any that
@@ -699,8 +716,7 @@ Public Module GenFigures
                         If GenDouble.AllZero(BldLst) = False Then
                             For BldIdx As Integer = 0 To BldLst.Count - 1
                                 If Not BldLst(BldIdx).Equals(0.0) Then
-                                    NewVtx(VtxCnt - 1).Bulge = BldLst(BldIdx)
-                                    VtxCnt += 1
+                                    NewVtx(VtxCnt - 1 + BldIdx).Bulge = BldLst(BldIdx)
                                 End If
                             Next
                         End If
