@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
@@ -35,6 +36,8 @@ Public Module GenFileUtils
                 mSvFlDlg.FileName = Path.ChangeExtension(DwgFull(ActEdt), ".htm")
                 If mSvFlDlg.ShowDialog = DialogResult.OK Then
                     mFlNam = mSvFlDlg.FileName
+                Else
+                    mFlNam = ""
                 End If
                 mSvFlDlg.Dispose()
             Else
@@ -83,7 +86,7 @@ Public Module GenFileUtils
                         mStrWtr.WriteLine("wid = window.innerWidth * 0.97;")
                         ' Canvas height follows window width times the ratio, so the drawing keeps
                         ' its proportions at any window size.
-                        mStrWtr.WriteLine("hgt = wid * " & mHwRat.ToString & " * 0.97;")
+                        mStrWtr.WriteLine("hgt = wid * " & mHwRat.ToString(CultureInfo.InvariantCulture) & " * 0.97;")
                         mStrWtr.WriteLine("ctx.canvas.width = wid;")
                         mStrWtr.WriteLine("ctx.canvas.height = hgt;")
                         mStrWtr.WriteLine("ctx.fillStyle = '#" & mDefCol.ToHexSix & "';")
@@ -110,7 +113,7 @@ Public Module GenFileUtils
                                         ' of the extents. Example: maxY 300, height 100, margin 2,
                                         ' Y 250 gives (300 - 248) / 100 * 0.95 = 0.494.
                                         Dim mPty = CDbl(Math.Abs((mExtPnt.MaxPoint.Y - (mPntLst(mInd).Y - mMrjVal)) / mHgtVal)) * 0.95
-                                        mStrWtr.WriteLine("ctx." & mPthStr & "To(wid * " & mPtx.ToString("0.0000") & ",hgt * " & mPty.ToString("0.0000") & ");")
+                                        mStrWtr.WriteLine("ctx." & mPthStr & "To(wid * " & mPtx.ToString("0.0000", CultureInfo.InvariantCulture) & ",hgt * " & mPty.ToString("0.0000", CultureInfo.InvariantCulture) & ");")
                                     Next
                                     mStrWtr.WriteLine("ctx.closePath();")
                                 Next
@@ -120,7 +123,7 @@ Public Module GenFileUtils
                                         Dim mPthStr = CStr(IIf(mInd = 0, "move", "line"))
                                         Dim mPtx = CDbl(Math.Abs((mPntLst(mInd).X + mMrjVal - mExtPnt.MinPoint.X) / mWidVal)) * 0.95
                                         Dim mPty = CDbl(Math.Abs((mExtPnt.MaxPoint.Y - (mPntLst(mInd).Y - mMrjVal)) / mHgtVal)) * 0.95
-                                        mStrWtr.WriteLine("ctx." & mPthStr & "To(wid * " & mPtx.ToString("0.0000") & ",hgt * " & mPty.ToString("0.0000") & ");")
+                                        mStrWtr.WriteLine("ctx." & mPthStr & "To(wid * " & mPtx.ToString("0.0000", CultureInfo.InvariantCulture) & ",hgt * " & mPty.ToString("0.0000", CultureInfo.InvariantCulture) & ");")
                                     Next
                                     mStrWtr.WriteLine("ctx.closePath();")
                                 Next
@@ -131,7 +134,7 @@ Public Module GenFileUtils
                                 If Not mBdrCol.IsEmpty Then
                                     mStrWtr.WriteLine("ctx.strokeStyle = '#" & mBdrCol.ToHexSix & "';")
                                     ' Border width is scaled by 5 to canvas pixels.
-                                    mStrWtr.WriteLine("ctx.lineWidth = " & CStr(mGrfObj.BdrWid * 5) & ";")
+                                    mStrWtr.WriteLine("ctx.lineWidth = " & (mGrfObj.BdrWid * 5).ToString(CultureInfo.InvariantCulture) & ";")
                                     mStrWtr.WriteLine("ctx.stroke();")
                                 End If
 
@@ -142,7 +145,7 @@ Public Module GenFileUtils
                                         Dim mPthStr = CStr(IIf(mInd = 0, "move", "line"))
                                         Dim mPtx = CDbl(Math.Abs((mGrfObj.PntLst(mInd).X + mMrjVal - mExtPnt.MinPoint.X) / mWidVal)) * 0.95
                                         Dim mPty = CDbl(Math.Abs((mExtPnt.MaxPoint.Y - (mGrfObj.PntLst(mInd).Y - mMrjVal)) / mHgtVal)) * 0.95
-                                        mStrWtr.WriteLine("ctx." & mPthStr & "To(wid * " & mPtx.ToString("0.0000") & ",hgt * " & mPty.ToString("0.0000") & ");")
+                                        mStrWtr.WriteLine("ctx." & mPthStr & "To(wid * " & mPtx.ToString("0.0000", CultureInfo.InvariantCulture) & ",hgt * " & mPty.ToString("0.0000", CultureInfo.InvariantCulture) & ");")
                                     Next
                                     ' An open point list is closed only when its last point equals
                                     ' its first.
@@ -520,9 +523,9 @@ Public Module GenFileUtils
                                                 .PntLst.Add(mLocPts(mPntTxt.ToInteger() - 1))
                                             Next
                                         End With
-                                        ' Triangles get keys from the running dictionary count,
-                                        ' not entity numbers.
-                                        mObjDct.Add(mObjDct.Count, mNewObj)
+                                        ' Triangles get negative keys from the running dictionary
+                                        ' count, so they never meet positive entity numbers.
+                                        mObjDct.Add(-(mObjDct.Count + 1), mNewObj)
                                     Next
                                 End If
                             End If
