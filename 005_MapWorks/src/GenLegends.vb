@@ -140,6 +140,10 @@ Public Module GenLegends
                             ' A cancelled or failed sub-prompt leaves the value unchanged and
                             ' returns to the corner prompt.
                             If strRes.Status = PromptStatus.OK Then preStr = strRes.StringResult
+                        Case "Color"
+                            Dim intOpt As New PromptIntegerOptions(vbLf & "DS> Color Number:") With {.DefaultValue = preCol}
+                            Dim intRes As PromptIntegerResult = SupExtEditor.ActEdt().GetInteger(intOpt)
+                            If intRes.Status = PromptStatus.OK Then preCol = intRes.Value
                         Case "Height"
                             Dim douOpt As New PromptDoubleOptions(vbLf & "DS> Example Height:") With {.DefaultValue = preHgt}
                             Dim douRes As PromptDoubleResult = SupExtEditor.ActEdt().GetDouble(douOpt)
