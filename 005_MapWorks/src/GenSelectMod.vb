@@ -49,8 +49,9 @@ Public Module GenSelectMod
                     SelectItem &= St
                 Next
             End If
-            FrmSel = Nothing
         End If
+        FrmSel.Dispose()
+        FrmSel = Nothing
     End Function
 
     Public Function SelectItem(Title As String, StrDic As Dictionary(Of String, String), RetMul As Boolean) As String
@@ -90,7 +91,8 @@ Public Module GenSelectMod
                     SelectItem &= St
                 Next
             End If
-            FrmSel = Nothing
         End If
+        FrmSel.Dispose()
+        FrmSel = Nothing
     End Function
 End Module
