@@ -22,7 +22,7 @@ Public Class GenSymMan
                     SendCommand(ActEdt(), "_-Insert" & vbCr & SymFil & vbCr, False, True, True)
                 End If
             Catch ex As Exception
-                EchoString(ActEdt(), "DS> Unable To Set Focus to CAD Engine !!!", True)
+                EchoString(ActEdt(), "DS> " & ex.Message, True)
             End Try
         End If
     End Sub
@@ -112,7 +112,12 @@ Public Class GenSymMan
                 Dim DatTim As Date = Now
                 EchoString(ActEdt(), "DS> Downloading Library ... ", False)
                 GenSystem.DoEvents()
-                My.Computer.Network.DownloadFile(WebUrl, TmpFil)
+                Try
+                    My.Computer.Network.DownloadFile(WebUrl, TmpFil)
+                Catch ex As Exception
+                    EchoString(ActEdt(), "DS> " & ex.Message, True)
+                    Exit Sub
+                End Try
                 EchoString(ActEdt(), "DS> Downloading Library ... " & Now.Subtract(DatTim).TotalSeconds.ToString("0.000 Seconds"), True)
                 GenSystem.DoEvents()
                 If IO.File.Exists(TmpFil) Then
@@ -165,12 +170,20 @@ Public Class GenSymMan
         Dim SymScl As Single = SclFac.Text
         Dim DwgFil() As String = IO.Directory.GetFiles(SymFol & "\" & FolLst.Text, "*.dwg")
         FilGrd.SuspendLayout()
+        Dim OldImg As New List(Of Image)
+        For Each Row As DataGridViewRow In FilGrd.Rows
+            If Not Row.IsNewRow AndAlso TypeOf Row.Cells(0).Value Is Image Then OldImg.Add(CType(Row.Cells(0).Value, Image))
+        Next
         FilGrd.Rows.Clear()
+        For Each Img As Image In OldImg
+            Img.Dispose()
+        Next
         If DwgFil.Length > 0 Then
             For Each File In DwgFil
                 Dim DwgDat As DwgDataCls = DwgAllData(File, True)
                 If DwgDat.PrvBmp Is Nothing Then DwgDat.PrvBmp = New Bitmap(200, 100)
                 Dim PrvBmp As Bitmap = ScalePercent(DwgDat.PrvBmp, SymScl)
+                If PrvBmp IsNot DwgDat.PrvBmp Then DwgDat.PrvBmp.Dispose()
                 FilGrd.Rows.Add(PrvBmp, IO.Path.GetFileNameWithoutExtension(File))
                 FilGrd.Item(1, FilGrd.RowCount - 1).Tag = File
                 If PrvBmp IsNot Nothing Then FilGrd.Rows(FilGrd.RowCount - 1).Height = CInt(PrvBmp.Height * 1.15)
