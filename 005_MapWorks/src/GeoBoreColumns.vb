@@ -127,7 +127,7 @@ Public Class GeoBoreColumns
                     Dim LblPnt As New Point3d(0.0, BlkOrg + (LblSiz.Tag * 0.75), 0.0)
                     ' The MText codes give the name at twice the label height, then a new
                     ' paragraph with the top level at half height and two decimals.
-                    Dim LblCon As String = LabFnt + "\H2.0x;" + BorNam + "\P\H0.5x" + BlkOrg.ToString("F2")
+                    Dim LblCon As String = LabFnt + "\H2.0x;" + BorNam + "\P\H0.5x;" + BlkOrg.ToString("F2")
                     Dim DspOid As ObjectId = AddMtext(BlkBtr, LblPnt, 0.0, AttachmentPoint.BottomCenter, LblCon)
                     CType(DspOid.GetObject(OpenMode.ForWrite), MText).TextHeight = LblSiz.Tag
 
@@ -196,8 +196,8 @@ Public Class GeoBoreColumns
                         If GenStrings.IsValid(HatFil) Then
                             Dim PntCol As New List(Of Point3d)
                             PntCol.Add(New Point3d(BorMin, BotLvl, 0.0))
-                            PntCol.Add(New Point3d(BorMin, BotLvl + MidLvl, 0.0))
-                            PntCol.Add(New Point3d(BorMax, BotLvl + MidLvl, 0.0))
+                            PntCol.Add(New Point3d(BorMin, BotLvl - MidLvl, 0.0))
+                            PntCol.Add(New Point3d(BorMax, BotLvl - MidLvl, 0.0))
                             PntCol.Add(New Point3d(BorMax, BotLvl, 0.0))
                             Dim HatOid As Hatch = AddHatch(BlkBtr, PntCol, HatFil, HatScl, HatAng, False, False)
                             HatOid.LayerId = LayerAdd(ActDbs, HatLay, -1)
@@ -848,7 +848,7 @@ Public Class GeoBoreColumns
 
     Private Sub SeqSav_Click(sender As Object, e As EventArgs) Handles SeqSav.Click
 
-        Dim CreFil As SaveFileDialog = New SaveFileDialog()
+        Using CreFil As SaveFileDialog = New SaveFileDialog()
 
         '*** Initialise Form
 
@@ -887,6 +887,8 @@ Public Class GeoBoreColumns
             End Using
 
         End If
+
+        End Using
 
     End Sub
 
