@@ -45,7 +45,7 @@ Public Class GeoBoreEditor
     Private Sub BorGrd_KeyDown(sender As Object,
                                e As KeyEventArgs) Handles BorGrd.KeyDown
         ' Ctrl+Enter jumps to the first column of the next row.
-        If e.Control AndAlso e.KeyCode = Keys.Enter Then BorGrd.CurrentCell = BorGrd.Item(0, BorGrd.CurrentCell.RowIndex + 1)
+        If e.Control AndAlso e.KeyCode = Keys.Enter AndAlso BorGrd.CurrentCell.RowIndex < BorGrd.RowCount - 1 Then BorGrd.CurrentCell = BorGrd.Item(0, BorGrd.CurrentCell.RowIndex + 1)
     End Sub
     Private Sub BorLod_Click(sender As Object,
                              e As EventArgs) Handles BorLod.Click
@@ -233,9 +233,9 @@ Public Class GeoBoreEditor
     Private Sub ColDel_Click(sender As Object,
                              e As EventArgs) Handles ColDel.Click
         ' These columns are needed by the lookup and the recalculation, so they cannot be deleted.
-        Dim ColPro As New List(Of String)({"Code", "Thick", "Strata"})
+        Dim ColPro As New List(Of String)({"CODE", "THICK", "STRATA", "DEPTH", "ELEVATION"})
         Dim ColNam As String = BorGrd.Columns(BorGrd.CurrentCell.ColumnIndex).Name
-        If Not ColPro.Contains(ColNam) Then
+        If Not ColPro.Contains(ColNam.ToUpper) Then
             BorGrd.Columns.Remove(ColNam)
         Else
             MsgBox("Cannot Delete This Column", MsgBoxStyle.Exclamation, Text)
@@ -286,7 +286,7 @@ Public Class GeoBoreEditor
     End Sub
     Private Sub ColRgt_Click(sender As Object,
                              e As EventArgs) Handles ColRgt.Click
-        If BorGrd.CurrentCell.ColumnIndex < BorGrd.ColumnCount - 1 Then
+        If BorGrd.CurrentCell.ColumnIndex >= 7 AndAlso BorGrd.CurrentCell.ColumnIndex < BorGrd.ColumnCount - 1 Then
             Dim OldCol As DataGridViewColumn = BorGrd.Columns(BorGrd.CurrentCell.ColumnIndex)
             Dim NewCol As DataGridViewColumn = BorGrd.Columns(BorGrd.CurrentCell.ColumnIndex).Clone
             NewCol.Name = GenDateTime.DateTimeKey(Nothing)
@@ -416,7 +416,7 @@ Public Class GeoBoreEditor
         ' When starting part way down, the running depth continues from the row above instead of
         ' restarting at zero.
         If BegRow > 0 Then PntFrm = CDbl(BorGrd.Item(3, BegRow - 1).Value)              ' Fix Top-First First Row
-        Dim LocFrm As Double = CDbl(BorCol.Text)
+        Dim LocFrm As Double = GenStrings.ToDouble(BorCol.Text)
         ' The elevation likewise continues from the row above; only a recalculation from row 0
         ' starts at the collar.
         If BegRow > 0 Then LocFrm = CDbl(BorGrd.Item(4, BegRow - 1).Value)
