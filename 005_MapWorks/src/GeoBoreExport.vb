@@ -75,6 +75,7 @@ Public Class GeoBoreExport
             ProgressInit(ActEdt, "Processing: ", CorLst.SelectedItems.Count)
             ' Walks by index rather than over SelectedItems so holes are written in the list's
             ' sorted order.
+            Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
             For Ndx As Integer = 0 To CorLst.Items.Count - 1
                 If CorLst.GetSelected(Ndx) = True Then
                     Ins = CorLst.Items(Ndx) ' Block Name
@@ -130,6 +131,8 @@ Public Class GeoBoreExport
                     ProgressBump(ActEdt)
                 End If
             Next
+                Trans.Commit()
+            End Using
             ProgressStop(ActEdt)
 
             ' Create Excel Sheets from Tables
@@ -175,16 +178,16 @@ Public Class GeoBoreExport
                     ' These indexes follow the order of FmtLst's items; with no format chosen
                     ' nothing is written.
                     Case 0 ' CSV
-                        ' The folder text is joined without adding a separator, so it must end in
-                        ' one; "C:\Out\" gives "C:\Out\header.csv".
-                        GenDataTable.SaveCSV(FilHdr, FolVal.Text & "header.csv")
-                        GenDataTable.SaveCSV(FilHol, FolVal.Text & "borehole.csv")
+                        ' The folder text is joined with a separator added when it lacks one;
+                        ' "C:\Out" and "C:\Out\" both give "C:\Out\header.csv".
+                        GenDataTable.SaveCSV(FilHdr, System.IO.Path.Combine(FolVal.Text, "header.csv"))
+                        GenDataTable.SaveCSV(FilHol, System.IO.Path.Combine(FolVal.Text, "borehole.csv"))
                     Case 1 ' HTM
-                        GenDataTable.SaveHTML(FilHdr, FolVal.Text & "header.htm")
-                        GenDataTable.SaveHTML(FilHol, FolVal.Text & "borehole.htm")
+                        GenDataTable.SaveHTML(FilHdr, System.IO.Path.Combine(FolVal.Text, "header.htm"))
+                        GenDataTable.SaveHTML(FilHol, System.IO.Path.Combine(FolVal.Text, "borehole.htm"))
                     Case 2 ' XML
-                        GenDataTable.SaveXML(FilHdr, FolVal.Text & "header.xml")
-                        GenDataTable.SaveXML(FilHol, FolVal.Text & "borehole.xml")
+                        GenDataTable.SaveXML(FilHdr, System.IO.Path.Combine(FolVal.Text, "header.xml"))
+                        GenDataTable.SaveXML(FilHol, System.IO.Path.Combine(FolVal.Text, "borehole.xml"))
                 End Select
             End If
 
