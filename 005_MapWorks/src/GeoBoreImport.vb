@@ -247,7 +247,7 @@ Public Class GeoBoreImport
                 Next
                 ' With no sort argument, rows come back in geology-file order, and layers are
                 ' stacked top-down in that order.
-                Dim BorRows() As DataRow = BorGeo.Select(AscIds.Text & " = '" & BorRow(AscIds.Text) & "'")
+                Dim BorRows() As DataRow = BorGeo.Select(AscIds.Text & " = '" & BorId.Replace("'", "''") & "'")
                 If BorRows.Length > 0 Then
                     ' RefTop is the running depth below the collar, and RefBot is the running
                     ' elevation.
@@ -556,7 +556,7 @@ Public Class GeoBoreImport
 
                     Dim BorTbl As DataTable = NewBoreEmpty()
                     ' Layers are stacked in file order, and no sort by GEOL_TOP is applied.
-                    Dim BorRows() As DataRow = GeoTbl.Select("HOLE_ID = '" & BorId & "'")
+                    Dim BorRows() As DataRow = GeoTbl.Select("HOLE_ID = '" & BorId.Replace("'", "''") & "'")
                     If BorRows.Length > 0 Then
                         Dim RefTop As Double = 0
                         Dim RefBot As Double = BorLoc.Z
@@ -720,7 +720,7 @@ Public Class GeoBoreImport
                                 ' The sample table is filtered on the same name field as the point
                                 ' table, so that field must exist in both tables. Rows are sorted
                                 ' by top depth.
-                                Dim Filter As String = Me.GinNam.Text & " = '" & BorId & "'"
+                                Dim Filter As String = Me.GinNam.Text & " = '" & BorId.Replace("'", "''") & "'"
                                 Dim Sorter As String = Me.GinDep.Text & " ASC"
                                 Dim BorRows() As DataRow = SmpTbl.Select(Filter, Sorter)
                                 If BorRows.Length > 0 Then
@@ -736,7 +736,7 @@ Public Class GeoBoreImport
                                         ' 2.5.
                                         If RecTop.Length > 0 AndAlso RecBot.Length > 0 Then
                                             RecThk = CDbl(RecBot) - CDbl(RecTop)
-                                            Dim RecCod As String = GinRow.Item(Me.GinCod.Text)
+                                            Dim RecCod As String = GinRow.Item(Me.GinCod.Text).ToString
                                             If RecCod.Length = 0 Then RecCod = "???"
 
                                             Dim RecDes As String = ""
@@ -744,7 +744,7 @@ Public Class GeoBoreImport
                                             ' from a code-table row when exactly one code matches,
                                             ' and finally "NO DESCRIPTION".
                                             If Me.GinDes.Text.Length > 0 Then
-                                                RecDes = GinRow.Item(Me.GinDes.Text)
+                                                RecDes = GinRow.Item(Me.GinDes.Text).ToString
                                             ElseIf StrTbl IsNot Nothing Then
                                                 Dim StrRow() As DataRow = StrTbl.Select("Code = '" & RecCod & "'")
                                                 If StrRow.Length = 1 Then RecDes = StrRow(0).Item("Strata")
@@ -752,10 +752,10 @@ Public Class GeoBoreImport
                                             If RecDes.Length = 0 Then RecDes = "NO DESCRIPTION"
 
                                             Dim RecStr As String = ""
-                                            If Me.GinStr.Text.Length > 0 Then RecStr = GinRow.Item(Me.GinStr.Text)
+                                            If Me.GinStr.Text.Length > 0 Then RecStr = GinRow.Item(Me.GinStr.Text).ToString
 
                                             Dim RecCom As String = ""
-                                            If Me.GinCom.Text.Length > 0 Then RecCom = GinRow.Item(Me.GinCom.Text)
+                                            If Me.GinCom.Text.Length > 0 Then RecCom = GinRow.Item(Me.GinCom.Text).ToString
 
                                             Dim BorRow As DataRow = BorTbl.NewRow
                                             BorRow.Item("Code") = RecCod
