@@ -170,6 +170,7 @@ Module GeoBoreSupport
                 End If
                 Dim PriXrc As New Xrecord
                 If PntDic.Contains(PriRec) = True Then
+                    PriXrc.Dispose()
                     PriXrc = PntDic.GetAt(PriRec).GetObject(OpenMode.ForWrite)
                     PriXrc.Data = BorBuf
                 Else
@@ -178,6 +179,7 @@ Module GeoBoreSupport
                     ActTrn.AddNewlyCreatedDBObject(PriXrc, True)
                 End If
                 PriXrc.Dispose() : PntDic.Dispose()
+                SetSta = True
             End Using
         End Using
         Return SetSta
@@ -296,6 +298,7 @@ Module GeoBoreSupport
                 Dim PrcRec As cp20Record = Nothing
                 Dim FilNum As Integer = FreeFile()
                 FileOpen(FilNum, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
+                Try
                 ' The version block precedes the header in the binary file and must be read to
                 ' advance past it.
                 FileGet(FilNum, WrkHed)
@@ -371,8 +374,10 @@ Module GeoBoreSupport
                     TblRow("*") = PrcRec.Mark.ToString
                     HolDat.Rows.Add(TblRow)
                 Next
-                FileClose(FilNum)
                 ReadSta = True
+                Finally
+                    FileClose(FilNum)
+                End Try
             Case "3.0"
                 Using BorFil As New IO.StreamReader(FilNam, System.Text.Encoding.Default)
                     BorFil.ReadLine() : BorFil.ReadLine()
@@ -443,7 +448,8 @@ Module GeoBoreSupport
                 Dim RowLin As String = ""
                 Dim RowArr As Object() = TblRow.ItemArray
                 For FldIdx As Integer = 0 To RowArr.Length - 1
-                    Dim FldVal As String = RowArr(FldIdx)
+                    Dim FldVal As String = ""
+                    If Not IsDBNull(RowArr(FldIdx)) Then FldVal = CStr(RowArr(FldIdx))
                     RowLin &= IIf(RowLin.Length > 0, "¦", "")
                     RowLin &= FldVal
                 Next
@@ -485,7 +491,7 @@ Module GeoBoreSupport
                     ' Scales from files labelled "CorePro" are multiplied by ten, for example 0.5
                     ' becomes 5. StrataTablePut writes a "MapWorks" label, so saved tables are not
                     ' rescaled on reload.
-                    If HdrVer.StartsWith("CorePro") = True Then
+                    If HdrVer.StartsWith("CorePro") = True AndAlso Not IsDBNull(TblRow("Scale")) Then
                         TblRow("Scale") *= 10.0
                     End If
                     HolTbl.Rows.Add(TblRow)
