@@ -683,7 +683,7 @@ Public Class GridFile
                   End If
                   _NulVal = -32768
                   _PrjCod = IIf(OrtUnt > 100, OrtUnt.ToString, "")
-                  _DesStr = "Horz Units: " & Choose(OrgTyp, "Degrees", "Meters", "International Feet", "US Survey Feet")
+                  _DesStr = "Horz Units: " & Choose(OrgTyp + 1, "Degrees", "Meters", "International Feet", "US Survey Feet")
                End If
                BinRdr.Close()
             End Using
@@ -692,6 +692,7 @@ Public Class GridFile
          Case ".DT0", ".DT1"
             Dim nRowIndex As Long
             Dim nColIndex As Long
+            FileOpen(1, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
             Dim inputStr As String = InputString(1, 3)
             If inputStr = "UHL" Then
                Seek(1, 1)
@@ -706,9 +707,9 @@ Public Class GridFile
                _NumCol = Mid(inputStr, 286, 4)
                inputStr = InputString(1, 2700)
                Select Case Path.GetExtension(FilNam).ToUpper
-                  Case "DT0" : _CelWid = 1000 : _CelHgt = 1000
-                  Case "DT1" : _CelWid = 100 : _CelHgt = 100
-                  Case "DT2" : _CelWid = 30 : _CelHgt = 30
+                  Case ".DT0" : _CelWid = 1000 : _CelHgt = 1000
+                  Case ".DT1" : _CelWid = 100 : _CelHgt = 100
+                  Case ".DT2" : _CelWid = 30 : _CelHgt = 30
                End Select
                _MaxEas = _MinEas + (_CelWid * (_NumCol - 1))
                _MaxNor = _MinNor + (_CelHgt * (_NumRow - 1))
@@ -730,7 +731,7 @@ Public Class GridFile
                         Dim nVal As Int16
                         FileGet(1, lcheckSum)
                         FileGet(1, lColNum)
-                        For nRowIndex = 1 To _NumRow
+                        For nRowIndex = 0 To _NumRow - 1
                            FileGet(1, nVal)
                            nVal = GenConvert.EndianInt32(nVal)
                            _ElvDat(nRowIndex, nColIndex) = nVal
@@ -741,6 +742,7 @@ Public Class GridFile
                End If
             End If
 
+            FileClose(1)
             _ValSur = True 'set to indicate that the surface can be drawn
 
          Case ".E00" 'ARC/INFO
@@ -1031,8 +1033,8 @@ Public Class GridFile
                      _MaxEas = GenStrings.ToDouble(StrRdr.ReadLine)
                      _NumRow = GenStrings.ToInteger(StrRdr.ReadLine)
                      _NumCol = GenStrings.ToInteger(StrRdr.ReadLine)
-                     _CelHgt = (_MaxNor - _MinNor) / GenInteger.ToDouble(_NumCol)
-                     _CelWid = (_MaxEas - _MinEas) / GenInteger.ToDouble(_NumRow)
+                     _CelHgt = (_MaxNor - _MinNor) / GenInteger.ToDouble(_NumRow)
+                     _CelWid = (_MaxEas - _MinEas) / GenInteger.ToDouble(_NumCol)
                      _NumRow += 1
                      _NumCol += 1
                      _NulVal = -9999
@@ -1277,7 +1279,8 @@ Public Class GridFile
                                     ElvVal = BitConverter.ToSingle(buffer, index)
                                     If Not Single.IsNaN(ElvVal) Then
                                        _ElvDat(posRow, ElmPos) = ElvVal
-                                       _NulVal = Math.Min(_NulVal, ElvVal)
+                                    Else
+                                       _ElvDat(posRow, ElmPos) = _NulVal
                                     End If
                                     index += 4
                                     ElmPos += 1
@@ -1297,7 +1300,8 @@ Public Class GridFile
                                     ElvVal = BitConverter.ToDouble(buffer, index)
                                     If Not Double.IsNaN(ElvVal) Then
                                        _ElvDat(posRow, ElmPos) = ElvVal
-                                       _NulVal = Math.Min(_NulVal, ElvVal)
+                                    Else
+                                       _ElvDat(posRow, ElmPos) = _NulVal
                                     End If
                                     index += 8
                                     ElmPos += 1
