@@ -189,12 +189,12 @@ Public Class GridSurface
     _NumCol = CInt(SupExtExtents3d.Width(BoxExt) / TarSiz + 1)
     _CelHgt = TarSiz
     _CelWid = TarSiz
-    ' The extents are re-centred on the box centre and span NumRow*TarSiz, which is one cell more
-    ' than the node span. For example, 11 columns of 10 around centre 50 start at -5.
-    Dim lwrLfGrdN As Double = SupExtExtents3d.Center(BoxExt).Y - _NumRow * TarSiz * 0.5
-    Dim uprRhGrdN As Double = SupExtExtents3d.Center(BoxExt).Y + _NumRow * TarSiz * 0.5
-    Dim lwrLfGrdE As Double = SupExtExtents3d.Center(BoxExt).X - _NumCol * TarSiz * 0.5
-    Dim uprRhGrdE As Double = SupExtExtents3d.Center(BoxExt).X + _NumCol * TarSiz * 0.5
+    ' The extents are re-centred on the box centre and span (NumRow-1)*TarSiz, which is the node
+    ' span. For example, 11 columns of 10 around centre 50 start at 0.
+    Dim lwrLfGrdN As Double = SupExtExtents3d.Center(BoxExt).Y - (_NumRow - 1) * TarSiz * 0.5
+    Dim uprRhGrdN As Double = SupExtExtents3d.Center(BoxExt).Y + (_NumRow - 1) * TarSiz * 0.5
+    Dim lwrLfGrdE As Double = SupExtExtents3d.Center(BoxExt).X - (_NumCol - 1) * TarSiz * 0.5
+    Dim uprRhGrdE As Double = SupExtExtents3d.Center(BoxExt).X + (_NumCol - 1) * TarSiz * 0.5
     Dim lwrLfGrd As New Point3d(lwrLfGrdE, lwrLfGrdN, BoxExt.MinPoint.Z)
     Dim uprRhGrd As New Point3d(uprRhGrdE, uprRhGrdN, BoxExt.MaxPoint.Z)
     _ExtBox = New Extents3d(lwrLfGrd, uprRhGrd)
@@ -227,9 +227,9 @@ Public Class GridSurface
     _CelWid = UseHed.CelWid
     _CelHgt = UseHed.CelHgt
     _DatTim = UseHed.DatTim
-    ' AddPoint grows the existing extents rather than replacing them.
-    _ExtBox.AddPoint(New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin))
-    _ExtBox.AddPoint(New Point3d(UseHed.EasMax, UseHed.NorMax, UseHed.ElvMax))
+    ' The existing extents are replaced by the header's box.
+    _ExtBox = New Extents3d(New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin),
+                            New Point3d(UseHed.EasMax, UseHed.NorMax, UseHed.ElvMax))
     _NumRow = UseHed.NumRow
     _NumCol = UseHed.NumCol
     _Rotate = UseHed.Rotate
@@ -491,8 +491,8 @@ Public Class GridSurface
         'Reset the measures for the next node
         DisAcu = 0.0
         NelSum = 0.0
-        ' Nodes with no point inside SrcRad are written as -9999.
-        GrdElv = -9999
+        ' Nodes with no point inside SrcRad are written as NulVal.
+        GrdElv = _NulVal
         For Each TrgPnt As Point3d In PntLst
           'First check to see if the point falls within the
           'user selected radius
@@ -505,9 +505,9 @@ Public Class GridSurface
               'If point falls within the tolerance of the grid intersection
               'assume the value is correct and stop
               GrdElv = TrgPnt.Z
-              ' DisAcu of -1 marks that snap, so the weighted average below does not overwrite the
+              ' NelSum is cleared at that snap, so the weighted average below does not overwrite the
               ' snapped Z.
-              DisAcu = -1.0
+              NelSum = 0.0
               Exit For
             Else
               'If the trial point falls within the radius
@@ -526,8 +526,8 @@ Public Class GridSurface
 
         Next                              'Source point list
 
-        If DisAcu > -1.0 AndAlso NelSum > 0 Then GrdElv = DisAcu / NelSum
-        If GrdElv > -9999 Then
+        If NelSum > 0 Then GrdElv = DisAcu / NelSum
+        If GrdElv <> _NulVal Then
           MinElv = Math.Min(MinElv, GrdElv)
           MaxElv = Math.Max(MaxElv, GrdElv)
         End If
@@ -538,7 +538,7 @@ Public Class GridSurface
       SupExtEditor.ProgressBump(SupExtEditor.ActEdt)
     Next                                'Row Number
     SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
-    ' Only the Z range of the extents changes, and only nodes above -9999 feed it. Every node
+    ' Only the Z range of the extents changes, and only nodes other than NulVal feed it. Every node
     ' scans every point, so the cost is rows x columns x points.
     SupExtExtents3d.SetMinZ(_ExtBox, MinElv)
     SupExtExtents3d.SetMaxZ(_ExtBox, MaxElv)
