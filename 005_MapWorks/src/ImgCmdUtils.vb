@@ -383,6 +383,7 @@ Public Module ImgCmdUtils
                                 Dim TmpFil As String = Path.GetTempPath() & "tempfile.jpg"
                                 File.Copy(ImgFnm, TmpFil, True)
                                 Dim TmpImg As New Bitmap(TmpFil)
+                                Try
                                 ' EXIF GPS tags: 0 version, 18 datum, 1/2 latitude ref/value, 3/4
                                 ' longitude ref/value, 5/6 altitude ref/value, 17 image direction,
                                 ' 24 destination bearing. Types are 1 BYTE, 2 ASCII and 5
@@ -401,8 +402,10 @@ Public Module ImgCmdUtils
                                 ' The original is backed up before it is overwritten in place.
                                 GenSystem.BackupFile(ImgFnm, True)
                                 TmpImg.Save(ImgFnm)
+                                Finally
                                 TmpImg.Dispose()
                                 File.Delete(TmpFil)
+                                End Try
                                 GotCnt += 1
                             Else
                                 EchoString(ActEdt, "DS> (" & ImgFnm & ") No File Found", True)
@@ -572,7 +575,7 @@ Public Module ImgCmdUtils
                                 Dim ByaArr(0 To 7) As Byte
                                 Dim StrNum, StrDen As Integer
                                 If SetVal <> "NaN" Then
-                                    GenImage.RationalEstimate(Val(SetVal), StrNum, StrDen)
+                                    GenImage.RationalEstimate(CDbl(SetVal), StrNum, StrDen)
                                     Array.Copy(BitConverter.GetBytes(GenConvert.CInt32(StrNum)), 0, ByaArr, 0, 4)
                                     Array.Copy(BitConverter.GetBytes(GenConvert.CInt32(StrDen)), 0, ByaArr, 4, 4)
                                 End If
