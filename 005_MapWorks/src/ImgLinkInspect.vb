@@ -11,7 +11,8 @@ Public Class ImgLinkInspect
     Dim ObjKey As String = "ImgLnkIns"
 
     Private Sub DocCreated(sender As Object, e As DocumentCollectionEventArgs)
-        AddHandler Core.Application.DocumentManager.MdiActiveDocument.Editor.PointMonitor,
+        Dim NewDoc As Document = If(e IsNot Nothing, e.Document, Core.Application.DocumentManager.MdiActiveDocument)
+        AddHandler NewDoc.Editor.PointMonitor,
             AddressOf HoverCallBack
     End Sub
 
@@ -82,7 +83,9 @@ Public Class ImgLinkInspect
                 ' The error text is drawn on a bitmap the size of the picture box, centred in red.
                 If GenStrings.IsValid(ErrStr) Then
 
+                    Dim OldImg As Image = PicBox.Image
                     PicBox.Image = New Bitmap(PicBox.Width, PicBox.Height)
+                    If OldImg IsNot Nothing Then OldImg.Dispose()
 
                     Using gr As Graphics = Graphics.FromImage(PicBox.Image)
 
