@@ -30,6 +30,7 @@ Public Module GenMarshal
                 ' Get rid of Excel instances hanging in memory
                 If GenStrings.IsInvalid(pInst.MainWindowTitle) Or pInst.MainWindowTitle = "Microsoft Excel" Then
                     pInst.Kill()
+                    pInst.WaitForExit()
                 End If
             Next
         End If
