@@ -1122,7 +1122,7 @@ Partial Public Class MapFile
 
                     EchoString(ActEdt, "DS> [" & BasNam & "] Decompressing ... ", False)
                     TmpFil = Path.GetTempFileName()
-                    Using OriFil As FileStream = New FileStream(FilNam, FileMode.Open)
+                    Using OriFil As FileStream = New FileStream(FilNam, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                         Using DesFil As FileStream = File.Create(TmpFil)
                             Using DecStr As Compression.GZipStream = New Compression.GZipStream(OriFil, Compression.CompressionMode.Decompress)
                                 Dim Buffer(16384) As Byte
