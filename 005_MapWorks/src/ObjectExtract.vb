@@ -488,7 +488,7 @@ Module ObjectExtract
                         Next
                     Else
                         NewFnt.Bold = ThsFrg.FntBld
-                        NewFnt.Italic = ThsFrg.FntBld
+                        NewFnt.Italic = ThsFrg.FntIta
                         NewFnt.Name = ThsFrg.FntNam
                         NewFnt.BuildOutline(ThsFrg.TxtStr)
                         Dim CurGra = New GraphicInfo
