@@ -176,9 +176,10 @@ Public Class PntAddDiff
         If Res.Status = PromptStatus.OK Then
             Dim Oid As ObjectId = Res.ObjectId
             Using ActDbs.TransactionManager.StartTransaction
-                AliInf = Alignments.GetInfo(Oid)
+                Dim NewInf As Alignments.AlignInfo = Alignments.GetInfo(Oid)
                 ' The list text and echo change only when the pick resolves to a valid alignment.
-                If AliInf.HorOid.IsValid Then
+                If NewInf.HorOid.IsValid Then
+                    AliInf = NewInf
                     ' Setting Text on this DropDownList selects the matching entry, which runs
                     ' AliLst_SelectedIndexChanged and reloads AliInf by name.
                     AliLst.Text = AliInf.AliNam
