@@ -553,10 +553,11 @@ Public Class PntInqCompare
         If Res.Status = PromptStatus.OK Then
             Dim Oid As ObjectId = Res.ObjectId
             Using ST As Transaction = ActDbs.TransactionManager.StartTransaction
-                AliInf = Alignments.GetInfo(Oid)
+                Dim NewInf As Alignments.AlignInfo = Alignments.GetInfo(Oid)
                 ' Setting Text on the sorted drop-down list selects the matching entry. That
                 ' raises SelectedIndexChanged, which reloads AliInf and regenerates the report.
-                If AliInf.HorOid.IsValid Then
+                If NewInf.HorOid.IsValid Then
+                    AliInf = NewInf
                     AliLst.Text = AliInf.AliNam
                     EchoString(ActEdt, "DS> Alignment: " & AliInf.AliNam & " (" & AliInf.BegSta.ToString("0.00") & " > " & AliInf.EndSta.ToString("0.00") & ")", True)
                 End If
