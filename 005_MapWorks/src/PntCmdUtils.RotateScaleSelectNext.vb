@@ -478,11 +478,11 @@ Partial Public Module PntCmdUtils
                             If SurElv > -9999 Then
                                 Select Case CurSelSur.StringResult
                                     Case "Above"
-                                        ' Above picks points the surface is higher than, and Below
-                                        ' picks points the surface is lower than.
-                                        PicOpe = (SurElv > CurPnt.Elevation)
-                                    Case "Below"
+                                        ' Above picks points higher than the surface, and Below
+                                        ' picks points lower than the surface.
                                         PicOpe = (SurElv < CurPnt.Elevation)
+                                    Case "Below"
+                                        PicOpe = (SurElv > CurPnt.Elevation)
                                     Case "Equal"
                                         ' Equal allows a difference of 0.001.
                                         PicOpe = FuzzEqual(SurElv, CurPnt.Elevation, 0.001)
