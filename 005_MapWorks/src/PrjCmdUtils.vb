@@ -71,7 +71,7 @@ Public Module PrjCmdUtils
                     Dim Trn As Point3d = Project.TransformPoint(PrjFmt, DwgFmt, Ori)
                     ' The result is typed to the command line as "X,Y" followed by a carriage
                     ' return, the form a point prompt accepts.
-                    Dim Crd As String = Trn.X.ToString & "," & Trn.Y.ToString & vbCr
+                    Dim Crd As String = Trn.X.ToString(Globalization.CultureInfo.InvariantCulture) & "," & Trn.Y.ToString(Globalization.CultureInfo.InvariantCulture) & vbCr
 
                     ' Send The Command forward
                     SupExtEditor.SendCommand(SupExtEditor.ActEdt, Crd, False, True, True)
@@ -755,7 +755,7 @@ Public Module PrjCmdUtils
                             Dim GeoUri As String = GenRegistry.RegGetValue("MapWorks", RegKey, "SrvUrl", "https://nominatim.openstreetmap.org") & "/reverse?lat=[y]&lon=[x]&format=xml"
                             ' Latitude fills lat and longitude fills lon, so the pick is converted
                             ' to lat/long first.
-                            GeoUri = GeoUri.Replace("[x]", GeoPnt.X.ToString).Replace("[y]", GeoPnt.Y.ToString)
+                            GeoUri = GeoUri.Replace("[x]", GeoPnt.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y]", GeoPnt.Y.ToString(Globalization.CultureInfo.InvariantCulture))
                             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Obtaining Address Data ... ", False)
                             GenSystem.DoEvents()
 
@@ -1228,7 +1228,7 @@ Public Module PrjCmdUtils
                     Dim LocUri As String = "http://maps.google.com/maps?q=loc:[y],[x]"
                     ' The query takes latitude then longitude, so [y] comes before [x]. The same
                     ' order applies in every URL below.
-                    LocUri = LocUri.Replace("[x]", ValLoc.X).Replace("[y]", ValLoc.Y)
+                    LocUri = LocUri.Replace("[x]", ValLoc.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y]", ValLoc.Y.ToString(Globalization.CultureInfo.InvariantCulture))
 
                     ' Echo Message
                     SupExtEditor.EchoString(SupExtEditor.ActEdt, LocUri, True)
@@ -1257,8 +1257,8 @@ Public Module PrjCmdUtils
 
                             ' Setup the url
                             Dim LocUri As String = "http://maps.google.com?saddr=[y1],[x1]&daddr=[y2],[x2]"
-                            LocUri = LocUri.Replace("[x1]", GeoPn1.X).Replace("[y1]", GeoPn1.Y)
-                            LocUri = LocUri.Replace("[x2]", GeoPn2.X).Replace("[y2]", GeoPn2.Y)
+                            LocUri = LocUri.Replace("[x1]", GeoPn1.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y1]", GeoPn1.Y.ToString(Globalization.CultureInfo.InvariantCulture))
+                            LocUri = LocUri.Replace("[x2]", GeoPn2.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y2]", GeoPn2.Y.ToString(Globalization.CultureInfo.InvariantCulture))
 
                             ' Echo Message
                             SupExtEditor.EchoString(SupExtEditor.ActEdt, LocUri, True)
@@ -1282,7 +1282,7 @@ Public Module PrjCmdUtils
 
                         ' Setup the url
                         Dim LocUri As String = "http://maps.google.com/maps?q=loc:[y],[x]"
-                        LocUri = LocUri.Replace("[x]", ValLoc.X).Replace("[y]", ValLoc.Y)
+                        LocUri = LocUri.Replace("[x]", ValLoc.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y]", ValLoc.Y.ToString(Globalization.CultureInfo.InvariantCulture))
 
                         ' Echo Message
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, LocUri, True)
@@ -1320,8 +1320,8 @@ Public Module PrjCmdUtils
                             Dim LocUri As String = "https://www.google.com/maps/@?api=1&map_action=pano&viewpoint=[y],[x]&heading=[h]&pitch=0&fov=90"
                             ' Written with two decimals; the URL reads heading as degrees
                             ' clockwise from north.
-                            LocUri = LocUri.Replace("[h]", GenMath.Math2Azimuth(AngOpr.Value).ToString("F2"))
-                            LocUri = LocUri.Replace("[x]", ValLoc.X).Replace("[y]", ValLoc.Y)
+                            LocUri = LocUri.Replace("[h]", GenMath.Math2Azimuth(AngOpr.Value).ToString("F2", Globalization.CultureInfo.InvariantCulture))
+                            LocUri = LocUri.Replace("[x]", ValLoc.X.ToString(Globalization.CultureInfo.InvariantCulture)).Replace("[y]", ValLoc.Y.ToString(Globalization.CultureInfo.InvariantCulture))
 
                             ' Echo Message
                             SupExtEditor.EchoString(SupExtEditor.ActEdt, LocUri, True)
@@ -1427,7 +1427,7 @@ Public Module PrjCmdUtils
                                     ' Columns must follow the header: stop_lat is Y and stop_lon
                                     ' is X. Name and URL are wrapped in quotes, while ids and
                                     ' codes are not.
-                                    FleSto.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", GeoStp, StoCod, GenStrings.InQuotes(StoNme, """"), StoLoc.Y.ToString, StoLoc.X.ToString, GenStrings.InQuotes(StoUrl, """")))
+                                    FleSto.WriteLine(String.Format("{0},{1},{2},{3},{4},{5}", GeoStp, StoCod, GenStrings.InQuotes(StoNme, """"), StoLoc.Y.ToString(Globalization.CultureInfo.InvariantCulture), StoLoc.X.ToString(Globalization.CultureInfo.InvariantCulture), GenStrings.InQuotes(StoUrl, """")))
 
                                 Next
                                 FleSto.Close()
@@ -1468,7 +1468,7 @@ Public Module PrjCmdUtils
                                     For I As Integer = 0 To NewLst.Count - 1
                                         ' Sequence is 1-based: a three-vertex polyline yields 1,
                                         ' 2, 3.
-                                        FleSha.WriteLine(String.Format("{0},{1},{2},{3}", ShaId, NewLst(I).X.ToString, NewLst(I).Y.ToString, GenInteger.Add(I, 1).ToString))
+                                        FleSha.WriteLine(String.Format("{0},{1},{2},{3}", ShaId, NewLst(I).X.ToString(Globalization.CultureInfo.InvariantCulture), NewLst(I).Y.ToString(Globalization.CultureInfo.InvariantCulture), GenInteger.Add(I, 1).ToString))
                                     Next
 
                                 Next
@@ -1868,10 +1868,10 @@ Public Module PrjCmdUtils
 
         ' Prepare the window
         Dim OsmUrl As String = "http://www.openstreetmap.org/index.html"
-        OsmUrl &= "?minlat=" & LowLim.Y.ToString
-        OsmUrl &= "&minlon=" & LowLim.X.ToString
-        OsmUrl &= "&maxlat=" & HigLim.Y.ToString
-        OsmUrl &= "&maxlon=" & HigLim.X.ToString
+        OsmUrl &= "?minlat=" & LowLim.Y.ToString(Globalization.CultureInfo.InvariantCulture)
+        OsmUrl &= "&minlon=" & LowLim.X.ToString(Globalization.CultureInfo.InvariantCulture)
+        OsmUrl &= "&maxlat=" & HigLim.Y.ToString(Globalization.CultureInfo.InvariantCulture)
+        OsmUrl &= "&maxlon=" & HigLim.X.ToString(Globalization.CultureInfo.InvariantCulture)
         OsmUrl &= "&box=yes"
 
         ' Lauch it
