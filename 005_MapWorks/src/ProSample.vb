@@ -279,6 +279,11 @@ Public Class ProSample
 
         Dim WrkNam As String, WrkTim As DateTime
 
+        If ToDouble(SmpDis.Text) = 0 Then
+            MsgBox("Sample Distance Must Be Greater Than Zero", vbExclamation, Text)
+            Exit Sub
+        End If
+
         WrkCol.Clear()
         DrwLst.Clear()
         ' Starting at the opposite extremes lets the first kept sample set both bounds.
