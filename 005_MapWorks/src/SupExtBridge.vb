@@ -151,8 +151,8 @@ Public Module SupExtBridge
         RetLst = New List(Of Polyline)
         FrgLst = SupExtText.ToFragments(MtxObj)
 
-        Using VecFnt As New DotNetSupp.GenVectFont
-            For Each FrgObj In FrgLst
+        For Each FrgObj In FrgLst
+            Using VecFnt As New DotNetSupp.GenVectFont
                 VecFnt.Align = FrgObj.AliVal
                 VecFnt.Height = FrgObj.TxtHgt
                 VecFnt.Location = SupExtBridge.ToPointX(FrgObj.LocPnt)
@@ -180,8 +180,8 @@ Public Module SupExtBridge
                     PlyObj.Closed = ClsFlg
                     RetLst.Add(PlyObj)
                 Next
-            Next
-        End Using
+            End Using
+        Next
 
         Return RetLst
 
