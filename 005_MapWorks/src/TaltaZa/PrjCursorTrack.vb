@@ -168,8 +168,9 @@ Public Class PrjCursorTrack
 
     Private Sub DocCreated(sender As Object, e As DocumentCollectionEventArgs)
         '  Capture document events
-        AddHandler Core.Application.DocumentManager.MdiActiveDocument.CommandEnded, AddressOf DocCommandEnded
-        AddHandler Core.Application.DocumentManager.MdiActiveDocument.Editor.PointMonitor, AddressOf HoverCallBack
+        Dim NewDoc As Document = If(e IsNot Nothing, e.Document, Core.Application.DocumentManager.MdiActiveDocument)
+        AddHandler NewDoc.CommandEnded, AddressOf DocCommandEnded
+        AddHandler NewDoc.Editor.PointMonitor, AddressOf HoverCallBack
         Me.Enabled = True
     End Sub
 
