@@ -297,17 +297,17 @@ Namespace Global.MapWorks
 
     <System.Runtime.CompilerServices.Extension()>
     Public Function ToStringXY(CnvPnt As Point3d, Optional FmtStr As String = "") As String
-      Return CnvPnt.X.ToString(FmtStr) & "," & CnvPnt.Y.ToString(FmtStr)
+      Return CnvPnt.X.ToString(FmtStr, Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.Y.ToString(FmtStr, Globalization.CultureInfo.InvariantCulture)
     End Function
 
     <System.Runtime.CompilerServices.Extension()>
     Public Function ToStringXYZ(CnvPnt As Point3d, Optional FmtStr As String = "") As String
-      Return CnvPnt.X.ToString(FmtStr) & "," & CnvPnt.Y.ToString(FmtStr) & "," & CnvPnt.Z.ToString(FmtStr)
+      Return CnvPnt.X.ToString(FmtStr, Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.Y.ToString(FmtStr, Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.Z.ToString(FmtStr, Globalization.CultureInfo.InvariantCulture)
     End Function
 
     <System.Runtime.CompilerServices.Extension()>
     Public Function ToStringYX(CnvPnt As Point3d) As String
-      Return CnvPnt.Y.ToString & "," & CnvPnt.X.ToString
+      Return CnvPnt.Y.ToString(Globalization.CultureInfo.InvariantCulture) & "," & CnvPnt.X.ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Public Function WhichSide(ChkPnt As Point3d, BegPnt As Point3d, EndPnt As Point3d) As Integer
