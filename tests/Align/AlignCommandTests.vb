@@ -52,8 +52,8 @@ Namespace Align
         <Fact>
         Public Sub AliLabOfsInsertsStationOffsetLabels()
             Dim Res As Run.Result = Acad(Road, {"AliLabOfs", "50,0", "50,10", "150,20", "", "LIST"})
-            Assert.Contains("text ""10+50.00""; ATTRIB  layer 0  text ""-10.00""", Res.Output)
-            Assert.Contains("text ""11+49.50""; ATTRIB  layer 0  text ""21.21""", Res.Output)
+            Assert.Contains("text ""10+50.00""; ATTRIB  layer 0  text ""-10.0000""", Res.Output)
+            Assert.Contains("text ""11+49.50""; ATTRIB  layer 0  text ""21.2132""", Res.Output)
         End Sub
 
         <Fact>
@@ -148,6 +148,17 @@ Namespace Align
             Assert.Contains("atts = [ATTRIB  layer 0  text ""11""; ATTRIB  layer 0  text ""00""]", Res.Output)
             Assert.Matches("block AliMinMrk(\s+\w+ = [^\n]*)*?\s+pos = \(50,0,0\)", Res.Output)
             Assert.Contains("xdata = (1001,DSMW_CENLABEL) (1005,23)", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub AliStaCenAndAliPntAddTakeEachStationOnce()
+            ' The alignment begins at 1000, a multiple of the minor interval: one major marker there, not two.
+            Dim Res As Run.Result = Acad(Road, {"AliStaCen", ">set MajInt 100", ">set MinInt 50", ">click Accept", "LIST"})
+            Assert.Equal(1, Count(Res.Output, "block AliMajCen(\s+\w+ = [^\n]*)*?\s+pos = \(0,0,0\)"))
+            ' A station increment of 0 (the control allows it) is refused instead of stepping forever.
+            Res = Acad(Road, {"AliPntAdd", ">set StaInc 0", ">set OfsTxt 10", ">click OfsAdd", ">click Accept", ">click OK", ">close", "LIST"})
+            Assert.Contains("Station Increment Must Be Greater Than Zero", Res.Output)
+            Assert.Equal(0, Count(Res.Output, "^INSERT .* block SurveyPoint"))
         End Sub
 
     End Class

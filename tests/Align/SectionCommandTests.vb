@@ -168,6 +168,15 @@ Namespace Align
         End Sub
 
         <Fact>
+        Public Sub ProSmpSurRefusesAZeroSampleDistance()
+            ' A zero distance is refused instead of stepping the stations forever; 10 then samples as usual.
+            Dim Res As Run.Result = Acad(Tin, {"ProSmpSur", ">set SmpDis 0", ">check DrwPts on", ">click PikPts", "0,0", "0,100", ">click OK",
+                                               ">set SmpDis 10", ">click PikPts", "0,0", "0,100", ">click Accept", "500,500", "LIST"})
+            Assert.Contains("Sample Distance Must Be Greater Than Zero", Res.Output)
+            Assert.Contains("pos = (0,50,105)", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub SecSmpLidSectionsALidarFileAlongTheSampleLines()
             Dim Dir As String = Run.TempDir()
             Dim Pts As New List(Of LidarCommandTests.LasPoint)

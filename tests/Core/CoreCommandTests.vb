@@ -69,6 +69,27 @@ Namespace CoreTests
         End Sub
 
         <Fact>
+        Public Sub AppSetDiaSavesADescriptionRowWithAnEmptyReplace()
+            ' A new row whose Replace cell was never touched holds no value; OK and export still write the row.
+            Dim Tmp As String = Run.TempDir()
+            Dim DrtFil As String = Path.Combine(Run.BinDir(), "Data", "default.drt")
+            Dim OldDrt As String = If(File.Exists(DrtFil), File.ReadAllText(DrtFil), Nothing)
+            Dim OldHome As String = Environment.GetEnvironmentVariable("HOME")
+            Try
+                Environment.SetEnvironmentVariable("HOME", Tmp)
+                Dim Res As Run.Result = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 0 0 CL", ">click Accept"), Tmp)
+                Assert.Equal(0, Res.ExitCode)
+                Dim BakFil As String = Path.Combine(Tmp, "back.drt")
+                Res = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 1 0 TR", ">click DrtExp", ">file " & BakFil, ">click Cancel"), Tmp)
+                Assert.Equal(0, Res.ExitCode)
+                Assert.Equal("CL" & vbTab & vbLf & "TR" & vbTab, File.ReadAllText(BakFil).Replace(vbCr, "").Trim(" "c, ControlChars.Lf))
+            Finally
+                Environment.SetEnvironmentVariable("HOME", OldHome)
+                If OldDrt Is Nothing Then File.Delete(DrtFil) Else File.WriteAllText(DrtFil, OldDrt)
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub AppShoHlpAsksForTheSupportTopic()
             Dim Res As Run.Result = Run.Acad(Lines("AppShoHlp"))
             Assert.Contains("Combined.chm topic @support", Res.Output)

@@ -77,6 +77,45 @@ Namespace DotNetSuppTests
             Assert.Equal(Color.Empty, GenColor.Rgb2Color("1,2"))
         End Sub
 
+        <Fact>
+        Public Sub ThreePointCurveSolvesAndStepsAlong()
+            ' A quarter circle of radius 10 about (100,50), counter-clockwise from (110,50) to (100,60).
+            Dim MidOff As Double = 10.0 * Math.Sqrt(0.5)
+            Using Crv As New GenCurve(New PointX(110, 50), New PointX(100 + MidOff, 50 + MidOff), New PointX(100, 60))
+                Assert.True(Crv.PtsSol)
+                Assert.Equal(110.0, Crv.BegPnt.X, 6)
+                Assert.Equal(60.0, Crv.EndPnt.Y, 6)
+                Assert.Equal(100.0, Crv.CenPnt.X, 6)
+                Assert.Equal(50.0, Crv.CenPnt.Y, 6)
+                Assert.Equal(10.0, Crv.Radius, 6)
+                Assert.Equal(90.0, Crv.TotDeg, 6)
+                ' A mid-ordinate of R(1 - cos 12.5 deg) gives 25 deg steps: azimuths 65, 40 and 15 from the center.
+                Dim AlgLst As List(Of PointX) = Crv.SolveAlong(10.0 * (1.0 - Math.Cos(12.5 * Math.PI / 180.0)))
+                Assert.Equal(3, AlgLst.Count)
+                Assert.Equal(100.0 + 10.0 * Math.Sin(65.0 * Math.PI / 180.0), AlgLst(0).X, 6)
+                Assert.Equal(50.0 + 10.0 * Math.Cos(65.0 * Math.PI / 180.0), AlgLst(0).Y, 6)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub PointBesideANotchVertexIsInsideAndASecondBuildKeepsTheFirstText()
+            ' A rectangle with a notch cut down from its top edge to (15,5): the ray from (5,5) passes the notch vertex.
+            Dim NchLst As New List(Of PointX)({New PointX(0, 0), New PointX(20, 0), New PointX(20, 10), New PointX(15, 5), New PointX(10, 10), New PointX(0, 10), New PointX(0, 0)})
+            Dim NchExt As New GenExtents.Extents(New PointX(0, 0), New PointX(20, 10))
+            Assert.True(GenMath.PntInPoly(New PointX(5, 5), NchExt, NchLst, False))
+            Assert.False(GenMath.PntInPoly(New PointX(15, 8), NchExt, NchLst, False))
+            ' A second build on one font object places its text at the new Location: the first "I" stays at x 0.
+            Using VecFnt As New GenVectFont
+                VecFnt.Height = 2.1
+                VecFnt.Location = New PointX(0, 0)
+                VecFnt.BuildSimple("I")
+                VecFnt.Location = New PointX(100, 0)
+                VecFnt.BuildSimple("I")
+                Assert.Equal(0.0, VecFnt.Results()(0)(0).X, 9)
+                Assert.Equal(100.0, VecFnt.Results()(1)(0).X, 9)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

@@ -51,6 +51,21 @@ Namespace DotNetSuppTests
         End Sub
 
         <Fact>
+        Public Sub GzipFileComesOutWhole()
+            ' Repeated point lines pack far tighter than five to one, so the file takes many reads to come out.
+            Dim WrkDir As String = Run.TempDir()
+            Dim SrcFil As String = Path.Combine(WrkDir, "points.csv")
+            Dim SrcTxt As String = String.Concat(Enumerable.Repeat("1000.000,2000.000,10.500,TREE" & vbCrLf, 20000))
+            File.WriteAllText(SrcFil, SrcTxt)
+            Dim ZipFil As String = Path.Combine(WrkDir, "points.csv.gz")
+            GenCompression.CompressGzip(SrcFil, ZipFil)
+            Dim OutFil As String = Path.Combine(WrkDir, "points.out.csv")
+            GenCompression.DecompressGzip(ZipFil, OutFil)
+            Assert.Equal(SrcTxt.Length, File.ReadAllText(OutFil).Length)
+            Assert.Equal(SrcTxt, File.ReadAllText(OutFil))
+        End Sub
+
+        <Fact>
         Public Sub DialogFiltersAndLinkedFileNames()
             ' Format lists as the surface and point modules hand them to file dialogs.
             Dim FltLst As New List(Of String)({"ESRI ASCII Grid (*.asc)", "LAS Point Cloud (*.las;*.laz)"})

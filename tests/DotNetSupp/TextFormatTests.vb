@@ -40,6 +40,30 @@ Namespace DotNetSuppTests
         End Sub
 
         <Fact>
+        Public Sub HemispheresSecondsAndSortedNamesKeepTheirValues()
+            ' A lowercase hemisphere letter, as PrjCmdUtils passes the prompt's lowercased text on.
+            Assert.Equal(-40.44611, GenConvert.Dms2DD("40°26'46"" s"), 5)
+            Assert.Equal(-122.5, GenConvert.Dms2DD("122.3000w"), 9)
+            ' A western longitude given with a minus sign in D.MMSS form.
+            Assert.Equal(-122.5, GenConvert.Dms2DD("-122.3000"), 9)
+            ' Seconds of 59.6 shown to one decimal stay in their minute.
+            Assert.Equal("10°59'59.6""", GenConvert.Dd2Dms(10 + 59 / 60 + 59.6 / 3600, 1))
+            ' Point names sorted for the project tree and the LandXML export keep their repeats.
+            Dim NamLst As New List(Of String)({"10", "2", "a1", "2", "A1"})
+            GenStrings.SortNumericAlpha(NamLst)
+            Assert.Equal(New List(Of String)({"2", "2", "10", "a1", "A1"}), NamLst)
+        End Sub
+
+        <Fact>
+        Public Sub LegalTextWithALoneAngleBracketLoadsIntoTheEditor()
+            ' As ParLegWriter loads a description: a "<" after the last tag opens no tag and stays text.
+            Dim RtfBox As New System.Windows.Forms.RichTextBox()
+            Assert.True(GenRichTextBox.SetHtml(RtfBox, "Bearing <b>N 45 E</b> where a < b"))
+            Assert.Equal("Bearing N 45 E where a < b", RtfBox.Text)
+            RtfBox.Dispose()
+        End Sub
+
+        <Fact>
         Public Sub CaseNamesTheCallersUseGiveTheCases()
             Assert.Equal("MAIN ST", GenStrings.ToCase("Main St", GenStrings.CaseMethod.UpperCase))
             Assert.Equal("Us Survey Foot", "US SURVEY FOOT".ToCase(GenStrings.CaseMethod.PROPER))

@@ -257,6 +257,79 @@ Namespace Figures
             Assert.Contains("atts = [ATTRIB  layer 0  text ""Y -30.25""; ATTRIB  layer 0  text ""X 250.50""]", Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub CrvGenLppDrawsTheMajorArcWhenTheLengthFarExceedsTheChord()
+            ' 25 along a chord of 10 is an arc of about 244 degrees: solved from a start of 1 rad, Newton ran to
+            ' the negative root and drew the arc mirrored under the chord (centre (5,-3.0969)).
+            Dim Res As Run.Result = Run.Acad(Lines("CrvGenLpp", "0,0", "10,0", "25", "LIST"))
+            Assert.Matches("center = \([-0-9.E]+,3.0969\d*,0\)\s+normal = \(0,0,1\)\s+radius = 5.881397", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub DrwSlpLinRefusesAPointAsPrimaryAndDrawsOnlyTheEndsAtZeroSpacing()
+            ' A point is no curve and is asked again; a spacing of 0 leaves the begin and end stations (0 and 100)
+            ' instead of looping for ever.
+            Run.ResetSettings("DrwSlpLin")
+            Try
+                Dim Res As Run.Result = Run.Acad(Lines("LINE", "0,0", "100,0", "", "LINE", "0,40", "100,40", "", "POINT", "50,80",
+                                                       "DrwSlpLin", ">click PriSel", "50,80", "22", ">click SecSel", "23", ">set LinSpc 0",
+                                                       ">click Accept", "LIST"))
+                Assert.Contains("DS> Selection Error !", Res.Output)
+                Assert.Equal(2, Text.RegularExpressions.Regex.Matches(Res.Output, "layer SlopeLines").Count)
+                Assert.Matches("sp = \(100,0,0\)\s+ep = \(100,(40|20),0\)", Res.Output)
+            Finally
+                Run.ResetSettings("DrwSlpLin")
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub DrwMapGrdRefusesAZeroIntervalAndKeepsTheDialogOpen()
+            ' A zero step never moved the grid loops on: the command hung adding lines.
+            Run.ResetSettings("DrwMapGrd")
+            Try
+                Dim Res As Run.Result = Run.Acad(Lines("DrwMapGrd", ">click CrdPik", "1000,500", "1200,700", ">set HorInt 0", ">click Accept",
+                                                       ">click OK", ">click Cancel", "LIST"))
+                Assert.Contains("Grid Interval Must Not Be Zero", Res.Output)
+                Assert.DoesNotMatch("block \*U\d+", Res.Output)
+            Finally
+                Run.ResetSettings("DrwMapGrd")
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub DrwThiPolAsksAgainWhenTheBoundaryPickedIsNoPolyline()
+            ' The line was taken as the boundary and cast to a polyline, which threw.
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = IO.Path.Combine(Dir, "t.csv")
+            IO.File.WriteAllText(Csv, "1,10,10,1,A" & vbLf & "2,10,30,1,B" & vbLf & "3,30,20,1,C" & vbLf)
+            Dim Res As Run.Result = Run.Acad(Lines("PntFilImp", ">click TbrOpn", ">file " & Csv, ">pick FilFormatComBox P,N,E,Z,D", ">click Accept",
+                                                   "PLINE", "0,0", "40,0", "40,40", "0,40", "C", "LINE", "60,0", "70,0", "",
+                                                   "DrwThiPol", "65,0", "0,20", "ALL", "LIST"), Dir)
+            Assert.Contains("DS> Must be a polyline.", Res.Output)
+            Assert.Matches("sp = \(20,17.5,0\)\s+ep = \(20,0,0\)", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub DrwWrpPtsWrapsPointsSpanningMoreThan214Kilometres()
+            ' Offsets of 300000 units in 0.0001-unit steps pass the 32-bit range: CInt threw an overflow.
+            Dim Res As Run.Result = Run.Acad(Lines("3DPOLY", "0,0,1", "300000,0,1", "300000,300000,1", "0,300000,1", "150000,150000,2", "",
+                                                   "DrwWrpPts", "L", "1000000", "LIST"))
+            Assert.Matches("LWPOLYLINE  handle \w+  layer 0\s+v = \[[^\n]*\{p=\(300000,300000\), b=0, sw=0, ew=0\}", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub DrwPrkGeoCountsTheStallsOfAnAngledRowAtItsStep()
+            ' 60-degree stalls 9 wide step 10.39 along the row: 9 stalls fit in 100 (the count was 100 \ 9 = 11).
+            Run.ResetSettings("DrwPrkGeo")
+            Try
+                Dim Res As Run.Result = Run.Acad(Lines("DrwPrkGeo", "Params", ">set StaAng 60", ">set StaLen 18", ">set StaWid 9", ">set StrWid 0", ">click Accept",
+                                                       "Single", "10,10", "110,10", "*CANCEL*", "LIST"))
+                Assert.Contains("(1000,Stalls¦9) ", Res.Output)
+            Finally
+                Run.ResetSettings("DrwPrkGeo")
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

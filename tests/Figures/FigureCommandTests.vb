@@ -68,6 +68,15 @@ Namespace Figures
         End Sub
 
         <Fact>
+        Public Sub FigSegJoiKeepsTheArcOnItsOwnSegmentAcrossAGap()
+            ' The arc (0,0)-(10,0) and the line on to (20,0) are joined first; the polyline ending 1 short of them then
+            ' joins across the gap: the arc's bulge stays on (0,0), the junction segment from (-1,0) stays straight.
+            Dim Res As Run.Result = Run.Acad(Lines("PLINE", "-11,0", "-1,0", "", "ARC", "0,0", "5,5", "10,0", "LINE", "10,0", "20,0", "",
+                                                   "FigSegJoi", "ALL", "0.25", "Connect", "No", "FigSegJoi", "ALL", "2", "Connect", "No", "LIST"))
+            Assert.Matches("\{p=\(-11,0\), b=0, sw=0, ew=0\}; \{p=\(-1,0\), b=0, sw=0, ew=0\}; \{p=\(0,[^)]*\), b=-1, sw=0, ew=0\}; \{p=\(10,0\), b=0, sw=0, ew=0\}; \{p=\(20,0\), b=0, sw=0, ew=0\}", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub FigDatOutListsStationsAndCoordinatesOfEachFigure()
             Dim Res As Run.Result = Run.Acad(Lines(TwoFigs) & vbLf & Lines("FigDatOut", "ALL", "List"))
             Assert.Matches("\n\s+44.143\d*\s+10\s+40\s+0\s", Res.Output.Replace(vbCr, ""))
@@ -439,6 +448,68 @@ Namespace Figures
                                  "3DPOLY", "1,5,103", "9,5,103", "", "FigDifCmd", "1,5", "Surface", "List"))
             Assert.Matches("\n4.00\s+5.00\s+5.00\s+103.000\s+105.00\s+-2.000", Res.Output.Replace(vbCr, ""))
             Assert.Matches("\n1.00\s+5.00\s+2.00\s+103.000\s+102.00\s+1.000", Res.Output.Replace(vbCr, ""))
+        End Sub
+
+        <Fact>
+        Public Sub FigBrkOptBreaksEachFigureOnlyWhereItCrossesTheSurface()
+            ' A flat TIN at 100; each figure crosses it once (at x = 20 and at x = 15), so each breaks
+            ' in two: four pieces, none at the other figure's crossing.
+            Dim Res As Run.Result = Run.Acad(Lines("POINT", "0,0,100", "POINT", "100,0,100", "POINT", "100,60,100", "POINT", "0,60,100", "POINT", "50,30,100",
+                                                   "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check StoEmb on", ">set EmbNam EG", ">click Accept",
+                                                   "3DPOLY", "10,10,90", "30,10,110", "", "3DPOLY", "10,40,95", "30,40,115", "",
+                                                   "FigBrkOpt", "C 5,5 35,45", "Surface", "LIST"))
+            Assert.Equal(4, Text.RegularExpressions.Regex.Matches(Res.Output, "\bPOLYLINE  handle").Count)
+        End Sub
+
+        <Fact>
+        Public Sub FigVtxInsAtTheDistanceOfAnExistingVertexAddsNothingAndGoesOn()
+            Dim Res As Run.Result = Run.Acad(Lines("3DPOLY", "0,0,0", "20,0,0", "", "FigVtxIns", "22", "Distance", "0", "10", "", "LIST"))
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Contains("verts = [(0,0,0); (10,0,0); (20,0,0)]", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub FigSegAdjPickedOnTheFirstVertexMovesItFromTheNextOne()
+            Dim Res As Run.Result = Run.Acad(Lines("3DPOLY", "0,0,0", "10,0,0", "20,0,0", "", "FigSegAdj", "0,0", "Distance", "15", "LIST"))
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Contains("DS> Current Segment (3D): 10.000", Res.Output)
+            Assert.Matches("verts = \[\(-[45][.0-9]*,[-0-9.E]+,0\); \(10,0,0\); \(20,0,0\)\]", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub FigConCntSkipsAFigureWithNoRowInTheFigureTable()
+            ' As FigConCnt's count above, with one more figure on layer CELLS that carries no data.
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "count.csv")
+            Dim Res As Run.Result = Run.Acad(Lines("PLINE", "0,0", "25,0", "25,15", "0,15", "C", "LAYER", "Make", "CELLS", "", "SETVAR", "GRIDUNIT", "10,10",
+                                                   "FigDrwBat", "Grid", "22", "7", "LAYER", "Make", "PTS", "", "POINT", "5,5", "POINT", "6,6", "POINT", "15,5",
+                                                   "EntDatCpy", "24", "2C 2D 2E", "LAYER", "Set", "CELLS", "", "PLINE", "50,50", "60,50", "60,60", "C",
+                                                   "FigConCnt", ">pick FigLst #0", ">pick FigFld NAME", ">pick ConTbl #0",
+                                                   ">pick ConFld NAME", ">pick FigLay CELLS", ">pick ConLay PTS", ">click GenRep", ">click TbrSav", ">file " & Csv, ">close"), Dir)
+            Assert.Equal("FigNam,NAME_7" & vbLf & "7,2" & vbLf & "8,1", File.ReadAllText(Csv).Replace(vbCr, "").Trim())
+        End Sub
+
+        <Fact>
+        Public Sub FigLabInfBuildsARangeOfOneValueAndRefusesAZeroInterval()
+            ' Min equal to max gives one row in the min colour.
+            Dim Res As Run.Result = Run.Acad(Lines("FigLabInf", ">set MinVal 10", ">set MaxVal 10", ">set IntVal 5", ">click RngBld", ">show WrkGrd", ">close"))
+            Assert.Contains("[dialog] WrkGrd #0 = 10.00 | 96 | 96 | 96", Res.Output)
+            ' A zero interval builds nothing, and the command ends (the interval kept is put back to 5).
+            Res = Run.Acad(Lines("FigLabInf", ">set MinVal 10", ">set MaxVal 50", ">set IntVal 0", ">click RngBld", ">set IntVal 5", ">close"))
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Contains("[dialog] FigLabelOpt closed:", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub FigSurCutAndFigSumRepListFiguresThatShareAName()
+            ' FigDrwBat run twice numbers two sets of cells 0007 to 0012: every name is met twice.
+            Dim Cells As String = Lines("PLINE", "0,0", "25,0", "25,15", "0,15", "C", "SETVAR", "GRIDUNIT", "10,10",
+                                        "FigDrwBat", "Grid", "22", "7", "FigDrwBat", "Grid", "22", "7")
+            For Each Cmd As String In {"FigSurCut", "FigSumRep"}
+                Dim Res As Run.Result = Run.Acad(Cells & vbLf & Lines(Cmd, ">pick FigLst 0012 (2)", ">close"))
+                Assert.DoesNotContain("System.ArgumentException", Res.Output)
+                Assert.DoesNotContain("has no item", Res.Output)
+            Next
         End Sub
 
     End Class

@@ -15,6 +15,14 @@ Namespace Figures
             Assert.Contains("[dialog] WrkGrd #0 = 10.00 | 2.00 | 0" & vbLf, Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub FigLnkOfsStoresAnOffsetWhoseDistancesAddToZero()
+            ' Horizontal 1 and vertical -1: the offset line is drawn and its values and handle are kept.
+            Dim Res As Run.Result = Run.Acad(Lines("PLINE", "100,100", "200,100", "", "FigLnkOfs", ">click FigLod", "22",
+                                                   ">cell WrkGrd 0 0 1", ">cell WrkGrd 0 1 -1", ">click FigSav", ">close", "LIST"))
+            Assert.Contains("(1070,1) (1040,1) (1040,-1) (1005,23)", Res.Output)
+        End Sub
+
     End Class
 
 End Namespace

@@ -125,6 +125,18 @@ Namespace General
         End Sub
 
         <Fact>
+        Public Sub ObjOrdLayRemovesADeletedOrderFromTheDrawing()
+            ' The deleted order's record leaves the drawing: the third run no longer lists it.
+            Dim Res As Run.Result = Run.Acad(Script("LAYER", "Make", "A", "", "LINE", "0,0", "1,1", "",
+                                                    "ObjOrdLay", ">set AddNam Top", ">click OrdAdd", ">pick OrdLst Top",
+                                                    ">click LayScn", ">click OrdSav", ">click Accept",
+                                                    "ObjOrdLay", ">pick OrdLst Top", ">click OrdDel", ">click Accept",
+                                                    "ObjOrdLay", ">pick OrdLst Top", ">click Accept"))
+            Assert.Contains("OrdLst has no item Top", Res.Output)
+            Assert.Equal(1, Res.Output.Split({"[dialog] error:"}, StringSplitOptions.None).Length - 1)
+        End Sub
+
+        <Fact>
         Public Sub GenSymManDownloadsTheSymbolPackFromItsAddressIntoTheSymbolFolder()
             Dim Dir As String = Run.TempDir()
             Dim Pack As String = Path.Combine(Dir, "pack")
@@ -356,6 +368,19 @@ Namespace General
             Assert.Contains("{p=(100,0), b=0", Res.Output)
             Assert.Contains("text = O1", Res.Output)
             Assert.Contains("(1000,Outlet¦J1)", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub EpaSwmImpDrawsTheConduitsWhoseNodesHaveCoordinates()
+            ' The outfall O1 is taken out of [COORDINATES]: C1 (J1 to J2) is drawn, C2 (J2 to O1) is not.
+            Dim Inp As String = Path.Combine(Run.TempDir(), "net.inp")
+            Run.Acad(Script("PLINE", "0,0", "100,0", "150,50", "", "PLINE", "150,50", "200,50", "", "EpaSwmMak", "ALL", ">file " & Inp))
+            Dim Lin As List(Of String) = File.ReadAllLines(Inp).ToList()
+            Lin.RemoveAt(Lin.FindIndex(Lin.IndexOf("[COORDINATES]"), Function(L) L.StartsWith("O1 ")))
+            File.WriteAllLines(Inp, Lin)
+            Dim Res As Run.Result = Run.Acad(Script("EpaSwmImp", ">click FilSel", ">file " & Inp, ">click Accept", "LIST"))
+            Assert.Contains("layer EPA-SWMM-CONDUITS  text ""C1""", Res.Output)
+            Assert.DoesNotContain("text ""C2""", Res.Output)
         End Sub
 
         <Fact>

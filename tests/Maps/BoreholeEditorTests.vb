@@ -26,6 +26,14 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub GeoBorEdtRecalculatesANewBoreWhoseCollarIsBlank()
+            ' A new bore's collar box starts empty; the recalculation starts from a collar of 0.
+            Dim Res As Run.Result = Run.Acad(Run.Lines("GeoBorEdt", ">click BorCal", ">close"))
+            Assert.Contains("[dialog] GeoBoreEditor", Res.Output)
+            Assert.DoesNotContain("[dialog] error", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub GeoStrEdtLoadsAStrataFile()
             Dim Cst As String = Path.Combine(Run.TempDir(), "soil.cst")
             File.WriteAllText(Cst, "CST1" & vbLf & "2" & vbLf & "CL¦Clay¦ANSI31¦3¦1¦0¦CLAY¦Clay¦255,0,0" & vbLf & "SA¦Sand¦AR-SAND¦2¦1¦0¦SAND¦Sand¦0,255,0" & vbLf)

@@ -63,6 +63,15 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub GeoBorExpWritesIntoAFolderNamedWithoutATrailingSeparator()
+            ' The folder as the browse dialog gives it, without a separator at its end.
+            Dim Out As String = Run.TempDir()
+            WithBores("GeoBorExp", ">check OptFil on", ">pick FmtLst #0", ">set FolVal " & Out, ">click HdrAll", ">click HolAll", ">click Accept")
+            Assert.True(File.Exists(Path.Combine(Out, "header.csv")))
+            Assert.Contains("BH1,CL,Clay,2.5,3,47,Base,,stiff,30", File.ReadAllText(Path.Combine(Out, "borehole.csv")))
+        End Sub
+
+        <Fact>
         Public Sub GeoBorColDrawsAColumnBlockPerBoreAlongTheSequence()
             Dim Res As Run.Result = WithBores("GeoBorCol", ">click CorAll", ">click CorAdd", ">click Accept", "LIST")
             ' Columns stand 50 apart along the sequence, their collars on one elevation scale (x10):
@@ -90,6 +99,31 @@ Namespace Maps
             Dim Hol As String() = File.ReadAllLines(Path.Combine(Dir, "borehole.csv"))
             Assert.Contains(Hol, Function(Lin) Lin.StartsWith("BH1,TS,NO DESCRIPTION,0.5,0.5,49.5,,,dark loam"))
             Assert.Contains(Hol, Function(Lin) Lin.StartsWith("BH1,CL,NO DESCRIPTION,2.5,3,47,,,stiff"))
+        End Sub
+
+        <Fact>
+        Public Sub GeoBorImpReadsABoreNamedWithAnApostropheAndNullSampleFields()
+            ' gINT: the name BH'3 goes into the sample table's filter, and its second sample has no
+            ' code and no description (nulls): the code becomes ???.
+            Dim Dir As String = Run.TempDir()
+            Dim Gpj As String = Path.Combine(Dir, "site.gpj")
+            JetFile.Write(Gpj, JetFile.Table("POINT", {"PointID", "North", "East", "Elevation", "HoleDepth", "Driller"},
+                                             {"BH'3", 1000.0, 500.0, 50.0, 3.0, "Acme"}),
+                          JetFile.Table("LITHOLOGY", {"PointID", "Depth", "Bottom", "USCS", "Description"},
+                                        {"BH'3", 0.0, 0.5, "TS", "dark loam"}, {"BH'3", 0.5, 3.0, DBNull.Value, DBNull.Value}))
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon gINT", ">set GinDbs " & Gpj, ">click GinEvl", ">click Accept"}.Concat(ExportCsv(Dir))), Dir)
+            Assert.Contains("DS> Total of (1) Boreholes Imported.", Res.Output)
+            Dim Hol As String() = File.ReadAllLines(Path.Combine(Dir, "borehole.csv"))
+            Assert.Contains(Hol, Function(Lin) Lin.StartsWith("BH'3,TS,NO DESCRIPTION,0.5,0.5,49.5,,,dark loam"))
+            Assert.Contains(Hol, Function(Lin) Lin.StartsWith("BH'3,???,NO DESCRIPTION,2.5,3,47,"))
+            ' ASCII files: the same name joins the header to its geology rows.
+            Dim Asc As String = Run.TempDir()
+            File.WriteAllText(Path.Combine(Asc, "holes.csv"), "HoleID,Northing,Easting,Collar,Driller" & vbLf & "BH'3,1000,500,50,Acme" & vbLf)
+            File.WriteAllText(Path.Combine(Asc, "geol.csv"), "HoleID,LegCode,GeologyCode,DepthTop,DepthBase,Description,Strata,Moisture" & vbLf &
+                              "BH'3,TS,Topsoil,0,0.5,dark loam,Top,20" & vbLf)
+            Run.Acad(String.Join(vbLf, {"GeoBorImp", ">pick TabCon ASC", ">click AscSe1", ">file " & Path.Combine(Asc, "holes.csv"),
+                                        ">click AscSe2", ">file " & Path.Combine(Asc, "geol.csv"), ">pick AscStr Strata", ">click Accept"}.Concat(ExportCsv(Asc))), Asc)
+            Assert.Contains("BH'3,TS,Topsoil,0.5,0.5,49.5,Top,,dark loam,20", File.ReadAllText(Path.Combine(Asc, "borehole.csv")))
         End Sub
 
         <Fact>

@@ -65,6 +65,19 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub EntDatBlkFillsAnAttributeTheBlockAlreadyDefines()
+            ' The block defines KIND (OAK on the insert); with A1's data copied on, Data > Attr sets
+            ' KIND to PIPE and adds NAME and DEPTH.
+            Dim Dwg As String = Path.Combine(Run.TempDir(), "tag.dwg")
+            Run.Acad(Run.Lines("ATTDEF", "KIND", "Kind", "X", "0,0", "1", "0", "SAVEAS", Dwg))
+            Dim Res As Run.Result = WithFields("INSERT", Dwg, "100,100", "1", "0", "OAK", "EntDatCpy", "5,0", "L",
+                                               "EntDatBlk", ">pick FwdLst tag", ">click FwdSel", "ALL", ">click Accept", "LIST")
+            Assert.Contains("text ""PIPE""", Res.Output)
+            Assert.Contains("text ""A1""", Res.Output)
+            Assert.DoesNotContain("text ""OAK""", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub EntDatTblRefreshesALinkedTableFromItsObjects()
             ' The grid placed as a table before DEPTH changes; linked with DEPTH as its source, the
             ' table takes the new values in two decimals.

@@ -151,6 +151,38 @@ Namespace Maps
             Assert.Contains("(1000,FID|String|0|)", Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub EntDatConStacksTheTopTextIntoTheCheckedFieldAndLeavesTheRestOut()
+            ' Stacked text: two texts in the square and one field (FID). The top text fills FID;
+            ' the lower one has no field left and is passed over.
+            Run.ResetSettings("EntDatCon")
+            Dim Res As Run.Result = WithData("TEXT", "5,5", "1", "0", "42", "TEXT", "5,3", "1", "0", "7",
+                                             "EntDatCon", ">check OptSta on", ">click ObjSel", "W -1,-1 11,11", ">click Accept", "LIST")
+            Assert.Contains("(1000,FID¦42)", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub EntDatDrwTurnsMTextByTheRotationInDegreesOrAlongTheOutline()
+            ' Rotate 45 is in degrees: 0.785 radians, on the square's and the polyline's labels.
+            ' {ANGLE} follows the polyline's first segment, (20,0) to (30,5): atan(0.5) radians.
+            Dim Res As Run.Result = WithData("EntDatDrw", ">click RowAdd", ">cell PrcGrd 0 PrcRul FID = 0", ">cell PrcGrd 0 PrcDrw MTEXT",
+                                             ">cell PrcGrd 0 PrcOpt A", ">cell PrcGrd 0 PrcSiz 1", ">cell PrcGrd 0 PrcRot 45",
+                                             ">cell PrcGrd 0 PrcLay LABELS", ">click RowAdd", ">cell PrcGrd 1 PrcRul FID = 0", ">cell PrcGrd 1 PrcDrw MTEXT",
+                                             ">cell PrcGrd 1 PrcOpt B", ">cell PrcGrd 1 PrcSiz 1", ">cell PrcGrd 1 PrcRot {ANGLE}",
+                                             ">cell PrcGrd 1 PrcLay LABELS", ">click ObjSel", "ALL", ">click Accept", "LIST")
+            Assert.Equal(2, Res.Output.Split({"rot = 0.78539816"}, StringSplitOptions.None).Length - 1)
+            Assert.Contains("rot = 0.46364761", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub EntDatTblLoadingATableAgainKeepsOneRowPerColumn()
+            ' The second load of the same table replaces the grid's rows, so four column overrides are saved.
+            Dim Res As Run.Result = WithData("EntDatMan", ">click TbrTbl", "200,200", ">close",
+                                             "EntDatTbl", ">click TblLod", "200,200", ">click TblLod", "200,200", ">pick DxfTyp LWPOLYLINE",
+                                             ">check LnkAll on", ">click TblSav", ">close", "LIST")
+            Assert.Contains("(1000,LWPOLYLINE) (1070,4)", Res.Output)
+        End Sub
+
     End Class
 
 End Namespace

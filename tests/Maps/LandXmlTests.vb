@@ -50,6 +50,21 @@ Namespace Maps
             Assert.Contains("<F>1 2 3</F>", Txt)
         End Sub
 
+        <Fact>
+        Public Sub DwgXmlExpEscapesAnAmpersandInAPointCode()
+            Dim Dir As String = Run.TempDir()
+            Dim Xml As String = Path.Combine(Dir, "site.xml"), Out As String = Path.Combine(Dir, "out.xml")
+            WriteSite(Xml)
+            File.WriteAllText(Xml, File.ReadAllText(Xml).Replace("code=""TREE"">1010.0", "code=""TREE &amp; ROOT"">1010.0"))
+            Run.Acad(String.Join(vbLf, {"DwgXmlImp", ">set FilNam " & Xml, ">click Accept", "DwgXmlExp", ">set FilNam " & Out, ">click Accept"}), Dir)
+            ' The file must stay well-formed XML: a bare & in the code attribute makes it unreadable.
+            Dim Doc As New System.Xml.XmlDocument()
+            Doc.Load(Out)
+            Dim Nsm As New System.Xml.XmlNamespaceManager(Doc.NameTable)
+            Nsm.AddNamespace("lx", "http://www.landxml.org/schema/LandXML-1.2")
+            Assert.Equal("TREE & ROOT", Doc.SelectSingleNode("//lx:CgPoint[@name='2']/@code", Nsm).Value)
+        End Sub
+
     End Class
 
 End Namespace

@@ -152,6 +152,22 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub MapFilHtmWritesNoPageWhenTheSaveIsCancelled()
+            ' The save dialog is cancelled: no page is written, not even at a built-in default path.
+            Dim Dir As String = Run.TempDir()
+            Dim OldBrw As String = Environment.GetEnvironmentVariable("BROWSER")
+            Environment.SetEnvironmentVariable("BROWSER", "true")
+            Dim Res As Run.Result
+            Try
+                Res = Run.Acad(Script("PLINE", "0,0", "10,0", "10,10", "", "MapFilHtm", "ALL", ">close"), Dir)
+            Finally
+                Environment.SetEnvironmentVariable("BROWSER", OldBrw)
+            End Try
+            Assert.Equal(0, Res.ExitCode)
+            Assert.DoesNotContain(Directory.GetFileSystemEntries(Dir, "*", SearchOption.AllDirectories), Function(Ent) Ent.Contains("Output"))
+        End Sub
+
+        <Fact>
         Public Sub TrmFxlCmdAddsTheLayersAndSymbolsOfAFeatureDefinition()
             Dim Dir As String = Run.TempDir()
             File.WriteAllText(Path.Combine(Dir, "codes.fxl"), "<?xml version=""1.0"" encoding=""utf-8""?><FeatureDefinition><LayerDefinitions>" &

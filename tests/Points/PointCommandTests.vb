@@ -107,6 +107,15 @@ Namespace Points
         End Sub
 
         <Fact>
+        Public Sub PntInqSelSurfaceAboveTakesThePointsHigherThanTheSurface()
+            ' A flat TIN at 100 from four nodes; then points at 110 and 120 above it and one at 90 below.
+            Dim Res As Run.Result = Run.Acad(Lines("POINT", "0,0,100", "POINT", "100,0,100", "POINT", "100,100,100", "POINT", "0,100,100", "SurQuiMak", "ALL", "Standard",
+                                                   "POINT", "20,20,110", "POINT", "25,25,120", "POINT", "30,30,90", "PntCnvNod", "W 10,10 40,40",
+                                                   "PntInqSel", "Surface", "Above"))
+            Assert.Contains("DS> Total of [2] Points Found/Selected.", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub PN2AndPN3SendAPointsLocationToTheWaitingPrompt()
             Dim Res As Run.Result = OnBase("PLINE", "0,0", "'PN2", "2", "'PN3", "3", "")
             Assert.Contains("Specify next point or [Close]: 30,40" & vbLf, Res.Output.Replace(vbCr, ""))

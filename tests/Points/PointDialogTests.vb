@@ -251,6 +251,22 @@ Namespace Points
         End Sub
 
         <Fact>
+        Public Sub PntInqCmpKeepsTheListedAlignmentWhenThePickIsNoAlignment()
+            ' Picking a line is no alignment: RD-001 stays in use, so 301 (60,-5) still gets its station.
+            Dim Dir As String = Run.TempDir()
+            Dim Pts As String = Path.Combine(Dir, "pts.csv")
+            File.WriteAllText(Pts, "101,5,50,0,A" & vbLf)
+            Dim Clu As String = Path.Combine(Dir, "clu.csv")
+            File.WriteAllText(Clu, "301,-5,60,0,B" & vbLf)
+            Dim OutFil As String = Path.Combine(Dir, "icmp.csv")
+            Dim Res As Run.Result = Run.Acad(Lines(Align.AlignCommandTests.Road) & vbLf & Lines(Import(Pts, Clu)) & vbLf &
+                Lines("LINE", "300,300", "310,300", "", "PntInqCmp", ">pick PriLst pts", ">pick SecLst clu", ">set FndRad 5000", ">pick AliLst RD-001",
+                      ">click AliPik", "305,300", ">click GenRep", ">click TbrSav", ">file " & OutFil, ">close"), Dir)
+            Assert.DoesNotContain("[dialog] error", Res.Output)
+            Assert.Contains(File.ReadAllLines(OutFil), Function(Row) Row.StartsWith("301,1060.000,"))
+        End Sub
+
+        <Fact>
         Public Sub PntFilHarWritesThePointsOfSelectedObjects()
             Dim Dir As String = Run.TempDir()
             Dim OutBas As String = Path.Combine(Dir, "har")

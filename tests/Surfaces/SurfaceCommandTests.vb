@@ -178,13 +178,14 @@ Namespace Surfaces
             Dim Asc As String = Path.Combine(Dir, "eg.asc")
             Dim Res As Run.Result = Run.Acad(Script("SurTinGrd", "5", "0,0", "10,10", ">file " & Asc), Dir)
             Assert.Equal(0, Res.ExitCode)
-            ' Three nodes a side centred on the box: -2.5, 2.5 and 7.5; the four inside the pyramid
-            ' lie 2.5 from its edge, at 102.5; the others are null. Rows run north to south.
+            ' Three nodes a side centred on the box: 0, 5 and 10; the outer ones lie on the pyramid's
+            ' base, at 100, and the middle one on its apex, at 105 (to rounding). Rows run north to south.
             Dim Lines As String() = File.ReadAllLines(Asc)
             Assert.Equal("ncols 3", Lines(0))
-            Assert.Equal("-32737 102.5 102.5", Lines(6))
-            Assert.Equal("-32737 102.5 102.5", Lines(7))
-            Assert.Equal("-32737 -32737 -32737", Lines(8))
+            Assert.Equal("100 100 100", Lines(6))
+            Assert.Matches("^100 \S+ 100$", Lines(7))
+            Assert.Equal(105.0, Double.Parse(Lines(7).Split(" "c)(1), Globalization.CultureInfo.InvariantCulture), 6)
+            Assert.Equal("100 100 100", Lines(8))
         End Sub
 
         <Fact>
@@ -291,7 +292,7 @@ Namespace Surfaces
                                                     ">check MthTri on", ">check AppBnd off", ">check AppBrk off", ">check SngExt on", ">set ExtFil " & Tri, ">click Accept",
                                                     "SurGrdMak", ">pick TabCon Single", ">check SngObj on", ">click SrcSel", "ALL", ">set CelSiz 5",
                                                     ">check MthInv on", ">set InvVal 2", ">set InvRad ", ">check SngExt on", ">set ExtFil " & Idw, ">click Accept"), Dir)
-            Assert.Equal("-32737 102.5 102.5", File.ReadAllLines(Tri)(6))
+            Assert.Equal("100 100 100", File.ReadAllLines(Tri)(6))
             ' Inverse distance gives every node a value between the lowest and the highest point.
             For Each Row As String In File.ReadAllLines(Idw).Skip(6)
                 For Each Val As String In Row.Split(" "c)
@@ -303,13 +304,32 @@ Namespace Surfaces
         ''' <summary>Script lines writing the pyramid's TIN as Dir/EG.mst and drawing it as 3D faces (SurPltAll).</summary>
         <Fact>
         Public Sub SurGrdMakGridsEachCheckedLayer()
-            ' The pyramid's points on layer TOPO, gridded by the Multiple tab as G_TOPO (nodes -2.5, 2.5, 7.5).
+            ' The pyramid's points on layer TOPO, gridded by the Multiple tab as G_TOPO (nodes 0, 5, 10).
             Dim Dir As String = Run.TempDir()
             Run.Acad(String.Join(vbLf, {"LAYER", "Make", "TOPO", ""}.Concat(Pyramid.Take(10)).Concat({"LAYER", "Set", "0", "",
                 "SurGrdMak", ">pick TabCon Multiple", ">pick LayLst TOPO", ">check MthTri on", ">check AppBnd off", ">check AppBrk off", ">set CelSiz 5",
                 ">check MulDwg on", ">set MulNam G_[LayNam]", ">click Accept",
                 "SurFilExp", ">set FolNam " & Dir, ">pick GrdFmt ESRI ASCII Grid (*.asc)", ">pick GrdLst G_TOPO", ">click Accept"})), Dir)
-            Assert.Equal({"-32737 102.5 102.5", "-32737 102.5 102.5", "-32737 -32737 -32737"}, File.ReadAllLines(Path.Combine(Dir, "G_TOPO.asc")).Skip(6).ToArray)
+            Dim Rows As String() = File.ReadAllLines(Path.Combine(Dir, "G_TOPO.asc")).Skip(6).ToArray
+            Assert.Equal(3, Rows.Length)
+            Assert.Equal("100 100 100", Rows(0))
+            Assert.Equal(105.0, Double.Parse(Rows(1).Split(" "c)(1), Globalization.CultureInfo.InvariantCulture), 6)
+            Assert.Equal("100 100 100", Rows(2))
+        End Sub
+
+        <Fact>
+        Public Sub SurGrdMakInverseDistanceGridsPointsBelowZero()
+            ' The pyramid lowered by 110 (base -10, apex -5): the weighted sums fall below -1, and
+            ' every node still gets a height between the lowest and the highest point.
+            Dim Dir As String = Run.TempDir()
+            Dim Idw As String = Path.Combine(Dir, "idw.asc")
+            Run.Acad(String.Join(vbLf, {"POINT", "0,0,-10", "POINT", "10,0,-10", "POINT", "10,10,-10", "POINT", "0,10,-10", "POINT", "5,5,-5",
+                "SurGrdMak", ">pick TabCon Single", ">check SngObj on", ">click SrcSel", "ALL", ">set CelSiz 5",
+                ">check MthInv on", ">set InvVal 2", ">set InvRad ", ">check SngExt on", ">set ExtFil " & Idw, ">click Accept"}), Dir)
+            Dim Vals As List(Of Double) = File.ReadAllLines(Idw).Skip(6).SelectMany(Function(Row) Row.Split(" "c)) _
+                .Select(Function(Val) Double.Parse(Val, Globalization.CultureInfo.InvariantCulture)).ToList
+            Assert.Equal(9, Vals.Count)
+            Assert.All(Vals, Sub(Val) Assert.InRange(Val, -10.0, -5.0))
         End Sub
 
         Private Shared Function Faces(Dir As String) As String()
@@ -328,6 +348,17 @@ Namespace Surfaces
             Dim FacCnt As Integer
             XmlSurface(Path.Combine(Dir, "RC.xml"), FacCnt)
             Assert.Equal(4, FacCnt)
+        End Sub
+
+        <Fact>
+        Public Sub SurPltAllDrawsATinFileWithNoTrianglesWithoutAnError()
+            ' A GoCAD surface of three vertices and no triangles: there are no faces to draw.
+            Dim Dir As String = Run.TempDir()
+            Dim Ts As String = Path.Combine(Dir, "flat.ts")
+            File.WriteAllLines(Ts, {"GOCAD TSurf 1", "VRTX 1 0 0 100", "VRTX 2 10 0 100", "VRTX 3 0 10 100", "END"})
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurPltAll", ">click FilSel", ">file " & Ts, ">check DrwFac on", ">click Accept"}), Dir)
+            Assert.DoesNotContain("[dialog] error", Res.Output)
+            Assert.Matches("DS> Generating Geometry \.\.\. [\d.]+ Seconds", Res.Output)
         End Sub
 
         <Fact>
@@ -500,7 +531,7 @@ Namespace Surfaces
                 "SurFilCvt", ">pick TabCon Single", ">click SrcTin", ">set SrcFil " & Path.Combine(Dir, "EG.mst"), ">click TarGrd", ">set TarFil " & Asc,
                 ">set TarSiz 5", ">click Accept",
                 "SurFilCvt", ">pick TabCon Single", ">set SrcFil ", ">click Accept", ">click OK", ">close"})), Dir)
-            Assert.Equal("-32737 102.5 102.5", File.ReadAllLines(Asc)(6))
+            Assert.Equal("100 100 100", File.ReadAllLines(Asc)(6))
             Assert.Contains("Source File Not Specified", Res.Output)
         End Sub
 
