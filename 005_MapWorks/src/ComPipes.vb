@@ -135,22 +135,10 @@ Module ComPipes
 
   Public Function NetworkExtents(NetOid As ObjectId) As Extents3d
     ' An empty group returns a default Extents3d.
-    Dim NetExt As New Extents3d
-    Dim NetFst = True
     Dim NetGrp = DirectCast(NetOid.GetObject(OpenMode.ForRead), Group)
     Dim NetCol = New List(Of ObjectId)(NetGrp.GetAllEntityIds)
 
-    For Each EtyVal In NetCol
-      Dim EtyEnt = DirectCast(EtyVal.GetObject(OpenMode.ForRead), Entity)
-      If NetFst Then
-        NetExt = EtyEnt.GeometricExtents
-        NetFst = False
-      Else
-        NetExt.AddExtents(EtyEnt.GeometricExtents)
-      End If
-    Next
-
-    Return NetExt
+    Return SupExtEditor.Extents(SupExtEditor.ActEdt(), NetCol)
   End Function
 
   Public Function NetworkStyles(ParOpt As Integer) As Dictionary(Of String, ObjectId)

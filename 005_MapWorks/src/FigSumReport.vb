@@ -74,14 +74,9 @@ Public Class FigSumReport
             Using WrkTrn As Transaction = SupExtDatabase.ActDbs().TransactionManager.StartTransaction
                 For Each FigNam As String In Me.FigLst.SelectedItems
                     Dim FigOid As ObjectId = NamDic(FigNam)
-                    Dim FigEnt As Entity = CType(FigOid.GetObject(OpenMode.ForRead), Entity)
-                    If FigLst.Count = 0 Then
-                        FigExt = FigEnt.GeometricExtents
-                    Else
-                        FigExt.AddExtents(FigEnt.GeometricExtents)
-                    End If
                     FigLst.Add(FigOid)
                 Next
+                FigExt = SupExtEditor.Extents(SupExtEditor.ActEdt(), FigLst)
                 SupExtEditor.FormHide(SupExtEditor.ActEdt(), Me, False)
                 SupExtEditor.ZoomWindow(SupExtEditor.ActEdt(), FigExt.MinPoint, FigExt.MaxPoint, 0.05F)
                 For Each FigOid As ObjectId In FigLst

@@ -90,16 +90,10 @@ Public Class FigSurfaceCuts
             Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
                 For Each FigNam As String In FigLst.SelectedItems
                     Dim EntOid As ObjectId = NamDic(FigNam)
-                    Dim Ent As Entity = EntOid.GetObject(ForRead)
-                    ' The extents grow to cover every selected figure, so a single zoom shows them
-                    ' all.
-                    If OidLst.Count = 0 Then
-                        EntExt = Ent.GeometricExtents
-                    Else
-                        EntExt.AddExtents(Ent.GeometricExtents)
-                    End If
                     OidLst.Add(EntOid)
                 Next
+                ' The extents cover every selected figure, so a single zoom shows them all.
+                EntExt = SupExtEditor.Extents(ActEdt, OidLst)
                 FormHide(ActEdt, Me, False)
                 ZoomWindow(ActEdt, EntExt.MinPoint, EntExt.MaxPoint, 0.05F)
                 For Each Oid As ObjectId In OidLst
