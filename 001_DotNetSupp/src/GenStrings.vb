@@ -291,16 +291,22 @@ Public Module GenStrings
       BarAry.Position = 0
 
       Using ComStm As New IO.Compression.GZipStream(BarAry, IO.Compression.CompressionMode.Decompress)
-        Dim RedTot As Integer = 0
-        Do While RedTot < DcpAry.Length
-          Dim RedCnt As Integer = ComStm.Read(DcpAry, RedTot, DcpAry.Length - RedTot)
-          If RedCnt = 0 Then Exit Do
-          RedTot += RedCnt
-        Loop
+        ReadWhole(ComStm, DcpAry)
       End Using
       Return Encoding.Unicode.GetString(DcpAry, 0, DcpAry.Length)
     End Using
   End Function
+
+  ' Read hands back what is ready, which can be less than asked for: read until the buffer is full
+  ' or the stream ends.
+  Private Sub ReadWhole(SrcStm As Stream, BufAry() As Byte)
+    Dim RedTot As Integer = 0
+    Do While RedTot < BufAry.Length
+      Dim RedCnt As Integer = SrcStm.Read(BufAry, RedTot, BufAry.Length - RedTot)
+      If RedCnt = 0 Then Exit Do
+      RedTot += RedCnt
+    Loop
+  End Sub
 
   Private Function GetHash(PrcStr As String) As String
     Try
@@ -331,12 +337,7 @@ Public Module GenStrings
       MemBuf = New MemoryStream(TxtBar)
       EncTrn = EncAlg.CreateDecryptor(KeyBar, IvBar)
       CryStp = New CryptoStream(MemBuf, EncTrn, CryptoStreamMode.Read)
-      Dim RedTot As Integer = 0
-      Do While RedTot < RetBar.Length
-        Dim RedCnt As Integer = CryStp.Read(RetBar, RedTot, RetBar.Length - RedTot)
-        If RedCnt = 0 Then Exit Do
-        RedTot += RedCnt
-      Loop
+      ReadWhole(CryStp, RetBar)
       MemBuf.Close()
       CryStp.Close()
 
