@@ -47,21 +47,17 @@ Namespace CoreTests
             Assert.Equal(0, Res.ExitCode)
         End Sub
 
-        <Fact>
-        Public Sub AppSetDiaSavesTheDescriptionTableAndReadsItBack()
-            ' The settings go to the registry under HOME and the table to default.drt in the data folder
-            ' (bin/Data by default), which the second run reads and exports.
+        ''' <summary>Runs Body with HOME set to a fresh folder, which it is handed; then puts HOME and the
+        ''' description table back. The settings go to the registry under HOME and the table to default.drt
+        ''' in the data folder (bin/Data by default).</summary>
+        Private Shared Sub InFreshHome(Body As Action(Of String))
             Dim Tmp As String = Run.TempDir()
             Dim DrtFil As String = Path.Combine(Run.BinDir(), "Data", "default.drt")
             Dim OldDrt As String = If(File.Exists(DrtFil), File.ReadAllText(DrtFil), Nothing)
             Dim OldHome As String = Environment.GetEnvironmentVariable("HOME")
             Try
                 Environment.SetEnvironmentVariable("HOME", Tmp)
-                Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 0 0 CL", ">cell DrtGrd 0 1 CURB LINE", ">click Accept"), Tmp)
-                Dim BakFil As String = Path.Combine(Tmp, "back.drt")
-                Dim Res As Run.Result = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">click DrtExp", ">file " & BakFil, ">click Cancel"), Tmp)
-                Assert.Equal(0, Res.ExitCode)
-                Assert.Equal("CL" & vbTab & "CURB LINE", File.ReadAllText(BakFil).Trim())
+                Body(Tmp)
             Finally
                 Environment.SetEnvironmentVariable("HOME", OldHome)
                 If OldDrt Is Nothing Then File.Delete(DrtFil) Else File.WriteAllText(DrtFil, OldDrt)
@@ -69,24 +65,28 @@ Namespace CoreTests
         End Sub
 
         <Fact>
+        Public Sub AppSetDiaSavesTheDescriptionTableAndReadsItBack()
+            ' The second run reads the table the first one saved, and exports it.
+            InFreshHome(Sub(Tmp)
+                            Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 0 0 CL", ">cell DrtGrd 0 1 CURB LINE", ">click Accept"), Tmp)
+                            Dim BakFil As String = Path.Combine(Tmp, "back.drt")
+                            Dim Res As Run.Result = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">click DrtExp", ">file " & BakFil, ">click Cancel"), Tmp)
+                            Assert.Equal(0, Res.ExitCode)
+                            Assert.Equal("CL" & vbTab & "CURB LINE", File.ReadAllText(BakFil).Trim())
+                        End Sub)
+        End Sub
+
+        <Fact>
         Public Sub AppSetDiaSavesADescriptionRowWithAnEmptyReplace()
             ' A new row whose Replace cell was never touched holds no value; OK and export still write the row.
-            Dim Tmp As String = Run.TempDir()
-            Dim DrtFil As String = Path.Combine(Run.BinDir(), "Data", "default.drt")
-            Dim OldDrt As String = If(File.Exists(DrtFil), File.ReadAllText(DrtFil), Nothing)
-            Dim OldHome As String = Environment.GetEnvironmentVariable("HOME")
-            Try
-                Environment.SetEnvironmentVariable("HOME", Tmp)
-                Dim Res As Run.Result = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 0 0 CL", ">click Accept"), Tmp)
-                Assert.Equal(0, Res.ExitCode)
-                Dim BakFil As String = Path.Combine(Tmp, "back.drt")
-                Res = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 1 0 TR", ">click DrtExp", ">file " & BakFil, ">click Cancel"), Tmp)
-                Assert.Equal(0, Res.ExitCode)
-                Assert.Equal("CL" & vbTab & vbLf & "TR" & vbTab, File.ReadAllText(BakFil).Replace(vbCr, "").Trim(" "c, ControlChars.Lf))
-            Finally
-                Environment.SetEnvironmentVariable("HOME", OldHome)
-                If OldDrt Is Nothing Then File.Delete(DrtFil) Else File.WriteAllText(DrtFil, OldDrt)
-            End Try
+            InFreshHome(Sub(Tmp)
+                            Dim Res As Run.Result = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 0 0 CL", ">click Accept"), Tmp)
+                            Assert.Equal(0, Res.ExitCode)
+                            Dim BakFil As String = Path.Combine(Tmp, "back.drt")
+                            Res = Run.Acad(Lines("AppSetDia", ">pick TabCon TabDes", ">cell DrtGrd 1 0 TR", ">click DrtExp", ">file " & BakFil, ">click Cancel"), Tmp)
+                            Assert.Equal(0, Res.ExitCode)
+                            Assert.Equal("CL" & vbTab & vbLf & "TR" & vbTab, File.ReadAllText(BakFil).Replace(vbCr, "").Trim(" "c, ControlChars.Lf))
+                        End Sub)
         End Sub
 
         <Fact>

@@ -178,14 +178,20 @@ Namespace Surfaces
             Dim Asc As String = Path.Combine(Dir, "eg.asc")
             Dim Res As Run.Result = Run.Acad(Script("SurTinGrd", "5", "0,0", "10,10", ">file " & Asc), Dir)
             Assert.Equal(0, Res.ExitCode)
-            ' Three nodes a side centred on the box: 0, 5 and 10; the outer ones lie on the pyramid's
-            ' base, at 100, and the middle one on its apex, at 105 (to rounding). Rows run north to south.
             Dim Lines As String() = File.ReadAllLines(Asc)
             Assert.Equal("ncols 3", Lines(0))
-            Assert.Equal("100 100 100", Lines(6))
-            Assert.Matches("^100 \S+ 100$", Lines(7))
-            Assert.Equal(105.0, Double.Parse(Lines(7).Split(" "c)(1), Globalization.CultureInfo.InvariantCulture), 6)
-            Assert.Equal("100 100 100", Lines(8))
+            PyramidGrid(Lines.Skip(6).ToArray)
+        End Sub
+
+        ''' <summary>Checks the pyramid's grid rows at cell size 5: three nodes a side centred on the box, 0, 5 and
+        ''' 10; the outer ones lie on the pyramid's base, at 100, and the middle one on its apex, at 105 (to
+        ''' rounding). Rows run north to south.</summary>
+        Private Shared Sub PyramidGrid(Rows As String())
+            Assert.Equal(3, Rows.Length)
+            Assert.Equal("100 100 100", Rows(0))
+            Assert.Matches("^100 \S+ 100$", Rows(1))
+            Assert.Equal(105.0, Double.Parse(Rows(1).Split(" "c)(1), Globalization.CultureInfo.InvariantCulture), 6)
+            Assert.Equal("100 100 100", Rows(2))
         End Sub
 
         <Fact>
@@ -310,11 +316,7 @@ Namespace Surfaces
                 "SurGrdMak", ">pick TabCon Multiple", ">pick LayLst TOPO", ">check MthTri on", ">check AppBnd off", ">check AppBrk off", ">set CelSiz 5",
                 ">check MulDwg on", ">set MulNam G_[LayNam]", ">click Accept",
                 "SurFilExp", ">set FolNam " & Dir, ">pick GrdFmt ESRI ASCII Grid (*.asc)", ">pick GrdLst G_TOPO", ">click Accept"})), Dir)
-            Dim Rows As String() = File.ReadAllLines(Path.Combine(Dir, "G_TOPO.asc")).Skip(6).ToArray
-            Assert.Equal(3, Rows.Length)
-            Assert.Equal("100 100 100", Rows(0))
-            Assert.Equal(105.0, Double.Parse(Rows(1).Split(" "c)(1), Globalization.CultureInfo.InvariantCulture), 6)
-            Assert.Equal("100 100 100", Rows(2))
+            PyramidGrid(File.ReadAllLines(Path.Combine(Dir, "G_TOPO.asc")).Skip(6).ToArray)
         End Sub
 
         <Fact>
