@@ -86,6 +86,7 @@ Public Class ImgSymPlace
                                         If StrPos >= 0 Then
                                             ' we have a possible parse trigger from [] bracket delineation
                                             EndPos = LayStr.IndexOf("]", StrPos)
+                                            If EndPos < 0 Then Exit For
                                             ReaTxt = LayStr.Substring(StrPos, (EndPos - StrPos) + 1)
                                             If ReaTxt.Contains(",") Then
                                                 Dim TypLst As New List(Of String)(ReaTxt.Replace("[", "").Replace("]", "").Split(",", StringSplitOptions.None))
@@ -404,7 +405,7 @@ Public Class ImgSymPlace
         If GenStrings.IsValid(TbrFil.Text) Then
             SupExtEditor.FormHide(SupExtEditor.ActEdt(), Me, False)
             Dim TypArr As New List(Of TypedValue)
-            TypArr.Add(New TypedValue(DxfCode.Start, "POINT"))
+            TypArr.Add(New TypedValue(DxfCode.Start, "POINT,INSERT"))
             Dim SelFil As New SelectionFilter(TypArr.ToArray)
             Dim SelRes As PromptSelectionResult = SupExtEditor.ActEdt.GetSelection(SelFil)
             If SelRes.Status = PromptStatus.OK Then
@@ -422,6 +423,10 @@ Public Class ImgSymPlace
                         Dim BlkHan As String = ObjId.Handle.Value.ToString("X")
                         Dim DBObj As Entity = ObjId.GetObject(OpenMode.ForRead)
                         Dim TblLst As List(Of String) = EntityData.TableList(ObjId)
+                        If TblLst.Count = 0 Then
+                            SupExtEditor.ProgressBump(SupExtEditor.ActEdt())
+                            Continue For
+                        End If
                         ' Only the first data table attached to each point is read.
                         Dim DatDic As Dictionary(Of String, String) = EntityData.GetDataDict(ObjId, TblLst(0))
 
