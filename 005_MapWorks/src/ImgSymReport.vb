@@ -63,8 +63,8 @@ Public Class ImgSymReport
          Using ACTrans = ActDbs.TransactionManager.StartTransaction()
             ' SymLst.Text is the selected item's text, which is a NamDic key.
             Dim BlkOid As ObjectId = NamDic(SymLst.Text) 'Get block object id
-            Dim BlkRef As BlockReference = CType(BlkOid.GetObject(OpenMode.ForRead), BlockReference)
-            ZoomCenter(ActEdt, BlkRef.Position, 0)
+            Dim BlkRef As Entity = CType(BlkOid.GetObject(OpenMode.ForRead), Entity)
+            ZoomCenter(ActEdt, EntPosition(BlkRef), 0)
             Dim PrmOpt As New PromptStringOptions(vbNewLine & "DS> Symbol" & " [" & SymLst.Text & "] Zoomed" & ", Press ENTER:")
             ActEdt.GetString(PrmOpt)
             ACTrans.Commit()
@@ -207,7 +207,7 @@ Public Class ImgSymReport
          For Each TmpPar As KeyValuePair(Of String, ObjectId) In NamDic
             Dim SymNam As String = TmpPar.Key
             Dim SymOid As ObjectId = TmpPar.Value
-            Dim BlkRef As BlockReference = CType(SymOid.GetObject(OpenMode.ForRead), BlockReference)
+            Dim BlkRef As Entity = CType(SymOid.GetObject(OpenMode.ForRead), Entity)
             Dim SymPnt As Point3d = New Point3d
             If BlkRef.Hyperlinks.Count = 1 Then
                Dim SymInf As New ImgInf
@@ -224,19 +224,20 @@ Public Class ImgSymReport
                   ' Height follows the aspect ratio: width 180 on a 4000 x 3000 image gives 135.
                   Dim ImgHgt As Integer = CInt((PrvWdt * SymBmp.Height) / SymBmp.Width)
                   Dim ImgBmp As Bitmap = CType(SymBmp.GetThumbnailImage(PrvWdt, ImgHgt, Nothing, IntPtr.Zero), Bitmap)
-                  SymInf.PrvStr = "data:image/png;base64," & GenImage.ToBase64(ImgBmp, "BMP")
+                  SymInf.PrvStr = "data:image/png;base64," & GenImage.ToBase64(ImgBmp, "PNG")
+                  ImgBmp.Dispose()
                End If
                SymInf.FilRel = HypLnk.Name
                SymInf.ShoNam = SymNam
                ' Northing is Y and Easting is X.
-               SymInf.NorVal = BlkRef.Position.Y
-               SymInf.EasVal = BlkRef.Position.X
-               SymInf.ElvVal = BlkRef.Position.Z
-               SymInf.AziVal = Math2Azimuth(BlkRef.Rotation)
+               SymInf.NorVal = EntPosition(BlkRef).Y
+               SymInf.EasVal = EntPosition(BlkRef).X
+               SymInf.ElvVal = EntPosition(BlkRef).Z
+               SymInf.AziVal = Math2Azimuth(EntRotation(BlkRef))
 
                'Only if valid project is loaded
                If GenStrings.IsValid(DwgSys) = True Then
-                  SymPnt = Project.ToLatLon(BlkRef.Position, False)
+                  SymPnt = Project.ToLatLon(EntPosition(BlkRef), False)
                   SymInf.LatVal = SymPnt.Y
                   SymInf.LonVal = SymPnt.X
                End If
@@ -249,11 +250,12 @@ Public Class ImgSymReport
                SymInf.ImgHgt = SymBmp.Height
                SymInf.ImgWid = SymBmp.Width
                Dim BitDep As String = SymBmp.PixelFormat.ToString()
-               ' The label comes from the PixelFormat name and the first matching substring wins,
-               ' so the order of these tests decides the result.
+               SymBmp.Dispose()
+               ' The label comes from the PixelFormat name. The 4bpp test carries the "Format" prefix,
+               ' so a 64bpp name does not match it.
                If BitDep.Contains("1bpp") Then
                   SymInf.BitDep &= "1bit"
-               ElseIf BitDep.Contains("4bpp") Then
+               ElseIf BitDep.Contains("Format4bpp") Then
                   SymInf.BitDep &= "4bit"
                ElseIf BitDep.Contains("8bpp") Then
                   SymInf.BitDep &= "8bit"
@@ -517,4 +519,14 @@ Public Class ImgSymReport
    Private Sub TbrWrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TbrWrd.Click
       GenBrowser.SendToWord(WebWin)
    End Sub
+
+   Private Function EntPosition(ByVal SymEnt As Entity) As Point3d
+      If TypeOf SymEnt Is DBPoint Then Return CType(SymEnt, DBPoint).Position
+      Return CType(SymEnt, BlockReference).Position
+   End Function
+
+   Private Function EntRotation(ByVal SymEnt As Entity) As Double
+      If TypeOf SymEnt Is DBPoint Then Return CType(SymEnt, DBPoint).EcsRotation
+      Return CType(SymEnt, BlockReference).Rotation
+   End Function
 End Class
