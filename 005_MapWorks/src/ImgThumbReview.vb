@@ -89,6 +89,11 @@ Public Class ImgThumbReview
         GenRegistry.RegPutValue("MapWorks", ObjKey, "LstFol", LstFol)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ImgInf", ImgInf.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "ZomOpt", ZomOpt.Checked)
+        If Not RecreatingHandle Then
+            RemoveHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
+            RemoveHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+            RemoveHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
+        End If
     End Sub
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
@@ -161,6 +166,7 @@ Public Class ImgThumbReview
                 ' gets 205*3000/4000 = 153.75, stored as 154.
                 Dim AdjHgt As Integer = ThmSiz * ActImg.Height / ActImg.Width
                 Dim CurThm As Bitmap = ActImg.GetThumbnailImage(ThmSiz, AdjHgt, Nothing, IntPtr.Zero)
+                ActImg.Dispose()
                 Dim NewIdx As Integer = FilGrd.Rows.Add(CurThm)
                 FilGrd.Rows(NewIdx).Tag = TrgFil
                 ' Rows are 5% taller than the thumbnail, e.g. 154 * 1.05 = 161.7, stored as 162.
