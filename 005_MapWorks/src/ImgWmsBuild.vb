@@ -58,7 +58,7 @@ Public Class ImgWmsBuild
             ' image.
             Dim RasImg As RasterImage = SupExtBlockRec.AddImage(SupExtEditor.ActSpc, RefDocDot, SrcLlc, SrcUrc.X - SrcLlc.X, SrcUrc.Y - SrcLlc.Y)
             ' Moves the image to the bottom so drawing geometry draws over it.
-            SupExtBlockRec.MoveToBottom(MdlDBTR, RasImg.ObjectId)
+            SupExtBlockRec.MoveToBottom(AcTrn.GetObject(RasImg.OwnerId, OpenMode.ForWrite), RasImg.ObjectId)
             AcTrn.Commit()
         End Using
         SupExtEditor.EchoString(SupExtEditor.ActEdt, "The imported image(s) should be used for general reference", True)
@@ -206,7 +206,9 @@ Public Class ImgWmsBuild
 
     Private Sub WmsCap_Click(sender As Object, e As EventArgs) Handles WmsCap.Click
         ' Single quotes are doubled so a key that contains one still forms a valid Select filter.
-        Dim MapRec As DataRow = DatSet.Tables("WmsServers").Select("KEY = '" & WmsSrv.Text.Replace("'", "''") & "'")(0)
+        Dim MapArr() As DataRow = DatSet.Tables("WmsServers").Select("KEY = '" & WmsSrv.Text.Replace("'", "''") & "'")
+        If MapArr.Length = 0 Then Return
+        Dim MapRec As DataRow = MapArr(0)
         WmsUrl.Text = MapRec("GetCap")
         ' Each Passwords row whose Server text appears in the capabilities URL sets the
         ' credentials. A later match overrides an earlier one.
@@ -323,10 +325,10 @@ Public Class ImgWmsBuild
             Dim UrlStr As String = AdoRec("GetMap")
             ' The GetMap template supplies the placeholder order, so it decides which axis each
             ' corner value fills.
-            UrlStr = UrlStr.Replace("[x1]", LlcPnt.X)
-            UrlStr = UrlStr.Replace("[y1]", LlcPnt.Y)
-            UrlStr = UrlStr.Replace("[x2]", UrcPnt.X)
-            UrlStr = UrlStr.Replace("[y2]", UrcPnt.Y)
+            UrlStr = UrlStr.Replace("[x1]", LlcPnt.X.ToString(Globalization.CultureInfo.InvariantCulture))
+            UrlStr = UrlStr.Replace("[y1]", LlcPnt.Y.ToString(Globalization.CultureInfo.InvariantCulture))
+            UrlStr = UrlStr.Replace("[x2]", UrcPnt.X.ToString(Globalization.CultureInfo.InvariantCulture))
+            UrlStr = UrlStr.Replace("[y2]", UrcPnt.Y.ToString(Globalization.CultureInfo.InvariantCulture))
             UrlStr = UrlStr.Replace("[LayStr]", LayStr)
             UrlStr = UrlStr.Replace("[ImgWid]", WideInt)
             UrlStr = UrlStr.Replace("[ImgHgt]", HighInt)
@@ -338,7 +340,9 @@ Public Class ImgWmsBuild
             TmpFil = Path.GetTempPath & "tempfile." & IIf(UrlStr.ToLower.Contains("image/png"), "png", "jpg")
             If WmsGetMap(UrlStr, TmpFil) Then
                 Using ImgStr As New FileStream(TmpFil, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                    VuePic.Image = Image.FromStream(ImgStr)
+                    Using StrImg As Image = Image.FromStream(ImgStr)
+                        VuePic.Image = New Bitmap(StrImg)
+                    End Using
                     ImgStr.Close()
                 End Using
             End If
