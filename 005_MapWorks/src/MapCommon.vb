@@ -184,7 +184,7 @@ Module MapCommon
             LetTxt.TextString = CenLet
             LetTxt.TextStyleId = UsTxst
             LetTxt.Height = TxtSiz
-            If LetTxt.TextString <> " " Then RtnLst.Add(LetTxt)
+            If LetTxt.TextString <> " " Then RtnLst.Add(LetTxt) Else LetTxt.Dispose()
             BegDeg += SizDlt
             ' Counts each letter as twice SizDlt. When the spacing setting is not 1, this differs
             ' from the distance BegDeg actually travelled.
