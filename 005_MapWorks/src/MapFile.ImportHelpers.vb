@@ -130,8 +130,8 @@ Partial Public Class MapFile
                         Case "coordinates"
                             ' --- line string and point
                             PntLst = PntParseStr(subNod.InnerText.Trim, "X,Y,Z")
-                        Case "outerBoundaryIs", "innerBoundaryIs"
-                            ' --- polygon exterior and interior boundary
+                        Case "outerBoundaryIs"
+                            ' --- polygon exterior boundary; interior boundaries are not read
                             PntLst = PntParseStr(subNod.Item("LinearRing").Item("coordinates").InnerText.Trim, "X,Y,Z")
                     End Select
 
