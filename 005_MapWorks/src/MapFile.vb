@@ -159,7 +159,7 @@ Partial Public Class MapFile
                     Dim SubNdx() As Integer = {0, 1, 25, 49}
                     Dim NdxLst() As Integer = {0, 13, 37, 61}
 
-                    Dim LinArr() As String = SpcChr.Split(NewLin)
+                    Dim LinArr() As String = (SpcChr & NewLin).Split(NewLin)
                     For LinIdx As Integer = 15 To LinArr.Length - 1
                         Dim LinStr As String = LinArr(LinIdx).Replace(vbLf, "")
                         Dim CntNew As Boolean = False
@@ -237,7 +237,8 @@ Partial Public Class MapFile
                 For idx As Integer = 0 To LinLst.Count - 1
 
                     Dim LinStr As String = LinLst(idx).Trim
-                    If LinStr = "END" Or Not IsNumeric(LinStr.Substring(0, 1)) Then
+                    Dim IsHdr As Boolean = Not IsNumeric(LinStr.Substring(0, 1)) AndAlso Not LinStr.StartsWith("-")
+                    If LinStr = "END" Or IsHdr Then
                         If PntLst.Count > 0 Then
                             Dim MapPly = New Polyline3d(0, PntLst.ToCollection, False)
                             MapPly.SetDatabaseDefaults()
@@ -253,13 +254,13 @@ Partial Public Class MapFile
                         End If
                     End If
                     If LinStr = "END" Then Continue For
-                    If Not IsNumeric(LinStr.Substring(0, 1)) Then LinStr = LinStr.Substring(1)
+                    If IsHdr Then LinStr = LinStr.Substring(1)
                     Dim TokLin = New List(Of String)(LinStr.Split(" "))
                     Dim Eas As Double = ToDouble(TokLin(0))
                     Dim Nor As Double = ToDouble(TokLin(1))
                     Dim Elv As Double = ToDouble(TokLin(2))
                     PntLst.Add(New Point3d(Eas, Nor, Elv))
-                    If Not IsNumeric(LinStr.Substring(0, 1)) Then
+                    If IsHdr Then
                         If TokLin.Count > 3 Then
                             MapDes = ""
                             For i As Integer = 3 To TokLin.Count - 1
@@ -752,6 +753,7 @@ Partial Public Class MapFile
                             _EntLst.Add(MapPly)
 
                         End If
+                        Exit For
                     Next
                 Next
 
@@ -858,6 +860,11 @@ Partial Public Class MapFile
                                                             Next
                                                             Dim VerIs0 As Byte = IIf(GpbLst(0) = 1, 1, 0)
 
+                                                            If GpbLst(3) = 1 Then
+                                                                pos += 64
+                                                            ElseIf GpbLst(2) = 1 Then
+                                                                pos += 48
+                                                            End If
                                                             If GpbLst(1) = 1 AndAlso GpbLst(2) = 0 AndAlso GpbLst(3) = 0 Then
 
                                                                 Dim MinX As Double = BitConverter.ToDouble(GemDat, pos) : pos += 8
@@ -969,8 +976,8 @@ Partial Public Class MapFile
                     Dim seqNodes As XmlNodeList = RooNod.SelectNodes(".//gpx:rtept", nsMgr)
 
                     For Each ChlNod As XmlNode In seqNodes
-                        Dim Lat As Double = ChlNod.Attributes.GetNamedItem("lat").Value
-                        Dim Lon As Double = ChlNod.Attributes.GetNamedItem("lon").Value
+                        Dim Lat As Double = Val(ChlNod.Attributes.GetNamedItem("lat").Value)
+                        Dim Lon As Double = Val(ChlNod.Attributes.GetNamedItem("lon").Value)
                         Dim Ele As Double = 0
                         If ChlNod.ChildNodes.Count > 0 Then
                             For Each nodeEle As XmlNode In ChlNod.ChildNodes
@@ -998,7 +1005,7 @@ Partial Public Class MapFile
                         If dsNodes.Count > 0 Then
                             Dim DatLst As New Dictionary(Of String, String)
                             For Each ChlNod As XmlNode In dsNodes
-                                If ChlNod.InnerText.Length < 256 Then
+                                If ChlNod.InnerText.Length < 256 AndAlso Not DatLst.ContainsKey(ChlNod.Name) Then
                                     DatLst.Add(ChlNod.Name, ChlNod.InnerText)
                                 End If
                             Next
@@ -1017,8 +1024,8 @@ Partial Public Class MapFile
 
                         Dim PntLst As New List(Of Point3d)
                         For Each PntNod As XmlNode In ChlNod
-                            Dim Lat As Double = PntNod.Attributes.GetNamedItem("lat").Value
-                            Dim Lon As Double = PntNod.Attributes.GetNamedItem("lon").Value
+                            Dim Lat As Double = Val(PntNod.Attributes.GetNamedItem("lat").Value)
+                            Dim Lon As Double = Val(PntNod.Attributes.GetNamedItem("lon").Value)
                             Dim Ele As Double = 0
                             For Each chPnt As XmlNode In PntNod.ChildNodes
                                 Select Case chPnt.LocalName.ToUpper
@@ -1077,8 +1084,8 @@ Partial Public Class MapFile
                 Dim WptLst As XmlNodeList = root.SelectNodes(".//gpx:wpt", nsMgr)
                 For Each RooNod As XmlNode In WptLst
 
-                    Dim Lat As Double = ToDouble(RooNod.Attributes.GetNamedItem("lat").Value)
-                    Dim Lon As Double = ToDouble(RooNod.Attributes.GetNamedItem("lon").Value)
+                    Dim Lat As Double = Val(RooNod.Attributes.GetNamedItem("lat").Value)
+                    Dim Lon As Double = Val(RooNod.Attributes.GetNamedItem("lon").Value)
                     Dim Ele As Double = 0
 
                     For Each PntNod As XmlNode In RooNod.ChildNodes
@@ -1688,6 +1695,8 @@ Partial Public Class MapFile
 
                 End If
 
+                _ValMap = RegLst.Count > 0
+
             Case ".LIN"
 
             Case ".MIF"
@@ -1891,7 +1900,7 @@ Partial Public Class MapFile
 
                         Dim PlyCol As Integer = 7
                         Dim PntLst As New List(Of Point3d)
-                        Dim LinArr() As String = SpcChr.Split(vbCrLf)
+                        Dim LinArr() As String = (SpcChr & vbCrLf).Split(vbCrLf)
                         For idx As UInteger = 0 To LinArr.Length - 1
                             LinArr(idx) = LinArr(idx).Replace(vbLf, "")
                             Dim NewPly As Boolean = False
@@ -2106,9 +2115,10 @@ Partial Public Class MapFile
                 End Using
 
                 If File.Exists(MifFil) Then
+                    Dim OldEch As Boolean = _CmdEch
                     _CmdEch = False
                     Import(MifFil, False)
-                    _CmdEch = True
+                    _CmdEch = OldEch
                 End If
 
                 File.Delete(MifFil)
@@ -2162,6 +2172,7 @@ Partial Public Class MapFile
                     Dim MapPly As Polyline = SegmentList.ToPolyline(SegLst)
                     MapPly.SetDatabaseDefaults()
                     _EntLst.Add(MapPly)
+                    _ValMap = True
                 End If
 
             Case ".XML"
