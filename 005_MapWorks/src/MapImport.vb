@@ -19,6 +19,10 @@ Public Class MapImport
       If LimApp.Checked Then
         ' If any corner box is blank, limits are switched off and the whole file is imported.
         If Not LimLlx.Text = "" And Not LimLly.Text = "" And Not LimUrx.Text = "" And Not LimUry.Text = "" Then
+          If Not (IsNumeric(LimLlx.Text) And IsNumeric(LimLly.Text) And IsNumeric(LimUrx.Text) And IsNumeric(LimUry.Text)) Then
+            MsgBox("Limit corners must be numeric.", MsgBoxStyle.Exclamation, Me.Text)
+            Exit Sub
+          End If
           Dim LL As New Point3d(CDbl(LimLlx.Text), CDbl(LimLly.Text), 0)
           Dim UR As New Point3d(CDbl(LimUrx.Text), CDbl(LimUry.Text), 0)
           LimExt = New Extents3d(LL, UR)
