@@ -119,7 +119,7 @@ Partial Public Class MapPublish
                 StrBld.AppendLine(StrDup(5, vbTab) & "<LineStyle>")
                 StrBld.AppendLine(StrDup(6, vbTab) & "<color>" & DotNetSupp.GenColor.ToEarthABGR(RecInf.BdrCol) & "</color>")
                 StrBld.AppendLine(StrDup(6, vbTab) & "<altitudeMode>clampToGround</altitudeMode>")
-                If BdrWgt > 0# Then StrBld.AppendLine(StrDup(6, vbTab) & "<gx:physicalWidth>" & DotNetSupp.GenDouble.MultiplyBy(RecInf.BdrWid, UniScl).ToString() & "</gx:physicalWidth>")
+                If RecInf.BdrWid > 0# Then StrBld.AppendLine(StrDup(6, vbTab) & "<gx:physicalWidth>" & DotNetSupp.GenDouble.MultiplyBy(RecInf.BdrWid, UniScl).ToString() & "</gx:physicalWidth>")
                 StrBld.AppendLine(StrDup(5, vbTab) & "</LineStyle>")
                 StrBld.AppendLine(StrDup(5, vbTab) & "<PolyStyle>")
                 StrBld.AppendLine(StrDup(6, vbTab) & "<color>" & DotNetSupp.GenColor.ToEarthABGR(RecInf.FilCol) & "</color>")
