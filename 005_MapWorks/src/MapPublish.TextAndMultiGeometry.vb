@@ -43,7 +43,7 @@ Partial Public Class MapPublish
         With FntObj
             .Align = CInt(MtxObj.Attachment)
             .Bold = GenStrings.ToBoolean(StyFldLst(0))
-            .Italic = GenStrings.ToBoolean(StyFldLst(4))
+            .Italic = GenStrings.ToBoolean(StyFldLst(2))
             .Height = MtxObj.TextHeight
             .Location = ToPointX(MtxObj.Location)
             .Rotation = GenDouble.ToDegrees(MtxObj.Rotation)
