@@ -228,7 +228,12 @@ Partial Public Class MapPublish
                                 Case "Hatch"
                                     Dim DbHch As Hatch = CType(DbEnt, Hatch)
                                     If (DbHch.PatternName.ToUpper = "SOLID") Then
-                                        SupExtHatch.ToPolylines(DbHch)
+                                        Dim Bfp As List(Of Polyline) = SupExtHatch.ToPolylines(DbHch).Select(Function(P) P.Value).ToList
+                                        Dim PolCol As Color = Adjust(DbEnt.TrueColor, Convert.ToSingle(ColAdj.Value))
+                                        StB.Append(MultiPoly(PE, DbEnt.Handle.ToString, PolCol, Bfp))
+                                        For Each Pol As Polyline In Bfp
+                                            Pol.Dispose()
+                                        Next
                                     Else
                                         ' Patterned hatches are written as separate line segments,
                                         ' not as filled areas.
