@@ -136,7 +136,7 @@ Partial Public Class MapPublish
         For Ind As Integer = 0 To LeaOvl.RowCount - 1
             If LeaOvl.Item(0, Ind).Value = True Then
                 OvlDat = GetTileLayer(LeaOvl.Item(1, Ind).Value)
-                MinZom = Math.Min(MinZom, OvlDat.MinZom)
+                MinZom = Math.Max(MinZom, OvlDat.MinZom)
                 ' The upper limit is the smallest maximum among the chosen layers. For example, a
                 ' background with maximum 19 and Stamen.TonerLines with maximum 20 give 19.
                 MaxZom = Math.Min(MaxZom, OvlDat.MaxZom)
@@ -164,7 +164,7 @@ Partial Public Class MapPublish
         If FilNam.Length > 0 AndAlso File.Exists(FilNam) Then
             Using ObjRead As New StreamReader(FilNam, System.Text.Encoding.Default)
                 Dim InpLin As String = ObjRead.ReadLine
-                If InpLin.StartsWith(FilKey) Then
+                If InpLin IsNot Nothing AndAlso InpLin.StartsWith(FilKey) Then
                     ' The second line is the block count, converted implicitly, so a non-numeric
                     ' line throws.
                     Dim BlkCnt As Integer = ObjRead.ReadLine
