@@ -10,7 +10,7 @@ Partial Public Class MapShapeMan
             ShpLst = New List(Of String)(Directory.GetFiles(ImpFol.Text, "*.shp"))
             If ShpLst.Count > 0 Then
                 Dim CurTim As Date = Now
-                Dim SrcFol As String = SplitLast(ImpFol.Text.Substring(0, ImpFol.Text.Length), "\")
+                Dim SrcFol As String = SplitLast(ImpFol.Text.TrimEnd("\"c), "\")
                 EchoString(ActEdt(), "DS> Loading Folder [" & SrcFol & "] ... ", False)
                 ' This lets the echoed message show before the long scan loop starts.
                 DoEvents()
