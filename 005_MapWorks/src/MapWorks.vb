@@ -361,7 +361,8 @@ Public Class Segment
         ElseIf _BulFac <> 0 AndAlso CmpSeg.BulFac <> 0 Then
             Using MyArc As CircularArc3d = ChordBulge(_BegPnt, _EndPnt, _BulFac, ArcDirFromBulge(_BulFac))
                 Using OthArc As CircularArc3d = ChordBulge(CmpSeg.BegPnt, CmpSeg.EndPnt, CmpSeg.BulFac, ArcDirFromBulge(CmpSeg.BulFac))
-                    IntersectPoint = SupExtPoint3d.To2D(MyArc.IntersectWith(OthArc)(0))
+                    Dim IntPntArr As Point3d() = MyArc.IntersectWith(OthArc)
+                    If IntPntArr IsNot Nothing Then IntersectPoint = SupExtPoint3d.To2D(IntPntArr(0))
                 End Using
             End Using
         End If
@@ -401,7 +402,7 @@ Public Class Segment
                 Length2D = DistanceTo(_BegPnt, _EndPnt, False)
             Else
                 Using TmpArc As New CircularArc2d(SupExtPoint3d.To2D(_BegPnt), SupExtPoint3d.To2D(MidPnt()), SupExtPoint3d.To2D(_EndPnt))
-                    Length2D = TmpArc.GetLength(0, 1)
+                    Length2D = TmpArc.GetLength(TmpArc.GetParameterOf(TmpArc.StartPoint), TmpArc.GetParameterOf(TmpArc.EndPoint))
                 End Using
             End If
         End Get
@@ -413,7 +414,7 @@ Public Class Segment
                 Length3D = DistanceTo(_BegPnt, _EndPnt, True)
             Else
                 Using TmpArc As New CircularArc3d(_BegPnt, MidPnt(), _EndPnt)
-                    Length3D = TmpArc.GetLength(0, 1, 0.00000001)
+                    Length3D = TmpArc.GetLength(TmpArc.GetParameterOf(TmpArc.StartPoint), TmpArc.GetParameterOf(TmpArc.EndPoint), 0.00000001)
                 End Using
             End If
         End Get
