@@ -218,9 +218,12 @@ Public Class MeshFile
                                     OffSet = _PntLst.Count
                                     ' Substring(1) drops the leading "#" of the source reference.
                                     ' Sources must come before the vertices element, because the
-                                    ' lookup only sees arrays already read. AddRange does not go
-                                    ' through UpdateExtents, so Extents leaves these points out.
+                                    ' lookup only sees arrays already read. Each point added is
+                                    ' also passed to UpdateExtents, so Extents covers it.
                                     _PntLst.AddRange(ArrDic(SauStr.Substring(1)))
+                                    For Each DaePnt As Point3d In ArrDic(SauStr.Substring(1))
+                                        UpdateExtents(DaePnt)
+                                    Next
                                 End If
                             Next
                         ElseIf ChlNod.Name = "triangles" Then
@@ -594,7 +597,7 @@ Public Class MeshFile
                     For Each Pnt As Point3d In _PntLst
                         ' Only the points are written, one "X,Y,Z" line each. The triangles are
                         ' not written.
-                        SW.WriteLine(String.Format("{0},{1},{2}", Pnt.X, Pnt.Y, Pnt.Z))
+                        SW.WriteLine(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0},{1},{2}", Pnt.X, Pnt.Y, Pnt.Z))
                     Next
                     SW.Close()
                     GotErr = True
@@ -661,7 +664,7 @@ Public Class MeshFile
                         Dim FilNex As String = IO.Path.GetFileNameWithoutExtension(FilNam).ToLower
                         Using SW As New StreamWriter(FilNam, False, Encoding.Default)
                             SW.WriteLine("solid " & FilNex)
-                            For i As UInt32 = 0 To _TriLst.Count - 1
+                            For i As Integer = 0 To _TriLst.Count - 1
                                 Dim P1 As Point3d = _PntLst(_TriLst(i).Id1)
                                 Dim P2 As Point3d = _PntLst(_TriLst(i).Id2)
                                 Dim P3 As Point3d = _PntLst(_TriLst(i).Id3)
@@ -701,6 +704,7 @@ Public Class MeshFile
                         ' the description padded or cut to 80 characters. The next put writes the
                         ' triangle count as a 4-byte Integer.
                         FileOpen(STLHnd, FilNam, Microsoft.VisualBasic.OpenMode.Binary, OpenAccess.Default)
+                        Try
 
                         'write the 80 byte header
                         FilePut(STLHnd, HedBuf)
@@ -709,7 +713,7 @@ Public Class MeshFile
                         FilePut(STLHnd, NumTri)
 
                         'write all the triangles
-                        For i As UInt32 = 0 To _TriLst.Count - 1
+                        For i As Integer = 0 To _TriLst.Count - 1
 
                             Dim P1 As Point3d = _PntLst(_TriLst(i).Id1)
                             Dim P2 As Point3d = _PntLst(_TriLst(i).Id2)
@@ -743,7 +747,9 @@ Public Class MeshFile
                             FilePut(STLHnd, CType(0, Int16))
 
                         Next
-                        FileClose(STLHnd)
+                        Finally
+                            FileClose(STLHnd)
+                        End Try
                         GotErr = True
                 End Select
 
@@ -773,7 +779,7 @@ Public Class MeshFile
             Case "PURPLE" : ColStr = "255,128,0,128"
             Case "RED" : ColStr = "255,255,0,0"
             Case "WHITE" : ColStr = "255,255,255,255"
-            Case "YELLOW" : ColStr = "255,128,128,0"
+            Case "YELLOW" : ColStr = "255,255,255,0"
         End Select
         Return ColStr
     End Function
