@@ -215,7 +215,7 @@ Public Class NetConvGeom
         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> " & "Determining Data Fields ... " & ScnTim, True)
         GenSystem.DoEvents()
 
-        Me.ResStr.Text = "(" & OidLst.Count.ToString & ") Objects" : Me.Accept.Enabled = True
+        Me.ResStr.Text = "(" & OidLst.Count.ToString & ") Objects" : Me.Accept.Enabled = (Me.SurLst.Items.Count > 0)
         SupExtEditor.FormShow(SupExtEditor.ActEdt, Me, False)
 
     End Sub
