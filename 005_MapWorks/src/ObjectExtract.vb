@@ -72,6 +72,7 @@ Module ObjectExtract
         Dim AvaSin As Double = Math.Min(BitSin, TstSin)
 
         Dim AveVal As Integer = GenColor.Average(BakCol)
+        ToBitmap.Dispose()
         ToBitmap = New Bitmap(UseWid, UseHgt)
         Using Gra As Graphics = Graphics.FromImage(ToBitmap)
             Gra.Clear(BakCol)
@@ -108,6 +109,7 @@ Module ObjectExtract
                         Pnt1 = BitPnt(LopCnt)
                     Next
                 End If
+                UseDsh.Dispose()
             Next
         End Using
     End Function
@@ -512,7 +514,7 @@ Module ObjectExtract
                 For IdxOne = 0 To UsePly.NumberOfVertices - 1
                     PntLst.Add(UsePly.GetPoint3dAt(IdxOne))
                     Dim BulVal As Double = UsePly.GetBulgeAt(IdxOne)
-                    If (BulVal.Equals(0) = False) AndAlso (BulVal.Equals(1) = False) Then
+                    If BulVal.Equals(0) = False Then
                         ' The closing segment of a closed polyline runs from the last vertex back
                         ' to vertex 0.
                         Dim IdxTwo As Integer = IIf(IdxOne < UsePly.NumberOfVertices - 1, IdxOne + 1, 0)
