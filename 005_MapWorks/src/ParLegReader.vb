@@ -541,8 +541,6 @@ Public Class ParLegReader
                                     SetForeColor(DesTxt, TxtBeg + WrkLst(RadPar.Item1).WrdBeg, TxtBeg + WrkLst(RadPar.Item2).WrdEnd, Color.Black)
                                 End If
 
-                                Brg2Az(BrgStr.Substring(1, 2) & "." & BrgStr.Substring(3, 4))
-
                                 ' With bearing and distance present, the distance is taken as the
                                 ' chord and solved with the radius.
                                 BulStr = New ExtCurveX("CR", GenStrings.ToDouble(DisStr), CurRad).BulFac.ToString
@@ -607,11 +605,11 @@ Public Class ParLegReader
                                                 BulStr = IIf(IntRgt.Item1 > 0, GenDouble.Inverted(CurOrd).ToString, CurOrd.ToString)
 
                                                 'Highlight text
-                                                SetBackColor(DesTxt, TxtBeg + WrkLst(WrdPar.Item1).WrdBeg, TxtBeg + WrkLst(WrdPar.Item2).WrdEnd, AziHigh)
+                                                If WrdPar.Item2 > -1 Then SetBackColor(DesTxt, TxtBeg + WrkLst(WrdPar.Item1).WrdBeg, TxtBeg + WrkLst(WrdPar.Item2).WrdEnd, AziHigh)
                                                 SetBackColor(DesTxt, TxtBeg + WrkLst(RadPar.Item1).WrdBeg, TxtBeg + WrkLst(RadPar.Item2).WrdEnd, AziHigh)
                                                 SetBackColor(DesTxt, TxtBeg + WrkLst(DisPar.Item1).WrdBeg, TxtBeg + WrkLst(DisPar.Item2).WrdEnd, AziHigh)
                                                 If FrmDrk Then
-                                                    SetForeColor(DesTxt, TxtBeg + WrkLst(WrdPar.Item1).WrdBeg, TxtBeg + WrkLst(WrdPar.Item2).WrdEnd, Color.Black)
+                                                    If WrdPar.Item2 > -1 Then SetForeColor(DesTxt, TxtBeg + WrkLst(WrdPar.Item1).WrdBeg, TxtBeg + WrkLst(WrdPar.Item2).WrdEnd, Color.Black)
                                                     SetForeColor(DesTxt, TxtBeg + WrkLst(RadPar.Item1).WrdBeg, TxtBeg + WrkLst(RadPar.Item2).WrdEnd, Color.Black)
                                                     SetForeColor(DesTxt, TxtBeg + WrkLst(DisPar.Item1).WrdBeg, TxtBeg + WrkLst(DisPar.Item2).WrdEnd, Color.Black)
                                                 End If
@@ -640,10 +638,10 @@ Public Class ParLegReader
                         ' The description is the text after the last TO not following CURVE, so
                         ' "... TO AN IRON PIN" gives "IRON PIN". WrdInd - 1 stays in range because
                         ' index 0 is THENCE.
-                        If WrdTmp.WrdStr = "TO" AndAlso WrkLst(WrdInd - 1).WrdStr <> "CURVE" Then
+                        If WrdTmp.WrdStr = "TO" AndAlso WrdInd < WrkLst.Count - 1 AndAlso WrkLst(WrdInd - 1).WrdStr <> "CURVE" Then
                             Dim WrdBeg As Int32 = WrdInd + 1
                             'If begin is too close shift it right
-                            If BegLst1.Contains(WrkLst(WrdBeg).WrdStr) Then WrdBeg += 1
+                            If WrdBeg < WrkLst.Count - 1 AndAlso BegLst1.Contains(WrkLst(WrdBeg).WrdStr) Then WrdBeg += 1
 
                             NorStr = JoinItems(WrkLst, WrdBeg, WrkLst.Count - 1, " ")
                             ' WrdEnd - 1 stops the highlight before the trailing space.
@@ -930,11 +928,11 @@ Public Class ParLegReader
             'Replace extra words with symbols
             ParTxt = ParTxt.Replace("%%d", "°")
             ParTxt = ParTxt.Replace("º", "°")
-            ParTxt = ParTxt.Replace("DEG ", "DEGREES")
+            ParTxt = ParTxt.Replace("DEG ", "DEGREES ")
             ParTxt = ParTxt.Replace("DEG.", "DEGREES")
-            ParTxt = ParTxt.Replace("MIN ", "MINUTES")
+            ParTxt = ParTxt.Replace("MIN ", "MINUTES ")
             ParTxt = ParTxt.Replace("MIN.", "MINUTES")
-            ParTxt = ParTxt.Replace("SEC ", "SECONDS")
+            ParTxt = ParTxt.Replace("SEC ", "SECONDS ")
             ParTxt = ParTxt.Replace("SEC.", "SECONDS")
 
             For StgInd As Int32 = 0 To 9
@@ -1002,6 +1000,8 @@ Public Class ParLegReader
                 For Each ParLin As String In ParLst
                     TxtDat &= "THENCE " & ParLin & vbLf
                 Next
+            ElseIf GenStrings.IsValid(ParTxt) Then
+                TxtDat = "THENCE " & ParTxt
             End If
 
             TxtDat = StripDouble(TxtDat)
