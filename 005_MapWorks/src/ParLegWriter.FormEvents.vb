@@ -105,6 +105,7 @@ Partial Public Class ParLegWriter
         End If
 
         RegPutValue("MapWorks", ObjKey, "VerSpl", VerSpl.Panel1.Width)
+        RegPutValue("MapWorks", ObjKey, "ParMul", ParMul.Checked)
         RegPutValue("MapWorks", ObjKey, "TolVal", TolVal.Value)
         RegPutValue("MapWorks", ObjKey, "FntNam", FntNam.Text)
         RegPutValue("MapWorks", ObjKey, "FntSiz", FntSiz.Text)
