@@ -38,8 +38,8 @@ Partial Public Class ParLegWriter
             ' The Double converts to Boolean: any nonzero bulge is an arc and zero is a straight
             ' segment.
             If CurBlg Then
-                BegPnt = PrcPln.GetPoint3dAt(RcdCnt - 2)
-                EndCrv = PrcPln.GetPoint3dAt(RcdCnt - 1)
+                BegPnt = PrcPln.GetPoint3dAt(RcdCnt - 1)
+                EndCrv = PrcPln.GetPoint3dAt(0)
                 ' R is the distance from the chord midpoint to the arc centre, in units of a
                 ' quarter chord. It is (1/b - b)/2 for bulge b. A bulge of 1 (a half circle) gives
                 ' R = 0, so the centre sits on the chord midpoint. A bulge of 0.5 gives R = 0.75.
@@ -47,6 +47,7 @@ Partial Public Class ParLegWriter
                 X = (BegPnt.X + EndCrv.X - (EndCrv.Y - BegPnt.Y) * R) * 0.5
                 Y = (BegPnt.Y + EndCrv.Y + (EndCrv.X - BegPnt.X) * R) * 0.5
                 OldCen = New Point3d(X, Y, 0)
+                OldBlg = CurBlg
                 NxtCur = True
 
             End If
@@ -84,7 +85,7 @@ Partial Public Class ParLegWriter
         If AliLst.SelectedIndex > -1 AndAlso Alignments.StationOffset(Alignments.GetObjectId(AliLst.Text), StrPnt.Y, StrPnt.X, AliFrs, AliOff) Then
             ' A tolerance of zero means no offset limit.
             If IIf(Convert.ToDouble(TolVal.Value) > 0 _
-                   AndAlso AliOff > Convert.ToDouble(TolVal.Value), False, True) Then
+                   AndAlso Math.Abs(AliOff) > Convert.ToDouble(TolVal.Value), False, True) Then
                 ' The name is the text two characters past the bar. For example, "X | Main" gives
                 ' "Main".
                 StrClo = StrClo.Replace("[AliName]", IIf(AliLst.Text.Contains("|"), AliLst.Text.Substring(AliLst.Text.IndexOf("|") + 2), AliLst.Text))
@@ -439,7 +440,7 @@ Partial Public Class ParLegWriter
                 Dim AliOffDis As Double
                 If AliLst.SelectedIndex > -1 AndAlso Alignments.StationOffset(Alignments.GetObjectId(AliLst.Text), EndLin.Y, EndLin.X, AliStaFwd, AliOffDis) Then
                     If IIf(Convert.ToDouble(TolVal.Value) > 0 _
-                   AndAlso AliOffDis > Convert.ToDouble(TolVal.Value), False, True) Then
+                   AndAlso Math.Abs(AliOffDis) > Convert.ToDouble(TolVal.Value), False, True) Then
                         StrClo = StrClo.Replace("[AliName]", IIf(AliLst.Text.Contains("|"), AliLst.Text.Substring(AliLst.Text.IndexOf("|") + 2), AliLst.Text))
                         StrClo = StrClo.Replace("[AliSide]", IIf(AliOffDis < 0.0, "left", "right"))
                         StrClo = StrClo.Replace("[AliStation]", Format(AliStaFwd, MapDefault.AliStaFmt))
