@@ -179,7 +179,7 @@ Partial Public Class ParLegWriter
                     If SurPnt.RawDescription.Length = 0 Then
                     End If
             End Select
-            If SurPnt.FullDescription.Length > 0 Then
+            If (VarDic("DesSrc") = 0 AndAlso SurPnt.FullDescription.Length > 0) OrElse (VarDic("DesSrc") = 1 AndAlso SurPnt.RawDescription.Length > 0) Then
                 TmpRec.LocNor = SurPnt.Northing
                 TmpRec.LocEas = SurPnt.Easting
                 Select Case VarDic("DesSrc")
@@ -357,10 +357,11 @@ Partial Public Class ParLegWriter
             If VarDic("HunWds") = False Then
                 OutStr = NumberAsText(NumStr, "")
             Else
-                ' Expects the mask to produce a decimal point, and the part after it is read as
-                ' hundredths. Example: 125.50 gives the words for 125 and for 50, joined with "and
-                ' ... Hundredths".
-                Dim StrAry As New List(Of String)(NumStr.Split("."))
+                ' The part after the culture's decimal separator is read as hundredths, and zero
+                ' when the mask gives none. Example: 125.50 gives the words for 125 and for 50,
+                ' joined with "and ... Hundredths".
+                Dim StrAry As New List(Of String)(NumStr.Split(New String() {Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator}, StringSplitOptions.None))
+                If StrAry.Count < 2 Then StrAry.Add("0")
                 Dim WrdStr As String = NumberAsText(StrAry(0), "").Trim, HunStr As String = NumberAsText(StrAry(1), "").Trim
                 OutStr = WrdStr & " and " & HunStr & " Hundredths"
             End If
@@ -382,7 +383,7 @@ Partial Public Class ParLegWriter
         ' back to the editor either way.
         If FntSiz.Text.Length > 0 Then
             Try
-                RtfBox.Font = New Font(FntNam.Text, GenStrings.ToSingle(FntSiz.Text), RtfBox.SelectionFont.Style)
+                RtfBox.Font = New Font(FntNam.Text, GenStrings.ToSingle(FntSiz.Text), If(RtfBox.SelectionFont IsNot Nothing, RtfBox.SelectionFont.Style, RtfBox.Font.Style))
             Catch ex As ArgumentException
                 MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Finally
@@ -407,6 +408,7 @@ Partial Public Class ParLegWriter
     End Sub
     Private Sub RtbChangeStyle(fs As FontStyle)
         ' Xor toggles only the given style bit and keeps the others, so a second click removes it.
+        If RtfBox.SelectionFont Is Nothing Then Exit Sub
         RtfBox.SelectionFont = New Font(RtfBox.SelectionFont.Name, RtfBox.SelectionFont.Size, RtfBox.SelectionFont.Style Xor fs)
     End Sub
     Private Sub RtfFil_Click(sender As Object, e As EventArgs) Handles RtfFil.Click
@@ -468,11 +470,13 @@ Partial Public Class ParLegWriter
                 Try
                     ' The image is passed through the clipboard and replaces its contents. It is
                     ' pasted only if the editor accepts the bitmap format.
-                    Clipboard.SetDataObject(Image.FromFile(ImgFil))
-                    Dim dataFormat As DataFormats.Format = DataFormats.GetFormat(DataFormats.Bitmap)
-                    If RtfBox.CanPaste(dataFormat) Then
-                        RtfBox.Paste(dataFormat)
-                    End If
+                    Using Img As Image = Image.FromFile(ImgFil)
+                        Clipboard.SetDataObject(Img, True)
+                        Dim dataFormat As DataFormats.Format = DataFormats.GetFormat(DataFormats.Bitmap)
+                        If RtfBox.CanPaste(dataFormat) Then
+                            RtfBox.Paste(dataFormat)
+                        End If
+                    End Using
                 Catch Ex As Exception
                     MessageBox.Show("Unable to insert image format selected.", Me.Text, MessageBoxButtons.OK)
                 End Try
