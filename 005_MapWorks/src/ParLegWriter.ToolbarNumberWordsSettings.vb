@@ -314,7 +314,7 @@ IncBup:
                 HundredsTensUnits(CType(BilTst, Integer)) & _
                       "Billion "
             End If
-            MilTst = CType(HdnDec, Long)
+            MilTst = If(Len(HdnDec) > 0, CType(HdnDec, Long), 0L)
             ' "Zero" is written only when both the low and high digit groups are empty or zero.
             If MilTst = 0 And TemStr = "" Then ThoTst = "Zero "
             If MilTst > 999999 Then
