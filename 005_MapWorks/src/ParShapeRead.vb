@@ -40,10 +40,16 @@ Public Class ParShapeRead
                    GenStrings.IsValid(EasMin.Text) AndAlso
                    GenStrings.IsValid(NorMax.Text) AndAlso
                    GenStrings.IsValid(EasMax.Text) Then
-                    ' East maps to X and North to Y. The text is converted to a number here, so
-                    ' the boxes must hold numbers.
-                    Dim Nrm As New Point3d(EasMin.Text, NorMin.Text, 0)
-                    Dim Nrx As New Point3d(EasMax.Text, NorMax.Text, 0)
+                    ' East maps to X and North to Y. A box not holding a number stops OK with a
+                    ' message.
+                    Dim EMn, NMn, EMx, NMx As Double
+                    If Not (Double.TryParse(EasMin.Text, EMn) AndAlso Double.TryParse(NorMin.Text, NMn) AndAlso
+                            Double.TryParse(EasMax.Text, EMx) AndAlso Double.TryParse(NorMax.Text, NMx)) Then
+                        MsgBox("Invalid Limit Value", MsgBoxStyle.Exclamation, Me.Text)
+                        Exit Sub
+                    End If
+                    Dim Nrm As New Point3d(EMn, NMn, 0)
+                    Dim Nrx As New Point3d(EMx, NMx, 0)
                     Ext = New Extents3d(Nrm, Nrx)
                     Chk = True
                 End If
@@ -280,6 +286,11 @@ Public Class ParShapeRead
                     If File.Exists(DbfFil) Then
 
                         Dim Fld As List(Of GenDataTable.DataField) = GenDataTable.DbfFields(DbfFil)
+
+                        SitLst.Items.Clear()
+                        NamLst.Items.Clear()
+                        DesLst.Items.Clear()
+                        FldGrd.Rows.Clear()
 
                         For Each Fld0 As GenDataTable.DataField In Fld
                             SitLst.Items.Add(Fld0.FldNam)
