@@ -115,7 +115,7 @@ Public Class ParShapeWrite
                                 Call ExtLst.Add(Kvp1.Value)
                                 ExtDic.Item(Kvp1.Key.ToUpper) = ExtLst
                             Else
-                                Call ExtDic.Add(Kvp1.Key, DotNetSupp.GenStrings.ToList(Kvp1.Value, ","))
+                                Call ExtDic.Add(Kvp1.Key, New List(Of String)(New String() {Kvp1.Value}))
                             End If
                         Next
                     End If
@@ -225,7 +225,7 @@ Public Class ParShapeWrite
 
                             If (DatInf.ExtDat.Count > 0) Then
                                 For Each DatKvp As KeyValuePair(Of String, String) In DatInf.ExtDat
-                                    If (FldXtn.ContainsKey(DatKvp.Key.ToUpper)) Then Call ShapeDic.Add(DatKvp.Key, DatKvp.Value)
+                                    If (FldXtn.ContainsKey(DatKvp.Key.ToUpper)) Then Call ShapeDic.Add(FldXtn.Item(DatKvp.Key.ToUpper), DatKvp.Value)
                                 Next
                             End If
 
