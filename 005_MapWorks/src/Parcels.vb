@@ -338,8 +338,8 @@ Public Module Parcels
             GrpDic = ExtDB.ActDbs.GroupDictionaryId.GetObject(DsA.OpenMode.ForRead)
             If GrpDic.Contains(GrpNam) Then
                 Dim GrpSet As DsA.Group = GrpDic.Item(GrpNam).GetObject(DsA.OpenMode.ForRead)
-                ' A group with no XData at all also gives an empty dictionary.
-                If GrpSet.XData IsNot Nothing Then
+                ' A group with no XData for this application also gives an empty dictionary.
+                If GrpSet.GetXDataForApplication(DatAid) IsNot Nothing Then
                     Dim ExtBuf() As DsA.TypedValue = GrpSet.GetXDataForApplication(DatAid).AsArray
                     ' Entries start at index 2, because index 0 holds the application name and
                     ' index 1 the entry count. For example, two pairs give [app, 2, "A¦x", "B¦y"],
@@ -415,7 +415,7 @@ Public Module Parcels
             For Each EntOid In ObjAll
                 Dim EntObj As DsA.Entity = EntOid.GetObject(DsA.OpenMode.ForRead)
                 ' A missing or empty parcel returns extents with nothing added.
-                RetVal.AddExtents(EntObj.GeometricExtents)
+                If EntOid = ObjAll(0) Then RetVal = EntObj.GeometricExtents Else RetVal.AddExtents(EntObj.GeometricExtents)
             Next
         End If
         Return RetVal
