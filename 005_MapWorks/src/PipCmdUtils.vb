@@ -96,6 +96,7 @@ Public Module PipCmdUtils
 
                         Dim vert2 As Integer = 1
                         Dim pnt2 As Point3d = m1.VertexAt(vert2)
+                        seg_list.Add(New Segment(pnt1, pnt2, 0.0))
 
                     Next
                     ' Only the first joined chain is used.
