@@ -272,7 +272,7 @@ Module PlcCmdUtils
 									' The layer is decided before stepping. From 100 with interval
 									' 2 going up, 100 is major, 102 to 108 are minor and 110 is
 									' major.
-									oPly2d.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, IIf(dblElv Mod dblMaj = 0, strMaj, strMin), -1)
+									oPly2d.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, IIf(Math.Abs(dblElv / dblMaj - Math.Round(dblElv / dblMaj)) < 0.000001, strMaj, strMin), -1)
 									' Colour 256 is ByLayer, so the major or minor layer colour
 									' shows.
 									oPly2d.ColorIndex = 256 : oPly2d.Elevation = dblElv
