@@ -44,7 +44,7 @@ Public Class PlcElevLabel
             If NamLst.Contains(LTbr.Name) Then
               Dim TypLst As New List(Of TypedValue), SelFlt As SelectionFilter, SelRes As PromptSelectionResult
               TypLst.Add(New TypedValue(DxfCode.Start, "*"))
-              TypLst.Add(New TypedValue(DxfCode.Text, LTbr.Name))
+              TypLst.Add(New TypedValue(DxfCode.LinetypeName, LTbr.Name))
               SelFlt = New SelectionFilter(TypLst.ToArray) : SelRes = ActEdt.SelectAll(SelFlt)
               If SelRes.Status = PromptStatus.OK Then
                 Dim OidArr() As ObjectId = SelRes.Value.GetObjectIds
