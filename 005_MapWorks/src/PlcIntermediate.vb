@@ -8,8 +8,11 @@ Public Class PlcIntermediate
     Dim OidLst As New List(Of ObjectId)
     Dim ObjKey$ = "PlcDelInt"
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
-        ' CLng rounds fractional text to a whole interval and throws on non-numeric text.
-        Dim InnInt As Integer = CLng(MajInt.Text)
+        ' CLng rounds fractional text to a whole interval; non-numeric or zero text leaves the form open.
+        Dim InnVal As Double
+        If Not Double.TryParse(MajInt.Text, InnVal) Then Exit Sub
+        Dim InnInt As Integer = CLng(InnVal)
+        If InnInt = 0 Then Exit Sub
         Dim NamLyr As New Dictionary(Of String, String)
         Dim TxnApp As Transaction = ActDbs.TransactionManager.StartTransaction
         Using TxnApp
