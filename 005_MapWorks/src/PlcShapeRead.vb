@@ -240,6 +240,13 @@ Public Class PlcShapeRead
                 DbfFil = IO.Path.ChangeExtension(ShpFil.Text, ".dbf")
                 If IO.File.Exists(DbfFil) Then
                     DbfFld = GenDataTable.DbfFields(DbfFil)
+                    ElvLst.Items.Clear()
+                    For Idx As Integer = MajLst.Items.Count - 1 To 0 Step -1
+                        If CStr(MajLst.Items(Idx)).StartsWith("<") Then MajLst.Items.RemoveAt(Idx)
+                    Next
+                    For Idx As Integer = MinLst.Items.Count - 1 To 0 Step -1
+                        If CStr(MinLst.Items(Idx)).StartsWith("<") Then MinLst.Items.RemoveAt(Idx)
+                    Next
                     For Each Fld As GenDataTable.DataField In DbfFld
                         ElvLst.Items.Add("<" & Fld.FldNam & ">")
                         MajLst.Items.Add("<" & Fld.FldNam & ">")
