@@ -252,9 +252,9 @@ Public Class PlcVolumes
                     End If
                 Next
                 ' One outline gives its area directly. Several outlines at one elevation are
-                ' summed with signs: an outline that encloses none of the others is subtracted,
-                ' and one that encloses at least one is added. For example, an outer outline of
-                ' 100 around an inner one of 20 gives 100 - 20 = 80.
+                ' summed with signs: an outline enclosed by an odd number of the others is
+                ' subtracted, and one enclosed by an even number (or none) is added. For example,
+                ' an outer outline of 100 around an inner one of 20 gives 100 - 20 = 80.
                 If SetCnt = 1 Then
                     RelAreDic.Add(Elv, RelAre)
                 Else
@@ -271,10 +271,10 @@ Public Class PlcVolumes
                         For C As Integer = 0 To CmpElvAll.Count - 1
                             If Not C.Equals(I) Then
                                 Dim CmpNxtCrv As Curve = CmpElvAll(C)
-                                CmpEncLst.Add(SupExtCurve.Encloses(CmpBasCrv, CmpNxtCrv))
+                                CmpEncLst.Add(SupExtCurve.Encloses(CmpNxtCrv, CmpBasCrv))
                             End If
                         Next
-                        If DotNetSupp.GenBoolean.AllFalse(CmpEncLst) Then
+                        If CmpEncLst.FindAll(Function(B As Boolean) B).Count Mod 2 = 1 Then
                             CmpTooAll -= CmpBasCrv.Area
                         Else
                             CmpTooAll += CmpBasCrv.Area
@@ -290,9 +290,8 @@ Public Class PlcVolumes
             Dim RelVolDld As Double
             Dim SorRelAre As New Dictionary(Of Double, Double)
             For Each AreKvp As KeyValuePair(Of Double, Double) In RelAreDic
-                ' Two separate outlines that enclose nothing, say 30 and 50, both subtract and
-                ' give -80. Taking the absolute value turns that into 80, so every stored area is
-                ' non-negative.
+                ' Two separate outlines that enclose nothing, say 30 and 50, are both added and
+                ' give 80. Taking the absolute value keeps every stored area non-negative.
                 SorRelAre.Add(AreKvp.Key, Math.Abs(AreKvp.Value))
             Next
             ' The entries were added in ascending elevation order. The running totals assume they
