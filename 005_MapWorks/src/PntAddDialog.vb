@@ -91,7 +91,7 @@ Public Class PntAddDialog
         Using ActTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
             Dim NewPoint As New SurveyPoint
 
-            If PntNor.Text.Length > 0 AndAlso PntEas.Text.Length > 0 Then
+            If PntNor.Text.Length > 0 AndAlso PntEas.Text.Length > 0 AndAlso IsNumeric(PntNor.Text) AndAlso IsNumeric(PntEas.Text) Then
                 NewPoint.Point = PntNum.Text
                 NewPoint.Northing = CDbl(PntNor.Text)
                 NewPoint.Easting = CDbl(PntEas.Text)
