@@ -132,10 +132,12 @@ Public Class PntAddGrid
                         AllPnt.Add(PntIns)
 
                         LopEas += IntHorVal
+                        If IntHorVal = 0 Then Exit Do
 
                     Loop
 
                     LopNor += IntVerVal
+                    If IntVerVal = 0 Then Exit Do
 
                 Loop
 
@@ -254,12 +256,16 @@ Public Class PntAddGrid
                     Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("SNAPUNIT")
 
 
-        ' Snap is forced on at the grid interval so the picked corners fall on grid steps. The
+        ' Snap is forced on at the grid interval so the picked corners fall on grid steps; an
+        ' interval the snap cannot take leaves the current spacing. The
         ' saved values are restored below even if a pick is cancelled.
         Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("SNAPMODE", CShort(1))
-        Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("SNAPUNIT", New Point2d(
-                                      ToDouble(IntHor.Text),
-                                      ToDouble(IntVer.Text)))
+        Try
+            Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("SNAPUNIT", New Point2d(
+                                      Math.Abs(ToDouble(IntHor.Text)),
+                                      Math.Abs(ToDouble(IntVer.Text))))
+        Catch
+        End Try
 
         If SnapMode = 0 Then
 
