@@ -40,12 +40,17 @@ Public Class PntAddObjects
                     For Each ThsOid As AcDbgd.ObjectId In OidLst
                         Dim ThsEnt As AcDbgd.Entity = ThsOid.GetObject(AcDbgd.OpenMode.ForRead)
                         If PrcVtx.Checked Then
-                            Dim ThsPnt3ds As List(Of Point3d) = SupExtEntity.Points(ThsEnt, New PointParms)
+                            Dim VtxVal As New PointParms
+                            VtxVal.TarSeg = GenStrings.ToDouble(IntDis.Text)
+                            VtxVal.BalPts = BalPts.Checked
+                            Dim ThsPnt3ds As List(Of Point3d) = SupExtEntity.Points(ThsEnt, VtxVal)
                             BasPnt3ds.AddRange(ThsPnt3ds.ToArray)
                         ElseIf PrcEnd.Checked Then
-                            Dim ThsCrv As AcDbgd.Curve = ThsEnt
-                            BasPnt3ds.Add(ThsCrv.StartPoint)
-                            BasPnt3ds.Add(ThsCrv.EndPoint)
+                            Dim ThsCrv As AcDbgd.Curve = TryCast(ThsEnt, AcDbgd.Curve)
+                            If ThsCrv IsNot Nothing Then
+                                BasPnt3ds.Add(ThsCrv.StartPoint)
+                                BasPnt3ds.Add(ThsCrv.EndPoint)
+                            End If
                         ElseIf PrcGeo.Checked Then
                             BasPnt3ds.Add(SupExtExtents3d.Center(ThsEnt.GeometricExtents))
                         ElseIf PrcVtx.Checked Then
