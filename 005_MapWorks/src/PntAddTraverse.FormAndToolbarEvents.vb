@@ -261,11 +261,13 @@ Partial Public Class PntAddTraverse
                     For K As Integer = 0 To WrkGrd.Rows.Count - 2
                         Dim DirPnt As SurveyPoint = New SurveyPoint
                         DirPnt.Point = WrkGrd.Item("StoPnt", K).Value
-                        ' Every row here must hold numeric raw coordinates, because CDbl does not
-                        ' accept blank or non-numeric text.
+                        ' Rows without numeric raw coordinates, such as comment rows, are skipped,
+                        ' because CDbl does not accept blank or non-numeric text. A blank
+                        ' elevation keeps its default, as in CoordCalc.
+                        If Not (IsNumeric(WrkGrd.Item("RawNor", K).Value) AndAlso IsNumeric(WrkGrd.Item("RawEas", K).Value)) Then Continue For
                         DirPnt.Northing = CDbl(WrkGrd.Item("RawNor", K).Value)
                         DirPnt.Easting = CDbl(WrkGrd.Item("RawEas", K).Value)
-                        DirPnt.Elevation = CDbl(WrkGrd.Item("RawElv", K).Value)
+                        If IsNumeric(WrkGrd.Item("RawElv", K).Value) Then DirPnt.Elevation = CDbl(WrkGrd.Item("RawElv", K).Value)
                         DirPnt.RawDescription = WrkGrd.Item("PntDes", K).Value
                         ' The same cell fills both description fields.
                         DirPnt.FullDescription = WrkGrd.Item("PntDes", K).Value
