@@ -50,7 +50,7 @@ Partial Public Class PntAddTraverse
                     CloNor.Text = Format(LocPnt.Y - BacPnt.Y, FormatStr(6, False))
                     CloEas.Text = Format(LocPnt.X - BacPnt.X, FormatStr(6, False))
                     CloElv.Text = Format(LocPnt.Z - BacPnt.Z, FormatStr(6, False))
-                    CloAzi.Text = FmtDmsAng(Azimuth(LocPnt, BacPnt), 0)
+                    CloAzi.Text = FmtDmsAng(Azimuth(BacPnt, LocPnt), 0)
                     CloErr.Text = Format(Distance(LocPnt, BacPnt, False), FormatStr(6, False))
                     CloDis.Text = Format(DistC, FormatStr(3, False))
                     ' The precision ratio is traverse length over misclosure, e.g. 2500 / 0.05
