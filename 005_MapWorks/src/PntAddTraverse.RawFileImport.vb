@@ -57,7 +57,7 @@ Partial Public Class PntAddTraverse
 						' The second line is the row count. The grid is pre-sized to it, so
 						' exactly that many data lines must follow.
 						RecCnt = sw1.ReadLine
-						WrkGrd.Rows.Add(RecCnt)
+						If RecCnt > 0 Then WrkGrd.Rows.Add(RecCnt)
 
 						For I1 = 0 To RecCnt - 1
 							Flds = sw1.ReadLine.Split("¦")
@@ -114,7 +114,7 @@ Partial Public Class PntAddTraverse
 
 						Select Case Fcd
 							Case "AD", "F1", "FC1"
-								OccTyp = IIf(OccTyp = "AD", "TR", "SS")
+								OccTyp = IIf(Fcd = "AD", "TR", "SS")
 								OccPnt = Trim(Flds(3))
 								BakAzi = Trim(Flds(5))
 								ForPnt = Trim(Flds(4))
@@ -238,6 +238,7 @@ Partial Public Class PntAddTraverse
 							' IsPos guards the conversions below. On an empty Val, Mid would get a
 							' negative length and throw.
 							IsPos = NotAllZero(Val)
+							If Val.Length > 0 AndAlso fld.Substring(6, 1) = "-" Then Val = "-" & Val
 
 							Select Case Recid
 								Case "11"
@@ -248,19 +249,19 @@ Partial Public Class PntAddTraverse
 									' The last five digits are treated as decimals and four of
 									' them are kept. For example, "154321" becomes "1.5432". Val
 									' must hold at least five digits.
-									HR = IIf(IsPos, Mid(Val, 1, Len(Val) - 5) & "." & Mid(Val, Len(Val) - 4, 4), "0.0000")
+									HR = If(IsPos, Mid(Val, 1, Len(Val) - 5) & "." & Mid(Val, Len(Val) - 4, 4), "0.0000")
 								Case "22"
-									HI = Mid(Val, 1, Len(Val) - 5) & "." & Mid(Val, Len(Val) - 4, 4)
+									HI = If(IsPos, Mid(Val, 1, Len(Val) - 5) & "." & Mid(Val, Len(Val) - 4, 4), "0.0000")
 								Case "31"
-									ForAzi = Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3)
+									ForAzi = If(IsPos, Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3), "0.000")
 								Case "71" To "79"
 									' Words 71 to 79 are joined with single spaces, and zero
 									' values are skipped.
 									If IsPos Then ForNte &= IIf(ForNte.Length > 0, " ", "") : ForNte &= Val
 								Case "81", "84" 'Horizontal Distance
-									ForDst = Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3)
+									ForDst = If(IsPos, Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3), "0.000")
 								Case "82", "85" 'Slope Distance
-									SlpDst = Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3)
+									SlpDst = If(IsPos, Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3), "0.000")
 								Case "83", "86" 'Vertical Distance
 									' Two decimals. For example, "12345" becomes "123.45", while a
 									' value of one or two digits is prefixed with "0.".
@@ -310,6 +311,7 @@ Partial Public Class PntAddTraverse
 				' File number 1 is fixed. It must not already be open, and it is closed at 349.
 				FileOpen(1, FilNam, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
 
+				Try
 				Do
 					Dim Lin1 = LineInput(1)
 					Pos4 = InStr(Lin1, " ")
@@ -376,12 +378,13 @@ Partial Public Class PntAddTraverse
 							Ntes1 = "" : E1 = "" : N1 = "" : Ntes2 = ""
 					End Select
 
-					' LstFld keeps the code's original case, while the Select above upper-cases
-					' it. The LstFld tests therefore only match upper-case codes.
-					LstFld = Fld
+					' LstFld is upper-cased like the code in the Select above, so the LstFld
+					' tests match codes written in either case.
+					LstFld = UCase(Fld)
 				Loop Until EOF(1)
-
+				Finally
 				FileClose(1)
+				End Try
 
 			Case "LUP"
 				WrkGrd.Rows.Clear()
@@ -535,6 +538,7 @@ Partial Public Class PntAddTraverse
 
 				FileOpen(1, FilNam, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
 
+				Try
 				Do
 					Dim l1 = LineInput(1).Trim
 					OccNam = UCase(Mid(l1, 1, 2))
@@ -543,8 +547,8 @@ Partial Public Class PntAddTraverse
 					TraOp1 = Strings.Right(l1, Len(l1) - 3)
 
 					Select Case OccNam
-						' An observation is written only when the next AC line arrives, using the
-						' values gathered since the previous AC.
+						' An observation is written when the next AC line arrives, or at the end of
+						' the file, using the values gathered since the previous AC.
 						Case "AC"
 							If OccNty.IsValid Then
 								Select Case OccNty
@@ -636,7 +640,22 @@ Partial Public Class PntAddTraverse
 					End Select
 				Loop Until EOF(1)
 
+				' The last point has no AC line after it, so it is written here.
+				If OccNty.IsValid Then
+					Select Case OccNty
+						Case "OS", "SS", "BS"
+							If NtbOpn = "SP" Then
+								AddRecord("T", "", NtbOpn, "", "", "", "", "", "", "", ForNam, PntY, _
+										  PntX, Pzy, Desc)
+							Else
+								AddRecord("T", OccNamPt, NtbOpn, OccAzi, BakNamPt, TraHz, PrmHt, _
+										  TraDs, TraHd, TraSh, ForNam, PntY, PntX, Pzy, Desc)
+							End If
+					End Select
+				End If
+				Finally
 				FileClose(1)
+				End Try
 
 			Case "RW5"
 				Dim HasIntro As Integer = 0
@@ -812,7 +831,7 @@ Partial Public Class PntAddTraverse
 										Dim PTID = Lin2.Substring(4, 4).Trim
 										Dim PE = GenConvert.Dec2Dms(GenStrings.ToDouble(Lin2.Substring(32, 10).Trim), 0)
 										Dim PN = GenConvert.Dec2Dms(GenStrings.ToDouble(Lin2.Substring(22, 10).Trim), 0)
-										Dim PZ = GenStrings.ToDouble(Lin2.Substring(12, 16).Trim)
+										Dim PZ = GenStrings.ToDouble(Lin2.Substring(12, 10).Trim)
 										Dim PC = Lin2.Substring(42).Trim
 										Dim InstID = Lin2.Substring(8, 4).Trim
 
