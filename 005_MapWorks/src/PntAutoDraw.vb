@@ -193,6 +193,7 @@ Public Class PntAutoDraw
                                             ColKey = Cnt.ToString("00000") + "¦" + Code
                                             BldClose = False
                                             TmpPts = ""
+                                            TmpCls = WrkGrd("ColCls", R).Value.ToString.ToUpper
                                         End If
                                     Next J
                                     ' Whatever remains after the last point is stored as the row's
@@ -262,9 +263,9 @@ Public Class PntAutoDraw
                                                     ' two curves share it.
                                                     If Pnt1.RawDescription.EndsWith("-") Then
                                                         If EntLst(Key).EndsWith("}," & Tmp) Then
-                                                            EntLst(Key) = EntLst(Key).Replace(Tmp, "{" + PncBeg + "," + Tmp)
-                                                        Else
-                                                            EntLst(Key) = EntLst(Key).Replace(PncBeg, "{" + PncBeg)
+                                                            EntLst(Key) = EntLst(Key).Substring(0, EntLst(Key).Length - Tmp.Length) + "{" + PncBeg + "," + Tmp
+                                                        ElseIf EntLst(Key).EndsWith("," & PncBeg & "," & Tmp) OrElse EntLst(Key).EndsWith("¦" & PncBeg & "," & Tmp) Then
+                                                            EntLst(Key) = EntLst(Key).Insert(EntLst(Key).Length - Tmp.Length - 1 - PncBeg.Length, "{")
                                                         End If
                                                         blnPol = True
                                                     End If
@@ -742,6 +743,7 @@ Public Class PntAutoDraw
 
                         ' A single vertex draws nothing.
                         If Pnt2.Count > 1 Then
+                            Dim ObjCnt As Integer = ObjLst.Count
                             Select Case Drw
                                 Case "2DPOLY", "FEATURE"
                                     ' The lightweight polyline has one elevation, the Z of the
@@ -820,7 +822,7 @@ Public Class PntAutoDraw
                             ' An OH offset applies to the object just drawn for this key, the last
                             ' entry in ObjLst; the offset copies take the same layer, linetype and
                             ' colour.
-                            If OhdLst.ContainsKey(EntTmp.Key) Then
+                            If OhdLst.ContainsKey(EntTmp.Key) AndAlso ObjLst.Count > ObjCnt Then
                                 Dim Dis As Double = OhdLst(EntTmp.Key)
                                 Dim Id As ObjectId = ObjLst(ObjLst.Count - 1)
                                 Dim Curve As Curve = Id.GetObject(OpenMode.ForRead)
@@ -885,9 +887,11 @@ Public Class PntAutoDraw
                                         Dim Ftg As Boolean = BlkLst.Contains(Str)
                                         If Not Ftg AndAlso GenStrings.IsValid(Fnm) Then
                                             Ftg = BlockLoad(ActDbs, Fnm, Str)
-                                            ' The name is added after a load attempt so the same
+                                            ' The name is added after a successful load so the same
                                             ' file is not read again for later points.
-                                            BlkLst.Add(Str)
+                                            If Ftg Then
+                                                BlkLst.Add(Str)
+                                            End If
                                         End If
                                         If Ftg Then
                                             Dim Bid As ObjectId = ActDbs.BlockTableId
