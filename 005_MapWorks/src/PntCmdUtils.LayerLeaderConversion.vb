@@ -93,7 +93,7 @@ Partial Public Module PntCmdUtils
                 Dim NumTrEntB As Autodesk.AutoCAD.DatabaseServices.Entity = ElevObjectRes.ObjectId.GetObject(OpenMode.ForRead)
                 ElevLayer.Item1 = ElevObjectRes.ObjectId.ObjectClass.DxfName
                 ElevLayer.Item2 = NumTrEntB.Layer
-                If LayerString.Contains(ElevLayer.Item1) = False Then
+                If ("," & LayerString & ",").Contains("," & ElevLayer.Item1 & ",") = False Then
                     LayerString = LayerString & "," & ElevLayer.Item1
                 End If
             End If
@@ -102,7 +102,7 @@ Partial Public Module PntCmdUtils
                 Dim NumTrEntC As Autodesk.AutoCAD.DatabaseServices.Entity = DescObjectRes.ObjectId.GetObject(OpenMode.ForRead)
                 DescLayer.Item1 = DescObjectRes.ObjectId.ObjectClass.DxfName
                 DescLayer.Item2 = NumTrEntC.Layer
-                If LayerString.Contains(DescLayer.Item1) = False Then
+                If ("," & LayerString & ",").Contains("," & DescLayer.Item1 & ",") = False Then
                     LayerString = LayerString & "," & DescLayer.Item1
                 End If
             End If
@@ -304,13 +304,19 @@ Partial Public Module PntCmdUtils
             ' DoEvents lets the echo appear before the clustering work starts.
             DotNetSupp.GenSystem.DoEvents()
 
-            Dim Cluster As List(Of List(Of ObjectId)) = SupExtText.MultipleClusters(ObjAnnList, 0.75)
+            Dim Cluster As List(Of List(Of ObjectId)) = SupExtText.MultipleClusters(ObjAnnList, MaxGapRes.Value)
             Dim ClusterCenterList As New List(Of Point3d)
             For Each ClusterList In Cluster
                 Dim POneExt As New Extents3d
+                Dim HasExt As Boolean = False
                 For Each oID In ClusterList
                     Dim TrEntity As Autodesk.AutoCAD.DatabaseServices.Entity = oID.GetObject(OpenMode.ForRead)
-                    POneExt.AddExtents(TrEntity.GeometricExtents)
+                    If HasExt Then
+                        POneExt.AddExtents(TrEntity.GeometricExtents)
+                    Else
+                        POneExt = TrEntity.GeometricExtents
+                        HasExt = True
+                    End If
                 Next
                 ' Each cluster is represented by the center of the combined extents of its texts,
                 ' and leader tips are matched to that center.
