@@ -306,6 +306,7 @@ Partial Public Module PntCmdUtils
                                 ' 104.7 stops at 104. With a positive step, a begin elevation
                                 ' above that limit produces no points.
                                 For dElv As Double = resBgn.Value To Fix(endPik.PntLoc.Z) Step resInt.Value
+                                    If dCurBrg = 0.0 Then Exit For
                                     dElvDif = dElv - bgnPik.PntLoc.Z
                                     Dim dNewUnt As Double = dPerUnit * dElvDif
                                     Dim pntNew As Point3d = ExtMath.PntPolar(bgnPik.PntLoc, dBrg, dNewUnt, Double.MinValue)
