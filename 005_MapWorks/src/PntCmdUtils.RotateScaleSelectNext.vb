@@ -102,7 +102,7 @@ Partial Public Module PntCmdUtils
                     OptAziBsl.DefaultValue = 0
                     Dim CurAziBsl = ActEdt.GetAngle(OptAziBsl)
                     If CurAziBsl.Status <> PromptStatus.OK Then
-                        Exit Select
+                        Exit Sub
                     End If
                     AziBsl = CurAziBsl.Value
                 Case "Horizontal"
@@ -110,7 +110,7 @@ Partial Public Module PntCmdUtils
                 Case "Relative"
                     Dim OptRotAdd As New Autodesk.AutoCAD.EditorInput.PromptAngleOptions(vbCrLf & "DS> Relative Angle: ")
                     Dim CurRotAdd = ActEdt.GetAngle(OptRotAdd)
-                    If CurRotAdd.Status <> PromptStatus.OK Then Exit Select
+                    If CurRotAdd.Status <> PromptStatus.OK Then Exit Sub
                     RotAdd = CurRotAdd.Value
                 Case "Twisthorz"
                     ' The view twist is subtracted from a full turn, so the symbols read level on
