@@ -130,7 +130,7 @@ Public Class PntCogoBlock
 
         ' Grid data errors go to the command line instead of the default error dialog.
         With ActEdt
-            .EchoString(e.ToString, True)
+            .EchoString(e.Exception.Message, True)
         End With
 
     End Sub
@@ -215,17 +215,17 @@ Public Class PntCogoBlock
                             If FldGrd.Item("AttNam", Rw).Value IsNot Nothing Then
                                 Select Case FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper
                                     Case "POINT"
-                                        ' Keys are upper-cased attribute names, so mapping two
-                                        ' rows to the same attribute makes Add throw.
-                                        ExtInf.Add(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper, Pnt.Point)
+                                        ' Keys are upper-cased attribute names, so when two
+                                        ' rows map to the same attribute the later row's value is kept.
+                                        ExtInf(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper) = Pnt.Point
                                     Case "NORTHING"
-                                        ExtInf.Add(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper, Pnt.Northing.ToString(StrFrm))
+                                        ExtInf(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper) = Pnt.Northing.ToString(StrFrm)
                                     Case "EASTING"
-                                        ExtInf.Add(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper, Pnt.Easting.ToString(StrFrm))
+                                        ExtInf(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper) = Pnt.Easting.ToString(StrFrm)
                                     Case "ELEVATION", "ELEV"
-                                        ExtInf.Add(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper, Pnt.Elevation.ToString(StrFrm))
+                                        ExtInf(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper) = Pnt.Elevation.ToString(StrFrm)
                                     Case "DESCRIPTION", "DESC"
-                                        ExtInf.Add(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper, Pnt.FullDescription)
+                                        ExtInf(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper) = Pnt.FullDescription
                                     Case Else
                                         For Each Fld As KeyValuePair(Of String, String) In ExtCur
                                             Dim StrFld As String = Fld.Key.ToUpper
@@ -233,9 +233,9 @@ Public Class PntCogoBlock
                                                 StrFld = SplitLast(StrFld, "|")
                                             End If
                                             If StrFld = FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper Then
-                                                ' This also throws if two extended fields reduce to
-                                                ' the same name after SplitLast.
-                                                ExtInf.Add(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper, Fld.Value)
+                                                ' If two extended fields reduce to the same name
+                                                ' after SplitLast, the later one's value is kept.
+                                                ExtInf(FldGrd.Item("AttNam", Rw).Value.ToString.ToUpper) = Fld.Value
                                             End If
                                         Next
                                 End Select
@@ -311,9 +311,9 @@ Public Class PntCogoBlock
                     .Columns.Remove("AttNam")
                     .Columns.Add(StrCol)
                 End With
-                ' LstSnd is the same list as LstAtt, not a copy, so removing a tag here removes it
-                ' from both, and later rows can no longer match that tag by either test.
-                Dim LstSnd As List(Of String) = LstAtt
+                ' LstSnd is a copy of LstAtt, so removing a tag here only stops later rows from
+                ' taking it through the substring test; exact matches still use LstAtt.
+                Dim LstSnd As New List(Of String)(LstAtt)
                 For Rw As Integer = 0 To FldGrd.RowCount - 1
                     Dim StrFld As String = FldGrd.Item("FldNam", Rw).Value.ToString.ToUpper
                     If StrFld.Contains("|") Then
