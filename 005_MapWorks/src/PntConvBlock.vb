@@ -59,10 +59,11 @@ Public Class PntConvBlock
                                 Dim BntLdr As Leader = EntObj
                                 ' A zero Z on the leader keeps the elevation already found for the
                                 ' point.
+                                Dim LdrPnt As Point3d = BntLdr.StartPoint.TransformBy(BlkRef.BlockTransform)
                                 If BntLdr.StartPoint.Z.Equals(0.0) Then
-                                    PntPnt = New Point3d(BntLdr.StartPoint.X, BntLdr.StartPoint.Y, PntPnt.Z)
+                                    PntPnt = New Point3d(LdrPnt.X, LdrPnt.Y, PntPnt.Z)
                                 Else
-                                    PntPnt = BntLdr.StartPoint
+                                    PntPnt = LdrPnt
                                 End If
                             End If
 
@@ -105,6 +106,8 @@ Public Class PntConvBlock
 
             If BlkDel.Checked Then
                 For Each ObjOid As ObjectId In OidLst
+                    ' An insert erased above as a member of another insert's group is passed over.
+                    If ObjOid.IsErased Then Continue For
                     Dim BlkRef As BlockReference = ObjOid.GetObject(OpenMode.ForWrite)
                     ' An SRVPNO1 insert is never erased directly. Only members of its owning
                     ' groups that have exactly three entities and a name not starting with "DSPG"
@@ -117,7 +120,7 @@ Public Class PntConvBlock
 
                                 For Each EntOid As ObjectId In ObjectIds(ObjGrp, "*")
                                     ' Group members may already be erased or invalid.
-                                    If EntOid.IsValid Then
+                                    If EntOid.IsValid AndAlso Not EntOid.IsErased Then
                                         Dim EntObj As Entity = EntOid.GetObject(OpenMode.ForWrite)
                                         EntObj.Erase()
                                     End If
