@@ -208,12 +208,11 @@ Public Class PntConvText
 
           For Each Oid As ObjectId In Me.WrkLst
 
-            ' The cast expects every remaining id to be a Line. That holds when the selection was
-            ' made with Lines chosen, since the filter then admits only text and LINE, and the
-            ' text was removed above.
-            Dim Lne As Line = CType(Tsx.GetObject(Oid, OpenMode.ForRead), Line)
+            ' Remaining ids that are not a Line, such as objects picked under another option, give
+            ' no crossings.
+            Dim Lne As Line = TryCast(Tsx.GetObject(Oid, OpenMode.ForRead), Line)
             ' Lines longer than LinLen give no crossings but are still listed for erasing.
-            If Lne.Length2D <= LinLen Then
+            If Lne IsNot Nothing AndAlso Lne.Length2D <= LinLen Then
 
               Dim CnkVec As New CheckVector
               CnkVec.BegPnt = Lne.StartPoint
