@@ -221,10 +221,10 @@ Public Class PntEditClusters
                                             WrkGrd.Item(ix, WrkGrd.RowCount - 1).Style.ForeColor = Drawing.Color.Red
                                         Next
                                     End If
+                                    ' The ObjectId stored in the first cell's Tag is what Accept_Click
+                                    ' uses to find or delete the point.
+                                    WrkGrd.Item(0, WrkGrd.RowCount - 1).Tag = wSve.ObjectId
                                 End If
-                                ' The ObjectId stored in the first cell's Tag is what Accept_Click
-                                ' uses to find or delete the point.
-                                WrkGrd.Item(0, WrkGrd.RowCount - 1).Tag = wSve.ObjectId
                             Next
                         End If
                     End If
