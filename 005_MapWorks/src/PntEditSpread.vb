@@ -267,7 +267,7 @@ Public Class PntEditSpread
                     For I = 0 To WrkGrd.RowCount - 1
                         If WrkGrd.Rows(I).Selected Then
                             If WrkGrd.Item(DesCol, I).Value.ToString.ToUpper.Contains(ValOne.Text.ToUpper) Then
-                                WrkGrd.Item(DesCol, I).Value = WrkGrd.Item(DesCol, I).Value.ToString.Replace(ValOne.Text, ValTwo.Text)
+                                WrkGrd.Item(DesCol, I).Value = Microsoft.VisualBasic.Strings.Replace(WrkGrd.Item(DesCol, I).Value.ToString, ValOne.Text, ValTwo.Text, 1, -1, CompareMethod.Text)
                             End If
                         End If
                     Next
@@ -376,7 +376,7 @@ Public Class PntEditSpread
                     Dim StpIdx As Integer = GenStrings.ToInteger(ValOne.Text)
                     Dim StpEnd As Integer = GenStrings.ToInteger(ValTwo.Text)
                     For I = 0 To WrkGrd.RowCount - 1
-                        If WrkGrd.Rows(I).Selected Then
+                        If WrkGrd.Rows(I).Selected <> CmdSel Then
                             Dim ChkPnt As Integer = WrkGrd.Item(PntCol, I).Value
                             If GenInteger.Between(ChkPnt, StpIdx, StpEnd) Then
                                 WrkGrd.Rows(I).Selected = CmdSel
@@ -526,9 +526,9 @@ Public Class PntEditSpread
         ' Sorts the point column numerically rather than as text, so 10 comes after 9.
         If e.Column.Index = 0 Then
             Try
-                ' Equal numbers give 1, never 0. If a value cannot convert, Handled stays False
+                ' Equal numbers give 0. If a value cannot convert, Handled stays False
                 ' and the grid's own comparison is used.
-                e.SortResult = IIf(CInt(e.CellValue1) < CInt(e.CellValue2), -1, 1)
+                e.SortResult = CInt(e.CellValue1).CompareTo(CInt(e.CellValue2))
                 e.Handled = True
             Catch
             End Try
