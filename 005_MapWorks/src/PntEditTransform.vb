@@ -26,7 +26,7 @@ Public Class PntEditTransform
     ''' belong to the selected group.
     ''' </summary>
     Private AllPts As List(Of SurveyPoint)
-    Private GrpPts As List(Of SurveyPoint)
+    Private GrpPts As New List(Of SurveyPoint)
 
     ''' <summary>
     ''' Registry subkey for the saved options and key for the help topic.
@@ -91,6 +91,7 @@ Public Class PntEditTransform
         Using ADT As Transaction = ActDbs.TransactionManager.StartTransaction
             Cursor = Cursors.WaitCursor : DoEvents()
             GrpPts = Points.GetGroup(GrpLst.Text)
+            ResGrd.Rows.Clear()
             Cursor = Cursors.Default : DoEvents()
         End Using
 
