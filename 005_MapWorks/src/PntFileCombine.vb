@@ -51,13 +51,11 @@ Public Class PntFileCombine
                 Else
                     EchoString(ActEdt(), "Error Reading [" & SrcFil & "]", True)
                 End If
-                ' This is set before the current row counts as done, so with three files the bar
-                ' shows 0, 33 and 67.
-                SetValue(OvrPro, CInt((Row / PrcGrd.Rows.Count) * 100))
+                ' Counts this file as done, so with three files the bar shows 33, 67 and 100.
+                SetValue(OvrPro, CInt(((Row + 1) / PrcGrd.Rows.Count) * 100))
                 ' Lets the scrolled grid, status text and bar repaint inside the loop.
                 DoEvents()
             Next
-            Me.Close()
             StaFrm.Text = "Writing File [" & OutNam & "]"
             If Not PointSupport.PntFileWrite(OutNam, Lst) Then
                 MsgBox("Error Writing File", vbExclamation, "MapWorks")
@@ -130,6 +128,7 @@ Public Class PntFileCombine
                 PrcGrd.Rows.Add(FilNam, FilPth)
             Next
         End If
+        FilDlg.Dispose()
         Accept.Focus()
     End Sub
     Private Sub PrcClear_Click(sender As Object, e As EventArgs) Handles PrcClr.Click
