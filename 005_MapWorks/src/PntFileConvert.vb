@@ -23,9 +23,9 @@ Public Class PntFileConvert
                         Me.StaFrm.Text = "Writing File [" & expFIl & "]"
                         PntFileWrite(expFIl, NewPnts)
                     End If
-                    ' Uses the index before this file counts as done, so 4 files show 0, 25, 50
-                    ' and 75.
-                    SetValue(OvrPro, CInt((i / PrcGrd.Rows.Count) * 100))
+                    ' Counts this file as done, so 4 files show 25, 50, 75
+                    ' and 100.
+                    SetValue(OvrPro, CInt(((i + 1) / PrcGrd.Rows.Count) * 100))
                     ' Lets the grid scroll and the status text repaint while the loop runs.
                     DoEvents()
                 Next
@@ -71,6 +71,7 @@ Public Class PntFileConvert
                 Me.PrcGrd.Rows.Add(Fil, Pth)
             Next
         End If
+        Diag.Dispose()
         Accept.Focus()
     End Sub
 
