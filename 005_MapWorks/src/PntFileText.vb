@@ -167,17 +167,17 @@ Public Class PntFileText
                             ' Mid uses 1-based positions, so with the defaults point is columns 1
                             ' to 8, northing 9 to 18, easting 20 to 29, elevation 30 to 39 and
                             ' description 40 to 69. Column 19 is never read.
-                            LinSap = IIf(GenStrings.IsValid(PntBeg.Text), Trim(Mid(sLine, CInt(PntBeg.Text), CInt(PntWid.Text))), Format(Setup, "0"))
+                            LinSap = If(GenStrings.IsValid(PntBeg.Text), Trim(Mid(sLine, CInt(PntBeg.Text), CInt(PntWid.Text))), Format(Setup, "0"))
                             NorSap = Trim(Mid(sLine, CInt(NorBeg.Text), CInt(NorWid.Text)))
                             EasSap = Trim(Mid(sLine, CInt(EasBeg.Text), CInt(EasWid.Text)))
-                            ElvSap = IIf(GenStrings.IsValid(ElvBeg.Text), Trim(Mid(sLine, CInt(ElvBeg.Text), CInt(ElvWid.Text))), Trim(Mid(sLine, CInt(ElvBeg.Text), CInt(ElvWid.Text))))
-                            DesSap = IIf(GenStrings.IsValid(DesBeg.Text), Trim(Mid(sLine, CInt(DesBeg.Text), CInt(DesWid.Text))), "")
+                            ElvSap = If(GenStrings.IsValid(ElvBeg.Text), Trim(Mid(sLine, CInt(ElvBeg.Text), CInt(ElvWid.Text))), "0.00")
+                            DesSap = If(GenStrings.IsValid(DesBeg.Text), Trim(Mid(sLine, CInt(DesBeg.Text), CInt(DesWid.Text))), "")
                         Else
                             ' The whole delimiter string is one separator, and
                             ' StringSplitOptions.None keeps empty fields. With a comma delimiter,
                             ' "1,,5" gives three fields, the middle one empty.
                             Dim Pasing As String() = sLine.Split(Delimeter, StringSplitOptions.None)
-                            LinSap = IIf(GenStrings.IsValid(PntFld.Text), Trim(Pasing(CDbl(PntFld.Text) - 1)), Format(Setup, "0"))
+                            LinSap = If(GenStrings.IsValid(PntFld.Text), Trim(Pasing(CDbl(PntFld.Text) - 1)), Format(Setup, "0"))
                             NorSap = Trim(Pasing(CInt(NorFld.Text) - 1))
                             EasSap = Trim(Pasing(CInt(EasFld.Text) - 1))
                             ' If short-circuits, so a blank elevation field number gives "0.00"
@@ -185,9 +185,9 @@ Public Class PntFileText
                             ElvSap = If(GenStrings.IsValid(ElvFld.Text), Trim(Pasing(CInt(ElvFld.Text) - 1)), "0.00")
                             DesSap = ""
                             If GenStrings.IsValid(DesFld.Text) Then
-                                ' The description is read only from lines with at least five
-                                ' fields; shorter lines get an empty description.
-                                If Pasing.Length >= 5 Then
+                                ' The description is read only from lines that reach the
+                                ' description field; shorter lines get an empty description.
+                                If Pasing.Length >= CInt(DesFld.Text) Then
                                     DesSap = Trim(Pasing(CDbl(DesFld.Text) - 1))
                                 End If
                             End If
