@@ -415,7 +415,7 @@ Public Class PntGroupMgr
                 ' Point numbers compare as integers so that 10 sorts after 9; a value that does
                 ' not convert throws, leaves the event unhandled and falls back to the default
                 ' text comparison.
-                e.SortResult = IIf(CInt(e.CellValue1) < CInt(e.CellValue2), -1, 1)
+                e.SortResult = CInt(e.CellValue1).CompareTo(CInt(e.CellValue2))
                 e.Handled = True
             Catch
             End Try
