@@ -470,9 +470,6 @@ Public Class PntInqCompare
                             Dim Dir As Double = ExtMath.Azimuth(BasPnt.Location, CmpPnt.Location)
                             Dim Dis As Double = ExtMath.Distance(BasPnt.Location, CmpPnt.Location, False)
 
-                            WrkGrd.Item(8, WrkGrd.RowCount - 1).Value = GenFormat.FmtDmsAng(Dir, 0)
-                            WrkGrd.Item(9, WrkGrd.RowCount - 1).Value = Format(Dis, "0.000")
-
                             ' "\P" is an MText paragraph break, so the dimension text shows the
                             ' azimuth on one line and the distances on the next.
                             DimTxt &= "AZ:" & GenFormat.FmtDmsAng(Dir, 0) & "\P"
