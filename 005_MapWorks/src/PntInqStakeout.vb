@@ -135,7 +135,8 @@ Public Class PntInqStakeout
               ' Walking the name index instead of GrpPnt puts the rows in point-name order.
               Dim RefPnt As SurveyPoint = GrpPnt(PntItm.Value)
               ' The occupied and backsight points get no row of their own.
-              If RefPnt.Point <> OccNam.Text AndAlso RefPnt.Point <> BakNam.Text Then
+              If RefPnt.Point <> OccNam.Text AndAlso RefPnt.Point <> BakNam.Text _
+               AndAlso ExtMath.Distance(OccPnt.Location, RefPnt.Location, False) <= MaxDis.Value Then
 
                 'Condition Angle to Alignment
                 Dim IsRow As Boolean = False
