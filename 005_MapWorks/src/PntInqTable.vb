@@ -122,7 +122,7 @@ Public Class PntInqTable
             If TplLst.Items.Contains("PntTblStd") Then TplLst.Text = "PntTblStd"
             Dim GrpLis As List(Of String) = Points.GroupNames()
             If GrpLis.Count > 0 Then GrpLst.Items.AddRange(GrpLis.ToArray)
-            GrpLst.SelectedIndex = 0
+            If GrpLst.Items.Count > 0 Then GrpLst.SelectedIndex = 0
             ActTrs.Commit()
         End Using
     End Sub
@@ -133,16 +133,20 @@ Public Class PntInqTable
 
     Private Sub TplLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TplLst.SelectedIndexChanged
         Dim DwgDat As SupExtDrawing.DwgDataCls = SupExtDrawing.DwgAllData(MapDefault.GenDatFol & "\" & TplLst.Text & ".dwg", True)
+        Dim OldImg As Image = PreImg.Image
         If DwgDat.PrvBmp Is Nothing = False Then
             PreImg.SizeMode = PictureBoxSizeMode.CenterImage
             ' The preview is copied so its source bitmap can be disposed at once.
             Dim NewBmp As Bitmap = New Bitmap(DwgDat.PrvBmp.Width, DwgDat.PrvBmp.Height)
-            Graphics.FromImage(NewBmp).DrawImage(DwgDat.PrvBmp, 0, 0)
+            Using GrfObj As Graphics = Graphics.FromImage(NewBmp)
+                GrfObj.DrawImage(DwgDat.PrvBmp, 0, 0)
+            End Using
             DwgDat.PrvBmp.Dispose()
             PreImg.Image = NewBmp
         Else
             PreImg.Image = Nothing
         End If
+        If OldImg IsNot Nothing Then OldImg.Dispose()
     End Sub
 
 End Class
