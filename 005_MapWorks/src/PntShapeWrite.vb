@@ -54,7 +54,7 @@ Public Class PntShapeWrite
                         Next
                         ' Extents are gathered before writing because the header that holds the
                         ' bounds comes before the records.
-                        Dim RecExt As New Extents3d
+                        Dim RecExt As New Extents3d(PntLst(0).Location, PntLst(0).Location)
                         For Each Pnt As SurveyPoint In PntLst
                             RecExt.AddPoint(Pnt.Location)
                         Next
@@ -69,7 +69,7 @@ Public Class PntShapeWrite
                         System.IO.File.Delete(DbfNam)
 
                         EchoString(ActEdt, "DS> Writing Shape Geometry ... ", False)
-                        Dim ShpBin As New BinaryWriter(File.Open(ShpNam, FileMode.Create))
+                        Using ShpBin As New BinaryWriter(File.Open(ShpNam, FileMode.Create))
                         ' The file code and the five unused words are big-endian. The version,
                         ' shape type and bounds that follow are little-endian. The header totals
                         ' 100 bytes.
@@ -115,10 +115,10 @@ Public Class PntShapeWrite
                                 Dim NamVal As String = ClmDct(NamStr)
                                 Dim SetVal As Object = Nothing
                                 ' A name containing a bar is a key in the point's Extended
-                                ' dictionary, and an absent key throws. Any other name is read as
+                                ' dictionary, and an absent key gives an empty string. Any other name is read as
                                 ' a property of the point by late binding.
                                 If NamVal.Contains("¦") OrElse NamVal.Contains("|") Then
-                                    SetVal = Dct(NamVal)
+                                    If Dct IsNot Nothing AndAlso Dct.ContainsKey(NamVal) Then SetVal = Dct(NamVal) Else SetVal = ""
                                 Else
                                     SetVal = CallByName(Pnt, NamVal, CallType.Get)
                                 End If
@@ -133,6 +133,7 @@ Public Class PntShapeWrite
                         ' which is 92 words. The length is always even, so the halving is exact.
                         ShpBin.Write(GenConvert.EndianInteger(CInt(ShpBin.BaseStream.Length / 2))) 'ShpFilLenFil)
                         ShpBin.Close()
+                        End Using
                         EchoString(ActEdt, "DS> Writing Shape Geometry ... Done.", True)
 
                         EchoString(ActEdt, "DS> Writing Shape Index ... ", False)
