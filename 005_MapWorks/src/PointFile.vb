@@ -327,7 +327,7 @@ Public Class PointFile
                                         AutoId += 1UI
                                     End If
                                     NewPnt.Extended = NewExt
-                                    UpdateExtents(NewPnt.Location)
+                                    If Not BadRec Then UpdateExtents(NewPnt.Location)
                                     If Not BadRec Then _PntLst.Add(NewPnt)
                                 Next
                                 _ValFil = True
@@ -518,6 +518,7 @@ Public Class PointFile
                 ' called without overwrite and throws when the target is present.
                 Dim TmpMdbNam As String = IO.Path.GetTempPath & "tempfile.mdb"
                 System.IO.File.Copy(FilNam, TmpMdbNam)
+                Try
                 EchoString(ActEdt, "DS> Reading Point Table ...", False)
                 ' This reads table COORDS with columns Name, North, East, Elev and Desc.
                 Dim TmpDt As DataTable = GenDatabase.DbGetDataTable(TmpMdbNam, "COORDS")
@@ -534,7 +535,9 @@ Public Class PointFile
                         _PntLst.Add(AddPnt)
                     Next
                 End If
-                System.IO.File.Delete(TmpMdbNam)
+                Finally
+                    System.IO.File.Delete(TmpMdbNam)
+                End Try
                 _ValFil = True
 
             Case ".CR5"
@@ -817,10 +820,10 @@ Public Class PointFile
                         Do While SR.Peek >= 0
                             Dim ReaLin As String = SR.ReadLine
                             ' Only rows of the Coordinates table are read, using the text between
-                            ' the first ( and the next ).
+                            ' the first ( and the last ).
                             If ReaLin.StartsWith("INSERT INTO Coordinates") Then
                                 Dim FstPar As Integer = ReaLin.IndexOf("(")
-                                Dim LstPar As Integer = ReaLin.IndexOf(")", FstPar)
+                                Dim LstPar As Integer = ReaLin.LastIndexOf(")")
                                 Dim InnChr As String = ReaLin.Substring(FstPar + 1, LstPar - FstPar - 1)
                                 InnChr = GenStrings.ReplaceBetween(InnChr, ",", ";", "'", "'")
                                 Dim ValLst As New List(Of String)(InnChr.Split(",", StringSplitOptions.None))
@@ -907,8 +910,10 @@ Public Class PointFile
                         Wrd = Wrd.Trim
                         If GenStrings.IsValid(Wrd) Then
                             Dim WrdIdx As String = Wrd.Substring(0, 2)
-                            ' The value is taken from index 8 on, with leading zeros removed.
-                            Dim WrdVal As String = Wrd.Substring(8).TrimStart("0"c)
+                            ' The value is taken from index 7 on, with leading zeros removed; the
+                            ' sign sits at index 6.
+                            Dim WrdVal As String = Wrd.Substring(7).TrimStart("0"c)
+                            Dim WrdSgn As String = If(Wrd.Substring(6, 1) = "-", "-", "")
                             Select Case WrdIdx
                                 Case "11"
                                     NewPnt.Point = WrdVal
@@ -923,17 +928,17 @@ Public Class PointFile
                                 Case "81", "84"
                                     Dim IntPrt As String = WrdVal.Substring(0, WrdVal.Length - 3)
                                     Dim DecPrt As String = WrdVal.Substring(WrdVal.Length - 3)
-                                    NewPnt.Easting = CDbl(IntPrt & "." & DecPrt)
+                                    NewPnt.Easting = Val(WrdSgn & IntPrt & "." & DecPrt)
                                 Case "82", "85"
                                     Dim IntPrt As String = WrdVal.Substring(0, WrdVal.Length - 3)
                                     Dim DecPrt As String = WrdVal.Substring(WrdVal.Length - 3)
-                                    NewPnt.Northing = CDbl(IntPrt & "." & DecPrt)
+                                    NewPnt.Northing = Val(WrdSgn & IntPrt & "." & DecPrt)
                                 ' Elevation keeps two decimals instead of three: 12345 becomes
                                 ' 123.45.
                                 Case "83", "86"
                                     Dim IntPrt As String = WrdVal.Substring(0, WrdVal.Length - 2)
                                     Dim DecPrt As String = WrdVal.Substring(WrdVal.Length - 2)
-                                    NewPnt.Elevation = CDbl(IntPrt & "." & DecPrt)
+                                    NewPnt.Elevation = Val(WrdSgn & IntPrt & "." & DecPrt)
                             End Select
                         End If
                     Next
@@ -1770,11 +1775,11 @@ Public Class PointFile
                     SW.WriteLine("<TableData>")
                     For Each Pnt As SurveyPoint In _PntLst
                         SW.WriteLine(StrDup(1, vbTab) & "<PointData>")
-                        SW.WriteLine(StrDup(2, vbTab) & "<Name>" & Pnt.Point & "</Name>")
+                        SW.WriteLine(StrDup(2, vbTab) & "<Name>" & Security.SecurityElement.Escape(Pnt.Point) & "</Name>")
                         SW.WriteLine(StrDup(2, vbTab) & "<Northing>" & Pnt.Northing & "</Northing>")
                         SW.WriteLine(StrDup(2, vbTab) & "<Easting>" & Pnt.Easting & "</Easting>")
                         SW.WriteLine(StrDup(2, vbTab) & "<Elevation>" & Pnt.Elevation & "</Elevation>")
-                        SW.WriteLine(StrDup(2, vbTab) & "<Description>" & Pnt.RawDescription & "</Description>")
+                        SW.WriteLine(StrDup(2, vbTab) & "<Description>" & Security.SecurityElement.Escape(Pnt.RawDescription) & "</Description>")
                         SW.WriteLine(StrDup(1, vbTab) & "</PointData>")
                     Next
                     SW.WriteLine("</TableData>")
