@@ -120,7 +120,7 @@ Public Class PrjAltGrid
             Else
                 ' Interval entries are seconds, optionally ending in "s". Example: 30 becomes 30 /
                 ' 3600 = 0.0083333 degrees.
-                IntVal.Tag = CDbl(IntVal.Text.Replace("s", "")) / 3600.0
+                IntVal.Tag = GenStrings.ToDouble(IntVal.Text.Replace("s", "")) / 3600.0
             End If
         End If
 
@@ -262,7 +262,8 @@ Public Class PrjAltGrid
                 Me.SysDes.Text = PrjRec.DesStr
 
                 '-Assign units to description
-                If GenStrings.IsValid(SysUni.Text) = True Then Me.SysDes.Text &= " " & GenStrings.ToCase(SysUni.Text, GenStrings.CaseMethod.TitleCase)
+                Dim UniStr As String = If(PrjRec.SysTyp = "P", SupExtUnits.UnitName(PrjRec.UniVal), "Seconds")
+                If GenStrings.IsValid(UniStr) = True Then Me.SysDes.Text &= " " & GenStrings.ToCase(UniStr, GenStrings.CaseMethod.TitleCase)
                 If GenStrings.IsValid(PrjRec.SysRef) = True Then Me.SysDes.Text &= " / " & PrjRec.SysRef
 
                 '-Assign units and increment type
@@ -317,6 +318,7 @@ Public Class PrjAltGrid
 
         '-Get registry settings
         SysNam.Text = GenRegistry.RegGetValue("MapWorks", ObjKey, "SysNam", AltSys)
+        SysNam_Validated(Nothing, Nothing)
         IntVal.Text = GenRegistry.RegGetValue("MapWorks", ObjKey, "IntVal", "")
         AltSet.CrdLft = GenRegistry.RegGetValue("MapWorks", ObjKey, "CrdLft", True)
         AltSet.CrdRgt = GenRegistry.RegGetValue("MapWorks", ObjKey, "CrdRgt", True)
@@ -332,6 +334,8 @@ Public Class PrjAltGrid
 
         '-Set defaults
         IntVal.Tag = 0.0
+        BlkOid = ObjectId.Null
+        RefOid = ObjectId.Null
         ' Clearing WinPik forces a new window pick before the next save.
         WinPik = False
 
@@ -359,11 +363,13 @@ Public Class PrjAltGrid
 
                     '-Inspect XData for required values
                     Dim AltBrf As BlockReference = BasEnt
-                    Dim ResBuf As Array = AltBrf.GetXDataForApplication(AidNam).AsArray
+                    Dim XdtRes As ResultBuffer = AltBrf.GetXDataForApplication(AidNam)
+                    Dim ResBuf As Array = If(XdtRes Is Nothing, New TypedValue() {}, XdtRes.AsArray)
                     If ResBuf.Length > 0 Then
 
                         '-Get stored values from xdata
                         SysNam.Text = CType(ResBuf(2), TypedValue).Value
+                        SysNam_Validated(Nothing, Nothing)
                         LowNor.Text = CType(ResBuf(3), TypedValue).Value
                         LowEas.Text = CType(ResBuf(4), TypedValue).Value
                         HghNor.Text = CType(ResBuf(5), TypedValue).Value
@@ -406,6 +412,11 @@ Public Class PrjAltGrid
             If WinPik = True Then
 
                 '-Save alternate grid
+                IntVal_Validating(Nothing, Nothing)
+                If IntVal.Tag <= 0.0 OrElse (LatLon = True AndAlso CInt(IntVal.Tag / 0.001388888888888889) = 0) Then
+                    MsgBox(Prompt:="Interval Not Set", Buttons:=vbExclamation, Title:=Me.Text)
+                    Exit Sub
+                End If
                 Dim LlcPnt As New Point3d(GenStrings.ToDouble(LowEas.Text), GenStrings.ToDouble(LowNor.Text), 0.0)
                 Dim UrcPnt As New Point3d(GenStrings.ToDouble(HghEas.Text), GenStrings.ToDouble(HghNor.Text), 0.0)
                 Using DbsTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
@@ -443,6 +454,7 @@ Public Class PrjAltGrid
                         AltBrf.LayerId = SupExtDatabase.LayerAdd(SupExtDatabase.ActDbs, AltSet.LayNam, -1)
                         MdlSpc.AppendEntity(AltBrf)
                         DbsTrn.AddNewlyCreatedDBObject(AltBrf, True)
+                        RefOid = AltBrf.ObjectId
                     Else
                         AltBrf = RefOid.GetObject(OpenMode.ForWrite, False, True)
                     End If
