@@ -168,7 +168,7 @@ Public Class PrjCnvLatLon
     Private Sub PntSel_Click(sender As Object, e As EventArgs) Handles PntSel.Click
 
         Dim SfdTar As New SaveFileDialog
-        SfdTar.Filter = GenSystem.ExtFilters(PntImportFilters)
+        SfdTar.Filter = GenSystem.ExtFilters(PntExportFilters)
         SfdTar.Title = "Select Output File"
         SfdTar.OverwritePrompt = False
         If SfdTar.ShowDialog = System.Windows.Forms.DialogResult.OK Then
@@ -180,7 +180,7 @@ Public Class PrjCnvLatLon
     Private Sub PrcDat_Click(sender As Object, e As EventArgs) Handles PrcDat.Click
 
         ' no need to do any work if the Source data hasn't be created
-        If RawTxt.Text.Length <= 40 Then Exit Sub
+        If String.IsNullOrWhiteSpace(RawTxt.Text) Then Exit Sub
 
         ResGrd.Rows.Clear()
         ResGrd.SuspendLayout()
@@ -194,6 +194,7 @@ Public Class PrjCnvLatLon
         ' grid untouched.
         Dim NeedCnv As Boolean = (SrcTxt.Text <> TarTxt.Text)
         Dim Lines As New List(Of String)(Txt.Split(vbCrLf))
+        Lines.RemoveAll(Function(L) L.Trim.Length = 0)
         ' Rows are created up front, one per line, so grid row N, line N and PosSrc(N) always
         ' refer to the same point. The write-back loop below depends on that.
         ResGrd.Rows.Add(Lines.Count)
