@@ -84,7 +84,9 @@ Public Class PrjDwgHarvest
                         ' rest of the batch continues.
                         If IO.File.Exists(SrcFil) = False Then
                             Reason = "Skipped, Drawing File Missing!"
-                        ElseIf IO.File.Exists(SrcFil.ToLower.Replace("dwg", "dwl")) Then
+                        ElseIf Not GetExtension(SrcFil).Equals(".dwg", StringComparison.OrdinalIgnoreCase) Then
+                            Reason = "Skipped, Not a Drawing File!"
+                        ElseIf IO.File.Exists(ChangeExtension(SrcFil, ".dwl")) Then
                             Reason = "Skipped, Drawing Lock Found!"
                         ElseIf IO.File.GetAttributes(SrcFil).HasFlag(IO.FileAttributes.ReadOnly) Then
                             Reason = "Skipped, Drawing is Read Only!"
@@ -96,6 +98,7 @@ Public Class PrjDwgHarvest
                             ' Captured before the working database is switched, so it can be set
                             ' back at 530.
                             Dim CurDbs As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+                            Try
                             ' Side database with no default contents and no document window.
                             Using SrcDbs As New Database(False, True)
                                 ' FileShare.Read lets other processes keep reading the file while
@@ -139,14 +142,16 @@ Public Class PrjDwgHarvest
                                         ' Custom keys are stored with ":" appended to match the
                                         ' standard keys. Dictionary.Add throws on a duplicate key.
                                         For Each CusPrp As DictionaryEntry In SmrInf.CustomPropertyTable
-                                            If NewRec.PrpDat.ContainsKey(CusPrp.Key) = False Then
+                                            If NewRec.PrpDat.ContainsKey(CusPrp.Key & ":") = False Then
                                                 NewRec.PrpDat.Add(CusPrp.Key & ":", CusPrp.Value)
                                             End If
                                         Next
                                     End If
                                 End Using ' SrcTrn
                             End Using ' SrcDbs
-                            HostApplicationServices.WorkingDatabase = CurDbs
+                            Finally
+                                HostApplicationServices.WorkingDatabase = CurDbs
+                            End Try
                             DatLst.Add(NewRec)
                         Else
                             EchoString(ActEdt, "DS> " & Reason, True)
@@ -173,11 +178,13 @@ Public Class PrjDwgHarvest
                                     Line &= DatRcd.MaxPnt.X & ","
                                     Line &= DatRcd.MaxPnt.Z & ","
                                     If DatRcd.PrpDat IsNot Nothing Then
+                                        Dim PrpStr As String = ""
                                         For Each KeyVal As KeyValuePair(Of String, String) In DatRcd.PrpDat
                                             ' All properties are packed into the final column,
                                             ' separated by spaces.
-                                            Line &= KeyVal.Key & ":" & KeyVal.Value & " "
+                                            PrpStr &= KeyVal.Key & KeyVal.Value & " "
                                         Next
+                                        Line &= InQuotes(PrpStr, """")
                                     End If
                                     TarSw.WriteLine(Line)
                                 Next
@@ -197,7 +204,7 @@ Public Class PrjDwgHarvest
                                         ' Extents are reprojected into the current drawing's
                                         ' system only when the codes differ, compared
                                         ' case-insensitively.
-                                        If DatRcd.CrdSys.ToUpper.Equals(DwgSys.ToUpper) = False Then
+                                        If GenStrings.IsValid(DatRcd.CrdSys) AndAlso DatRcd.CrdSys.ToUpper.Equals(DwgSys.ToUpper) = False Then
                                             NewExt = Project.TransformExtents(DatRcd.CrdSys, DwgSys, NewExt)
                                         End If
                                         Dim Pnt3Lst As List(Of Point3d) = Points2D(NewExt, False)
@@ -297,14 +304,14 @@ Public Class PrjDwgHarvest
                                     KmlDat.AppendLine(StrDup(4, vbTab) & "</Style>")
                                     KmlDat.AppendLine(StrDup(3, vbTab) & "</Placemark>")
                                     KmlDat.AppendLine(StrDup(3, vbTab) & "<Placemark>")
-                                    KmlDat.AppendLine(StrDup(4, vbTab) & "<name>" & GetFileNameWithoutExtension(DatRcd.DwgNam) & "</name>")
+                                    KmlDat.AppendLine(StrDup(4, vbTab) & "<name>" & System.Net.WebUtility.HtmlEncode(GetFileNameWithoutExtension(DatRcd.DwgNam)) & "</name>")
                                     ' CDATA lets the HTML table sit inside the XML unescaped; the
                                     ' values inside it are HTML-encoded instead.
                                     KmlDat.Append(StrDup(4, vbTab) & "<description><![CDATA[<table>")
                                     If DatRcd.PrvBmp IsNot Nothing Then
                                         ' The thumbnail is embedded as a base64 data URI, so the
                                         ' KML needs no side files.
-                                        KmlDat.Append("<td colspan='2'><img src='data:image/png;base64," & GenImage.ToBase64(DatRcd.PrvBmp, "BMP") & "'></td>")
+                                        KmlDat.Append("<td colspan='2'><img src='data:image/bmp;base64," & GenImage.ToBase64(DatRcd.PrvBmp, "BMP") & "'></td>")
                                     End If
                                     KmlDat.Append("<tr><td colspan='2' align='center'><b><a href='file:///" & System.Net.WebUtility.HtmlEncode(DatRcd.DwgNam) & "'>" & System.Net.WebUtility.HtmlEncode(DatRcd.DwgNam) & "</a></b></td></tr>")
                                     KmlDat.Append("<tr><td align='right'>Min&nbsp;Northing:</td><td><b>" & DatRcd.MinPnt.Y.ToString & "</b></td></tr>")
@@ -326,7 +333,7 @@ Public Class PrjDwgHarvest
                                     End If
                                     KmlDat.Append("</table>]]></description>" & vbCrLf)
                                     KmlDat.AppendLine(StrDup(4, vbTab) & "<styleUrl>")
-                                    KmlDat.AppendLine(StrDup(5, vbTab) & "#m_ylw-pushpin")
+                                    KmlDat.AppendLine(StrDup(5, vbTab) & "#s_ylw-pushpin")
                                     KmlDat.AppendLine(StrDup(4, vbTab) & "</styleUrl>")
                                     KmlDat.AppendLine(StrDup(4, vbTab) & "<Point>")
                                     KmlDat.AppendLine(StrDup(5, vbTab) & "<coordinates>")
@@ -390,7 +397,7 @@ Public Class PrjDwgHarvest
                             EchoString(ActEdt, "DS> Total of (" & DatLst.Count.ToString & ") records written to file.", True)
                         End If
                         ' Launches only when the output file actually exists.
-                        If TarRun.Checked AndAlso IO.File.Exists(TarFil.Text) Then
+                        If TarRun.Checked AndAlso Not TarDwg.Checked AndAlso IO.File.Exists(TarFil.Text) Then
                             GenSystem.FileLaunch(TarFil.Text)
                         End If
                         ' Closing raises FormClosing, which stores the option states.
@@ -465,15 +472,15 @@ Public Class PrjDwgHarvest
             TarDwg.Enabled = False
             If TarDwg.Checked Then TarKml.Checked = True
         End If
-        ' Called directly so enabled states are correct even when no CheckedChanged event fired
-        ' during loading.
-        TargetCheckChange(Nothing, Nothing)
         If Debugger.IsAttached = False Then
             ' Defaults to Output.kml in the current drawing's folder.
             TarFil.Text = ForceEnd(DwgPath(ActEdt), "\") & "Output.kml"
         Else
             TarFil.Text = "D:\Temp\Output.kml"
         End If
+        ' Called directly so enabled states are correct even when no CheckedChanged event fired
+        ' during loading.
+        TargetCheckChange(Nothing, Nothing)
         Accept.Focus()
     End Sub
     Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
