@@ -22,7 +22,7 @@ Public Class PrjFindSystem
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
         ' MultiSelect is off, so this means one row is selected; column 0 holds the system name.
         If ResGrd.SelectedRows.Count = 1 Then
-            Dim SlcSys = CType(ResGrd.Item(0, ResGrd.CurrentCell.RowIndex).Value, String)
+            Dim SlcSys = CType(ResGrd.Item(0, ResGrd.SelectedRows(0).Index).Value, String)
             Using PrjTrx As Transaction = ActDbs.TransactionManager.StartTransaction
                 Project.DwgCodeSet(SlcSys)
                 PrjTrx.Commit()
