@@ -56,23 +56,24 @@ Public Class PrjObjectTran
                     End If
                 End With
             End Using
-
-            'Update Dimension Styles
-            Using ResBuf As New ResultBuffer
-                With ResBuf
-                    ' Applies the current dimension style to all objects so dimensions pick up the
-                    ' new DIMSCALE. This runs only with the dual viewport option.
-                    .Add(New TypedValue(5005, "_-DIMSTYLE"))
-                    .Add(New TypedValue(5005, "_A"))
-                    .Add(New TypedValue(5005, "_ALL"))
-                    .Add(New TypedValue(5005, ""))
-                    RunCommand(ResBuf)
-                End With
-            End Using
-            Application.SetSystemVariable("CMDECHO", 1)
         ElseIf EndZom.Checked Then
             ZoomWindow(ActEdt(), PrjMin, PrjMax, 0)
         End If
+
+        Application.SetSystemVariable("CMDECHO", 0)
+        'Update Dimension Styles
+        Using ResBuf As New ResultBuffer
+            With ResBuf
+                ' Applies the current dimension style to all objects so dimensions pick up the
+                ' new DIMSCALE. This runs with every completion option.
+                .Add(New TypedValue(5005, "_-DIMSTYLE"))
+                .Add(New TypedValue(5005, "_A"))
+                .Add(New TypedValue(5005, "_ALL"))
+                .Add(New TypedValue(5005, ""))
+                RunCommand(ResBuf)
+            End With
+        End Using
+        Application.SetSystemVariable("CMDECHO", 1)
         ' Closing raises FormClosing, which saves the systems and the completion option.
         Close()
     End Sub
@@ -167,6 +168,7 @@ Public Class PrjObjectTran
         End If
         Dim PrjDat As Project.PrjDatRec = Project.SystemDetails(SrcTxt.Text)
         SrcDes.Text = Project.DisplayDescription(PrjDat)
+        If OidLst.Count > 0 Then CalculateProjection()
     End Sub
 
     Private Sub ShoHlp_Click(sender As Object, e As EventArgs) Handles ShoHlp.Click
@@ -192,6 +194,7 @@ Public Class PrjObjectTran
         End If
         Dim PrjDat As Project.PrjDatRec = Project.SystemDetails(TarTxt.Text)
         TarDes.Text = Project.DisplayDescription(PrjDat)
+        If OidLst.Count > 0 Then CalculateProjection()
     End Sub
 
     Public Sub CalculateProjection()
