@@ -65,7 +65,7 @@ Module ProCmdUtils
                         pKeyOpts2.Keywords.Add("Csv")
                         pKeyOpts2.Keywords.Add("dXf")
                         pKeyOpts2.Keywords.Add("dWg")
-                        pKeyOpts2.Keywords.Default = RegGetValue("MapWorks", MWProCmd, "OutOpt", "dXf")
+                        pKeyOpts2.Keywords.Default = ExpTyp
                         Dim pKeyRes2 As PromptResult = ActEdt().GetKeywords(pKeyOpts2)
                         If ((pKeyRes2.Status = PromptStatus.OK) Or (pKeyRes2.Status = PromptStatus.Keyword)) Then
                             ExpTyp = pKeyRes2.StringResult
@@ -142,7 +142,7 @@ Module ProCmdUtils
                                                     Case "dXf", "dWg"
                                                         ' Builds a default drawing, so model space and layer
                                                         ' "0" already exist in the new database.
-                                                        Dim CurDbs As Database = New Database(True, False)
+                                                        Using CurDbs As Database = New Database(True, False)
                                                         Using AcTrans2 As Transaction = CurDbs.TransactionManager.StartTransaction
                                                             Dim BtrMsp As BlockTableRecord = ModelSpace(CurDbs, OpenMode.ForWrite)
                                                             Dim PolyCnt As Integer = 0
@@ -187,6 +187,7 @@ Module ProCmdUtils
                                                             SupExtDatabase.ZoomExtents(CurDbs)
                                                             CurDbs.SaveAs(AcFDlg.FileName, DwgVersEnum(DwgVer))
                                                         End If
+                                                        End Using
                                                 End Select
                                             Else
                                                 EchoString(ActEdt, "DS> Object (" & AsString(EntIds) & ") No Profile Points Found !!!", True)
