@@ -171,6 +171,7 @@ Public Class ProObjects
 
         Dim PtsOpt As New PromptEntityOptions(vbLf & "DS> Select Profile Path:")
         PtsOpt.SetRejectMessage(vbLf & "DS> Selection Error !")
+        PtsOpt.AddAllowedClass(GetType(Curve), False)
 
         Dim PtsRes As PromptEntityResult = ActEdt.GetEntity(PtsOpt)
         If PtsRes.Status = PromptStatus.OK Then
