@@ -21,6 +21,9 @@ Public Class ProQuickGen
         'write splitter position
         RegPutValue("MapWorks", "ProQuiGen", "SplCon", SplCon.Panel1.Width)
 
+        'write method text
+        RegPutValue("MapWorks", "ProQuiGen", "SrcMth", SrcMth.Text)
+
         'dispose of image
         If DisBmp IsNot Nothing Then DisBmp.Dispose()
 
@@ -42,7 +45,7 @@ Public Class ProQuickGen
         SplCon.SplitterDistance = CType(RegGetValue("MapWorks", "ProQuiGen", "SplCon", SplCon.Panel1.Width), Integer)
 
         'method text
-        SrcMth.Text = CType(RegGetValue("MapWorks", "ProQuiGen", "SrcMth", "10.0"), String)
+        SrcMth.Text = CType(RegGetValue("MapWorks", "ProQuiGen", "SrcMth", "Two Points"), String)
 
     End Sub
 
