@@ -259,8 +259,8 @@ Public Class ProSample
         T_Dis.AllowZero = False : T_Dis.AllowNegative = False
         Dim T_Res As PromptDoubleResult = ActEdt.GetDistance(T_Dis)
         If T_Res.Status <> PromptStatus.OK Then Exit Sub
-        ' The "0" format rounds to a whole number, so 12.6 shows as 13.
-        SmpDis.Text = T_Res.Value.ToString("0")
+        ' The picked distance is kept in full, so values below one unit are not rounded away.
+        SmpDis.Text = T_Res.Value.ToString()
     End Sub
 
     Private Sub VerInt_Validated(sender As Object, e As EventArgs) Handles VerInt.Validated
@@ -302,12 +302,12 @@ Public Class ProSample
         Next
 
         StaLst.Add(0.0)
-        ' Stations run 0, SmpInt, 2×SmpInt… up to the path length, then the length itself. For
-        ' example, a 25-unit path with SmpInt 10 gives 0, 10, 20, 25.
+        ' Stations run 0, SmpInt, 2×SmpInt… up to the path length, then the length itself if not
+        ' already reached. For example, a 25-unit path with SmpInt 10 gives 0, 10, 20, 25.
         For Sta As Double = SmpInt To NewPolCrv.Length() Step SmpInt
             StaLst.Add(Sta)
         Next
-        StaLst.Add(NewPolCrv.Length)
+        If StaLst(StaLst.Count - 1) < NewPolCrv.Length Then StaLst.Add(NewPolCrv.Length)
 
         ' Each vertex station is added so the profile catches every break in the path. Contains
         ' compares doubles exactly.
@@ -392,6 +392,8 @@ Public Class ProSample
             Accept.Enabled = True
 
         End If
+
+        NewPolCrv.Dispose()
 
     End Sub
 #End Region
