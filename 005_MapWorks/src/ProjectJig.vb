@@ -68,9 +68,9 @@ Public Class ProjectJig
             PrjLstPnt = resPosPnt.Value
 
             Dim strMsg As String = ""
-            strMsg &= "HD: " & DistanceTo(PrjRefPnt, srfPnt, False).ToString("0.0000") & "   "
-            strMsg &= "VD: " & DotNetSupp.GenDouble.Subtract(srfPnt.Z, PrjRefPnt.Z).ToString("0.0000") & "   "
-            strMsg &= "SD: " & DistanceTo(PrjRefPnt, srfPnt, True).ToString("0.0000")
+            strMsg &= "HD: " & DistanceTo(PrjRefPnt, PrjUsePnt, False).ToString("0.0000") & "   "
+            strMsg &= "VD: " & DotNetSupp.GenDouble.Subtract(PrjUsePnt.Z, PrjRefPnt.Z).ToString("0.0000") & "   "
+            strMsg &= "SD: " & DistanceTo(PrjRefPnt, PrjUsePnt, True).ToString("0.0000")
             Application.SetSystemVariable("MODEMACRO", strMsg)
         End If
 
