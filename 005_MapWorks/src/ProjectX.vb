@@ -28,12 +28,14 @@ Public Class ProjectX : Implements IDisposable
     Dim _Disposed As Boolean = False
     Dim TrnObj As GeoCoordinateTransformer = Nothing
     Dim AvgScl As Double = 1
+    Dim LstOk As Boolean = False
     Public Sub New(SrcNam As String, TarNam As String)
         MyBase.New()
         TrnObj = GeoCoordinateTransformer.Create(SrcNam, TarNam)
         Dim CsrObj As GeoCoordinateSystem = GeoCoordinateSystem.Create(TrnObj.SourceCSid)
         Dim PrjObj As GeoCoordinateSystem = GeoCoordinateSystem.Create(TrnObj.TargetCSid)
         AvgScl = SupExtUnits.UnitScale(CsrObj.Unit, PrjObj.Unit)
+        CsrObj.Dispose() : PrjObj.Dispose()
     End Sub
     Public Function ToLatLon(WldPnt As Geometry.Point3d) As Geometry.Point3d
         'Transform a point.
@@ -46,6 +48,7 @@ Public Class ProjectX : Implements IDisposable
     Public Sub TransformList(ByRef PntLst As List(Of Geometry.Point3d))
         If PntLst.Count = 0 Then Call EchoString(ActEdt, "TransformList: failed to transform: empty point list.", False) : Exit Sub
         Dim AllPnts As New Geometry.Point3dCollection
+        LstOk = False
         Try
             ' A failed transform is swallowed here. AllPnts then stays empty, so the count check
             ' below reports it.
@@ -55,6 +58,7 @@ Public Class ProjectX : Implements IDisposable
         ' Results are copied back by index, so they are used only when every point came back.
         ' Otherwise the caller's list is left unchanged.
         If AllPnts.Count = PntLst.Count And PntLst.Count > 0 Then
+            LstOk = True
             For pt As Integer = 0 To PntLst.Count - 1
                 PntLst.Item(pt) = AllPnts.Item(pt)
             Next pt
@@ -85,7 +89,7 @@ Public Class ProjectX : Implements IDisposable
                     TransformList(EntPts)
                     ' AvgScl lets SetPoints adjust sizes to the target units. Only objects whose
                     ' points were set are returned.
-                    If SetPoints(Ent.ObjectId, EntPts, AvgScl) Then
+                    If LstOk AndAlso SetPoints(Ent.ObjectId, EntPts, AvgScl) Then
                         TrnLst.Add(Oid)
                     End If
                 End If
