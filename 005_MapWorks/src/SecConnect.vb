@@ -107,16 +107,16 @@ Public Class SecConnect
                                             DelPts.Add(Pnt)
                                         End If
                                     ElseIf GenDouble.FuzzEqual(PntAng, 90, ToDouble(DefTol.Text)) Then
-                                        If PntOff <= ToDouble(MaxLft.Text) Then
+                                        If PntOff <= ToDouble(MaxLft.Text) AndAlso Not OffPts.ContainsKey(-PntOff) Then
                                             ' Left offsets are stored negative so the sorted keys
                                             ' run left to right. For example, left 12.3, center,
-                                            ' right 8 gives keys -12.3, 0, 8. Add throws if two
-                                            ' points share the exact same offset key.
+                                            ' right 8 gives keys -12.3, 0, 8. Only the first point
+                                            ' at a given offset key is kept.
                                             OffPts.Add(-PntOff, ChkPnt)
                                             DelPts.Add(Pnt)
                                         End If
                                     ElseIf GenDouble.FuzzEqual(PntAng, 270, ToDouble(DefTol.Text)) Then
-                                        If PntOff <= ToDouble(MaxRgt.Text) Then
+                                        If PntOff <= ToDouble(MaxRgt.Text) AndAlso Not OffPts.ContainsKey(PntOff) Then
                                             OffPts.Add(PntOff, ChkPnt)
                                             DelPts.Add(Pnt)
                                         End If
