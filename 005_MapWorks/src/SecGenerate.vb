@@ -123,6 +123,7 @@ Public Class SecGenerate
     End Sub
     Private Sub AliLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles AliLst.SelectedIndexChanged
         SecGrd.Rows.Clear()
+        StaLst.Clear()
         Using Trans As Transaction = ActDbs.TransactionManager.StartTransaction
             AliInf = Alignments.GetInfo(AliLst.Text)
             If AliInf.HorOid.IsValid Then
