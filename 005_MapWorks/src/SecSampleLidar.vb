@@ -436,11 +436,11 @@ Public Class SecSampleLidar
                     If NxtDis < MinDis Then
                         MinInd = i
                         MinDis = NxtDis
-                        CurPnt = ChkPnt
-                        ChkLst.Add(Pnt2d)
                     End If
                 End If
             Next
+            CurPnt = OfsLst.Item(MinInd).PntLoc
+            ChkLst.Add(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(CurPnt, 2)))
             bwdLst.Add(MinInd)
             SrtLst.Add(OfsLst.Item(MinInd).PntLoc)
         End While
