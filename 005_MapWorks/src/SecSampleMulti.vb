@@ -33,9 +33,10 @@ Public Class SecSampleMulti
 
         Using ActDbs.TransactionManager.StartTransaction
 
-            AliInf = Alignments.GetInfo(SelOid)
+            Dim NewInf As Alignments.AlignInfo = Alignments.GetInfo(SelOid)
             ' An object that is not a valid alignment leaves the current selection unchanged.
-            If AliInf.HorOid.IsValid = False Then Exit Sub
+            If NewInf.HorOid.IsValid = False Then Exit Sub
+            AliInf = NewInf
             ' Setting the text of this drop-down list selects the matching entry, which reloads
             ' the series through AliLst_SelectedIndexChanged.
             AliLst.Text = AliInf.AliNam
@@ -193,14 +194,18 @@ Public Class SecSampleMulti
             ' The left side starts at the edge and steps inward, stopping before it goes under one
             ' interval. The right side starts at one interval and steps outward. With Left 50,
             ' Right 50 and Interval 20 the list is -50, -30, 0, 20, 40.
-            For Ofs As Double = StrLft To StrInt Step -StrInt
-                OfsLst.Add(-Ofs)
-            Next
+            If StrInt <> 0 Then
+                For Ofs As Double = StrLft To StrInt Step -StrInt
+                    OfsLst.Add(-Ofs)
+                Next
+            End If
             OfsLst.Add(0)
             Dim StrRgt As Double = GenStrings.ToDouble(RgtMax.Text)
-            For Ofs As Double = StrInt To StrRgt Step StrInt
-                OfsLst.Add(Ofs)
-            Next
+            If StrInt <> 0 Then
+                For Ofs As Double = StrInt To StrRgt Step StrInt
+                    OfsLst.Add(Ofs)
+                Next
+            End If
 
             For C As Integer = 0 To SurGrd.Rows.Count - 1
                 If SurGrd(0, C).Value = True Then SurLst.Add(SurGrd(1, C).Value)
@@ -328,10 +333,8 @@ Public Class SecSampleMulti
                 ResGrd.Columns.Add("ColOne", "")
                 ResGrd.Columns.Add("ColTwo", "")
                 For Each F As Double In OfsLst
-                    ' Columns are named by the offset rounded to a whole number, and the lookup
-                    ' below reads that name back as the RepDic key. Only whole-number offsets find
-                    ' their values, so a fractional edge offset such as -48.37 leaves its column
-                    ' blank.
+                    ' Columns are named by the offset rounded to a whole number. The lookup below
+                    ' takes the exact offset from OfsLst, in column order, as the RepDic key.
                     ResGrd.Columns.Add(F.ToString("0"), F.ToString("0"))
                 Next
                 Dim ResRow As Integer
@@ -357,7 +360,7 @@ Public Class SecSampleMulti
                         DifRow = ResRow
                     End If
                     For C As Integer = 2 To ResGrd.Columns.Count - 1
-                        Dim OffRea As Double = GenStrings.ToDouble(ResGrd.Columns(C).Name.ToString)
+                        Dim OffRea As Double = OfsLst(C - 2)
                         Dim StaOfs As New GenDouble.DoublePair(S, OffRea)
                         If RepDic.ContainsKey(StaOfs) = True Then
                             Dim Lst As List(Of GenStrings.StringPair) = RepDic(StaOfs)
