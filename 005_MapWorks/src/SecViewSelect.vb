@@ -7,6 +7,13 @@ Public Class SecViewSelect
     Private ObjKey As String = "SelVueSel"
 
     Private Sub MainForm_HandleDestroyed(sender As Object, e As EventArgs) Handles Me.HandleDestroyed
+        If Me.RecreatingHandle Then Exit Sub
+        RemoveHandler Application.DocumentManager.DocumentCreated, AddressOf DocCreated
+        RemoveHandler Application.DocumentManager.DocumentBecameCurrent, AddressOf DocActivated
+        RemoveHandler Application.DocumentManager.DocumentToBeDestroyed, AddressOf DocToBeDestroyed
+        For Each Doc As Document In Application.DocumentManager
+            RemoveHandler Doc.CommandEnded, AddressOf DocCommandEnded
+        Next
     End Sub
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         If DarkTheme(ActEdt) Then GenForms.SetDark(Me, AppUseBlu)
