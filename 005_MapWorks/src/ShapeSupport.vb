@@ -28,7 +28,7 @@ Public Module ShapeSupport
             Case "F", "D"
                 ShapeDataType = "Double"
             Case "L"
-                ShapeDataType = "Long"
+                ShapeDataType = "Boolean"
             Case "N"
                 ' Numeric fields with no decimal places become Integer; any other decimal count
                 ' becomes Double.
