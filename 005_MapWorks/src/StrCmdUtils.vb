@@ -58,8 +58,8 @@ Public Module StrCmdUtils
 
                 ' Ask for prefix.
                 Dim strOptP As New Autodesk.AutoCAD.EditorInput.PromptStringOptions(vbCrLf + "DS> Prefix:")
-                ' Spaces are allowed so that a space becomes part of the prefix instead of ending
-                ' the input.
+                ' Spaces are allowed so that typing one does not end the input; the cleaning
+                ' below removes them.
                 strOptP.AllowSpaces = True
                 strOptP.DefaultValue = DotNetSupp.GenRegistry.RegGetValue("MapWorks", strRegPath, "PreStr", "")
                 Dim strResP As Autodesk.AutoCAD.EditorInput.PromptResult = SupExtEditor.ActEdt.GetString(strOptP)
@@ -73,12 +73,12 @@ Public Module StrCmdUtils
                     Dim strResS As Autodesk.AutoCAD.EditorInput.PromptResult = SupExtEditor.ActEdt.GetString(strOptS)
                     If strResS.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
                         ' Remove unwanted characters.
-                        DotNetSupp.GenStrings.StripSpecial(strResP.StringResult, "")
-                        DotNetSupp.GenStrings.StripSpecial(strResP.StringResult, "")
+                        Dim PreStr As String = DotNetSupp.GenStrings.StripSpecial(strResP.StringResult, "")
+                        Dim SufStr As String = DotNetSupp.GenStrings.StripSpecial(strResS.StringResult, "")
                         ' Save new settings.
                         DotNetSupp.GenRegistry.RegPutValue("MapWorks", strRegPath, "UseMth", resRename.StringResult)
-                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", strRegPath, "PreStr", strResP.StringResult)
-                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", strRegPath, "SufStr", strResS.StringResult)
+                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", strRegPath, "PreStr", PreStr)
+                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", strRegPath, "SufStr", SufStr)
 
                         Using aTrans As Autodesk.AutoCAD.DatabaseServices.Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                             ' Called once, before the loop, inside the same transaction as the
