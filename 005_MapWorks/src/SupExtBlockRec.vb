@@ -421,7 +421,7 @@ Public Module SupExtBlockRec
             Using AtbEnu As BlockTableRecordEnumerator = InsRec.GetEnumerator
                 While AtbEnu.MoveNext
                     Dim AtdOid As ObjectId = AtbEnu.Current
-                    Dim AtdEnt As Entity = TraEd.GetObject(AtdOid, OpenMode.ForWrite)
+                    Dim AtdEnt As Entity = TraEd.GetObject(AtdOid, OpenMode.ForRead)
                     If TypeOf AtdEnt Is AttributeDefinition Then
                         Dim AtdDef As AttributeDefinition = AtdEnt
                         Dim AtrRef As New AttributeReference
@@ -497,7 +497,7 @@ Public Module SupExtBlockRec
                     .Location = ExtMath.PntPolar(EndPnt, 0.0, .TextHeight * 0.5, Double.MinValue) ' Will nicht so recht
                 Else
                     .Attachment = AttachmentPoint.MiddleRight
-                    .Location = ExtMath.PntPolar(EndPnt, Math.PI * 0.5, .TextHeight * 0.5, Double.MinValue) ' Tja, keine Ahnung
+                    .Location = ExtMath.PntPolar(EndPnt, 270.0, .TextHeight * 0.5, Double.MinValue) ' Tja, keine Ahnung
                 End If
 
                 Call SupExtText.SetContents(MtxEnt, ConStr)
@@ -946,6 +946,7 @@ Public Module SupExtBlockRec
         ' The united inner region is subtracted from the outer one. Both id lists must form at
         ' least one region, or the (0) reads above throw.
         FirOut.BooleanOperation(BooleanOperationType.BoolSubtract, FirInn)
+        FirInn.Dispose()
 
         BlkRec.AppendEntity(FirOut)
         ActTrn.AddNewlyCreatedDBObject(FirOut, True)
@@ -1346,6 +1347,7 @@ Public Module SupExtBlockRec
                 If ErsImgFil AndAlso ObjId.ObjectClass.DxfName = "IMAGE" Then
 
                     Dim ImgRef As RasterImage = ActTrn.GetObject(ObjId, OpenMode.ForWrite)
+                    If Not ImgRef.ImageDefId.IsErased Then
                     Dim ImgDef As RasterImageDef = ActTrn.GetObject(ImgRef.ImageDefId, OpenMode.ForWrite)
 
                     ' The path in use is preferred. A relative source path is resolved against the
@@ -1371,6 +1373,7 @@ Public Module SupExtBlockRec
                     Catch Ex As System.Exception
                         ' Viele Images haben als Residenzpfad einen nicht mehr vorhandenen Pfad angegeben
                     End Try
+                    End If
 
                 End If
 
@@ -1388,6 +1391,7 @@ Public Module SupExtBlockRec
 
         ' http://www.theswamp.org/index.php?topic=31785.0
         Extents = New Extents3d()
+        Dim HasExt As Boolean = False
 
         For Each ObjId As ObjectId In BlkRec
             Dim ObjEnt As Entity = ObjId.GetObject(OpenMode.ForRead)
@@ -1395,18 +1399,18 @@ Public Module SupExtBlockRec
             ' extents.
             If TypeOf ObjEnt Is Ray Then
                 Dim RayEnt As Ray = ObjEnt
-                Extents.AddPoint(RayEnt.BasePoint)
+                Extents = MergeExtents(Extents, HasExt, New Extents3d(RayEnt.BasePoint, RayEnt.BasePoint)) : HasExt = True
                 Extents.AddPoint(RayEnt.SecondPoint)
             ElseIf TypeOf ObjEnt Is Autodesk.AutoCAD.DatabaseServices.Xline Then
                 Dim XlnEnt As Xline = ObjEnt
-                Extents.AddPoint(XlnEnt.BasePoint)
+                Extents = MergeExtents(Extents, HasExt, New Extents3d(XlnEnt.BasePoint, XlnEnt.BasePoint)) : HasExt = True
                 Extents.AddPoint(XlnEnt.SecondPoint)
             Else
 
                 ' Entities without geometric extents are skipped. An empty record returns a
                 ' default Extents3d.
                 Try
-                    Extents.AddExtents(ObjEnt.GeometricExtents)
+                    Extents = MergeExtents(Extents, HasExt, ObjEnt.GeometricExtents) : HasExt = True
                 Catch ex As System.Exception
                     ' Autodesk.AutoCAD.Runtime.Exception: eWrongObjectType
                 End Try
@@ -1625,6 +1629,14 @@ Public Module SupExtBlockRec
         Dim NewY As Double = HorDis * Math.Sin(UseAng)
 
         Return New Point3d(BasPnt.X + NewX, BasPnt.Y + NewY, BasPnt.Z)
+
+    End Function
+
+    Private Function MergeExtents(ByVal CurExt As Extents3d, ByVal HasExt As Boolean, ByVal NewExt As Extents3d) As Extents3d
+
+        If Not HasExt Then Return NewExt
+        CurExt.AddExtents(NewExt)
+        Return CurExt
 
     End Function
 
