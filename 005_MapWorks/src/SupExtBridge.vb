@@ -18,8 +18,10 @@ Public Module SupExtBridge
         BmpObj = New Bitmap(1, 1)
         GrpLst = ObjectExtract.ToGraphics(BlkRec)
         If GrpLst.Count > 0 Then
+            BmpObj.Dispose()
             BmpObj = ObjectExtract.ToBitmap(GrpLst, UseWid, UseHgt, BakCol)
         ElseIf BlkRec.HasPreviewIcon Then
+            BmpObj.Dispose()
             BmpObj = New Bitmap(BlkRec.PreviewIcon, New Size(UseWid, UseHgt))
         End If
 
@@ -46,7 +48,9 @@ Public Module SupExtBridge
                 If PrcAtt Then
                     ' Single-line text is routed through the MText overload so both text kinds
                     ' share one outlining path.
-                    RetLst.AddRange(ToPolylines(CType(EntObj, DBText).ToMText).ToArray)
+                    Using MtxTmp As MText = CType(EntObj, DBText).ToMText
+                        RetLst.AddRange(ToPolylines(MtxTmp).ToArray)
+                    End Using
                 End If
             ElseIf TypeOf EntObj Is MText Then
                 If PrcAtt Then
@@ -110,14 +114,12 @@ Public Module SupExtBridge
                     SumObj.Comments = BlkRec.Comments
                     ExtDbs.SummaryInfo = SumObj.ToDatabaseSummaryInfo
                 End If
-                If BlkRec.PreviewIcon Is Nothing Then
-                    If BlkRec.PreviewIcon IsNot Nothing Then
-                        ExtDbs.ThumbnailBitmap = BlkRec.PreviewIcon
-                    Else
-                        ' The generated thumbnail is 400x250 on the active editor's background
-                        ' colour.
-                        ExtDbs.ThumbnailBitmap = ObjectExtract.ToBitmap(ObjectExtract.ToGraphics(BlkRec), 400, 250, SupExtEditor.BackColor(SupExtEditor.ActEdt))
-                    End If
+                If BlkRec.PreviewIcon IsNot Nothing Then
+                    ExtDbs.ThumbnailBitmap = BlkRec.PreviewIcon
+                Else
+                    ' The generated thumbnail is 400x250 on the active editor's background
+                    ' colour.
+                    ExtDbs.ThumbnailBitmap = ObjectExtract.ToBitmap(ObjectExtract.ToGraphics(BlkRec), 400, 250, SupExtEditor.BackColor(SupExtEditor.ActEdt))
                 End If
                 ' Extents are recomputed and the view zoomed so the saved file opens showing the
                 ' whole block.
