@@ -347,6 +347,7 @@ Module SupExtCurve
         Dim retVal As Double = Double.NaN
 
         'If Not Planar Make Flat
+        Dim crvOrg As Curve = CrvObj
         If Not CrvObj.IsPlanar Then CrvObj = Flattened(CrvObj)
 
         'On Closed Curves Pass Beginning to End
@@ -373,6 +374,7 @@ Module SupExtCurve
             pntSec = CrvObj.GetPointAtParameter(dblSeg)
             retVal = ExtMath.Azimuth(ChkPnt, pntSec)
         End If
+        If CrvObj IsNot crvOrg Then CrvObj.Dispose()
 
         Return retVal
 
@@ -709,6 +711,7 @@ Module SupExtCurve
                                 ) As Geometry.Point3d
 
         Dim retPnt As New Geometry.Point3d(Double.NaN, Double.NaN, Double.NaN)
+        Dim crvOrg As Curve = CrvObj
 
         'Check 2D or 3D
         If Not Use3D And Not CrvObj.IsPlanar Then
@@ -730,6 +733,7 @@ Module SupExtCurve
             End If
         Catch ex As Exception
         End Try
+        If CrvObj IsNot crvOrg Then CrvObj.Dispose()
 
         Return retPnt
 
@@ -771,6 +775,7 @@ Module SupExtCurve
                                 ) As Geometry.Point3d
 
         Dim retPnt As New Geometry.Point3d(Double.NaN, Double.NaN, Double.NaN)
+        Dim crvOrg As Curve = CrvObj
 
         'Check 2D or 3D
         If Not Use3D And Not CrvObj.IsPlanar Then
@@ -792,6 +797,7 @@ Module SupExtCurve
             End If
         Catch ex As Exception
         End Try
+        If CrvObj IsNot crvOrg Then CrvObj.Dispose()
 
         Return retPnt
 
@@ -921,9 +927,9 @@ Module SupExtCurve
             'Flat Curves
             Dim Dists As New SortedDictionary(Of Double, Geometry.Point3d)
 
-            'Add Vertex
+            'Add Vertex (a line's parameter is its length, so its vertices are its ends)
             If PntPrm.IncVtx Then
-                For dblIdx As Double = ChkCrv.StartParam To ChkCrv.EndParam
+                For dblIdx As Double = ChkCrv.StartParam To ChkCrv.EndParam Step If(TypeOf ChkCrv Is Line, Math.Max(ChkCrv.EndParam, 1), 1)
                     Dim dblDis As Double = ChkCrv.GetDistanceAtParameter(dblIdx)
                     If Not Dists.ContainsKey(dblDis) Then Dists.Add(dblDis, ChkCrv.GetPointAtParameter(dblIdx))
                 Next
@@ -931,11 +937,12 @@ Module SupExtCurve
 
             If PntPrm.TarSeg > 0 Then
                 If PntPrm.BalPts Then
-                    ' The segment count is the end parameter as an integer. The last segment runs
-                    ' to EndParam itself instead of to the next whole parameter.
-                    Dim intCnt As Integer = DotNetSupp.GenDouble.ToInteger(ChkCrv.EndParam)
+                    ' The segment count is the end parameter as an integer; a line is one segment.
+                    ' The last segment runs to EndParam itself instead of to the next whole parameter.
+                    Dim intCnt As Integer = If(TypeOf ChkCrv Is Line, 1, DotNetSupp.GenDouble.ToInteger(ChkCrv.EndParam))
                     For i As Integer = 0 To intCnt - 1
-                        retLst.Add(ChkCrv.GetPointAtParameter(DotNetSupp.GenInteger.ToDouble(i)))
+                        Dim dblVtx As Double = ChkCrv.GetDistanceAtParameter(DotNetSupp.GenInteger.ToDouble(i))
+                        If Not Dists.ContainsKey(dblVtx) Then Dists.Add(dblVtx, ChkCrv.GetPointAtParameter(DotNetSupp.GenInteger.ToDouble(i)))
                         If PntPrm.TarSeg > 0 Then
                             Dim dblPri As Double = ChkCrv.GetDistanceAtParameter(DotNetSupp.GenInteger.ToDouble(i))
                             Dim dblSec As Double = 0
@@ -1070,7 +1077,7 @@ Module SupExtCurve
                 End While
 
             End If
-            ' If retLst already holds points, as the balanced branch leaves it, the result comes
+            ' If retLst already holds points, the result comes
             ' from DeCurved and Dists is not used. The same happens when Dists stayed empty, for
             ' example when TarSeg is 0 and IncVtx is off.
             If retLst.Count = 0 AndAlso Dists.Count > 0 Then
@@ -1102,6 +1109,7 @@ Module SupExtCurve
                             ) As Double
 
         'Test for Flat
+        Dim crvOrg As Curve = CrvObj
         If Not CrvObj.GeometricExtents.MinPoint.Z.Equals(CrvObj.GeometricExtents.MaxPoint.Z) Then
             Dim vecZ As New Geometry.Vector3d(0, 0, 1)
             Dim pntZ As New Geometry.Point3d(0, 0, 0)
@@ -1119,7 +1127,9 @@ Module SupExtCurve
         End If
 
         Dim ccp As Geometry.Point3d = CrvObj.GetClosestPointTo(ChkPnt, False)
-        Return CrvObj.GetParameterAtPoint(ccp)
+        Dim dblRet As Double = CrvObj.GetParameterAtPoint(ccp)
+        If CrvObj IsNot crvOrg Then CrvObj.Dispose()
+        Return dblRet
 
     End Function
 
@@ -1193,22 +1203,27 @@ Module SupExtCurve
         Dim bVal As New List(Of Double)
 
         ' Collect three-dimensional points at current parameterization...
-        For i As Double = 0 To CrvObj.EndParam
+        For i As Double = CrvObj.StartParam To CrvObj.EndParam
 
             ' Get the point...
             g3D.Add(CrvObj.GetPointAtParameter(i))
         Next
+        ' A last part shorter than one parameter, as on an arc, ends at the end point.
+        If CrvObj.StartParam + g3D.Count - 1 < CrvObj.EndParam Then g3D.Add(CrvObj.EndPoint)
 
         ' Collect bulge information from current parameterization...
-        For i As Double = 0.5 To CrvObj.EndParam
+        For k As Integer = 0 To g3D.Count - 2
+
+            ' The parameter halfway along part k.
+            Dim i As Double = (CrvObj.StartParam + k + Math.Min(CrvObj.StartParam + k + 1, CrvObj.EndParam)) * 0.5
 
             ' A segment whose true midpoint matches its chord midpoint within 1e-8 is treated as
             ' straight and keeps bulge 0.
             Dim dBul As Double = 0
 
             ' Get mid-point coords...
-            Dim s0 As Geometry.Point3d = g3D(Fix(i) + 0)
-            Dim s1 As Geometry.Point3d = g3D(Fix(i) + 1)
+            Dim s0 As Geometry.Point3d = g3D(k + 0)
+            Dim s1 As Geometry.Point3d = g3D(k + 1)
 
             Dim sMid As Geometry.Point3d = SupExtPoint3d.HalfWayTo(s0, s1)
             Dim cMid As Geometry.Point3d = CrvObj.GetPointAtParameter(i)
