@@ -69,7 +69,7 @@ Public Module SupExtDataGrid
                 ' HasHdr is passed by value, so clearing it only stops later rows in this call
                 ' from being taken as headers. A header row with fewer texts than MaxCol leaves
                 ' the remaining columns named COLnnn.
-                If HasHdr And TarGrd.RowCount = 0 Then
+                If HasHdr And TarGrd.RowCount - If(TarGrd.AllowUserToAddRows, 1, 0) = 0 Then
                     Dim HdrIdx As Integer = 0
                     For Each Dat As KeyValuePair(Of Double, String) In DatRow
                         TarGrd.Columns(HdrIdx).HeaderText = Dat.Value
@@ -111,9 +111,9 @@ Public Module SupExtDataGrid
 
         Dim StaRow As Integer = 0 'This is the start row for the table
         TarGrd.Tag = ""
-        ' When the style shows a header, row 0 supplies the grid Tag and row 1 the column names,
-        ' so data starts at row 2. A 10-row table gives 8 grid rows.
-        If Not TblStyl.IsHeaderSuppressed Then
+        ' When the style shows a title and a header, row 0 supplies the grid Tag and row 1 the
+        ' column names, so data starts at row 2. A 10-row table gives 8 grid rows.
+        If Not TblStyl.IsTitleSuppressed Then
             TarGrd.Tag = SrcTbl.Cells(0, 0).GetTextString(FormatOption.IgnoreMtextFormat)
             StaRow = 1
         End If
@@ -331,7 +331,7 @@ Public Module SupExtDataGrid
                 tst.UpgradeOpen()
                 Dim newStyle = New TextStyleTableRecord With {
                     .Name = styleName,
-                    .FileName = "Courier New"
+                    .Font = New Autodesk.AutoCAD.GraphicsInterface.FontDescriptor("Courier New", False, False, 0, 0)
                 }
                 GetOrCreateMonospaceTextStyle = tst.Add(newStyle)
                 tr.AddNewlyCreatedDBObject(newStyle, True)
@@ -511,7 +511,7 @@ Public Module SupExtDataGrid
                             If Not CurTbl.IsHeaderSuppressed And WrkGrd.ColumnHeadersVisible Then
                                 For c = 0 To DatCol - 1
                                     Dim ColHdr As String = WrkGrd.Columns(c).HeaderText
-                                    atbl.Cells(1, c).TextString = ColHdr
+                                    atbl.Cells(TblRow - 1, c).TextString = ColHdr
                                     CelWid(c) = ColHdr.Length
                                 Next
                             End If
@@ -538,7 +538,7 @@ Public Module SupExtDataGrid
                                                 End If
                                             End If
                                         Else
-                                            CelVal = CelVal.Replace(vbLf, "\P")
+                                            CelVal = CelVal.Replace(vbCrLf, vbLf).Replace(vbLf, "\P")
                                             CelVal = CelVal.Replace(vbCr, "\P")
                                             atbl.Cells(TblRow + r, c).TextString = CelVal
                                             ' Alignment comes from the column default style, not
@@ -574,9 +574,9 @@ Public Module SupExtDataGrid
 
                             'Set the height and wid of the table 
 
-                            For r = 0 To DatRow - 1
-                                ' This loop also covers the title row, so it replaces the 1.5
-                                ' times title height set above. With a 2.5 text height every row
+                            For r = If(CurTbl.IsTitleSuppressed, 0, 1) To DatRow - 1
+                                ' This loop skips a visible title row, so the 1.5 times title
+                                ' height set above stays. With a 2.5 text height every other row
                                 ' is 3.0 high.
                                 atbl.Rows(r).Height = TxtHgt * 1.2
                             Next
