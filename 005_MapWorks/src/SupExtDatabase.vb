@@ -219,8 +219,8 @@ Public Module SupExtDatabase
         ' The source database is built without default contents and without a document, so it can
         ' be filled by ReadDwgFile or DxfIn.
         Using SrcBas As New Database(False, True)
-            ' The extension test ignores case. Any extension other than DWG or DXF skips reading,
-            ' and the empty database is inserted as it is.
+            ' The extension test ignores case. Any extension other than DWG or DXF returns False
+            ' and nothing is inserted.
             If IO.Path.GetExtension(SrcFil).ToUpper = ".DWG" Then
                 SrcBas.ReadDwgFile(SrcFil, IO.FileShare.Read, True, "")
             ElseIf IO.Path.GetExtension(SrcFil).ToUpper = ".DXF" Then
@@ -236,6 +236,8 @@ Public Module SupExtDatabase
                 If Not OldLog And FileLen(SrcLog) = 0 Then
                     IO.File.Delete(SrcLog)
                 End If
+            Else
+                Exit Function
             End If
             ' The whole source drawing becomes the definition of block BlkNam. True is set only
             ' after Insert returns, and exceptions from reading or inserting reach the caller.
@@ -263,11 +265,10 @@ Public Module SupExtDatabase
             Else
                 ' When the direct lookup fails, the names are scanned again in uppercase.
                 For Each TmpOid As ObjectId In ActBlkTbl
-                    Using ActBlkRec As BlockTableRecord = TmpOid.GetObject(OpenMode.ForRead)
-                        If ActBlkRec.Name.ToUpper = BlkNam.ToUpper Then
-                            BlockRecByName = ActBlkRec : Exit Function
-                        End If
-                    End Using
+                    Dim ActBlkRec As BlockTableRecord = TmpOid.GetObject(OpenMode.ForRead)
+                    If ActBlkRec.Name.ToUpper = BlkNam.ToUpper Then
+                        BlockRecByName = TmpOid.GetObject(OpnMod) : Exit Function
+                    End If
                 Next
             End If
         Finally
@@ -703,8 +704,8 @@ Public Module SupExtDatabase
             NewTxt.SetShapeStyleAt(0, AutoTextStyleRec.ObjectId)
             ' The text is offset 0.1 along the line and 0.03125 below it, at scale 0.125.
             NewTxt.SetShapeOffsetAt(0, New Autodesk.AutoCAD.Geometry.Vector2d(0.1, -0.03125))
-            ' PatternLength is a fixed 0.625 and is not derived from the dash lengths above.
-            NewTxt.PatternLength = 0.625
+            ' PatternLength is the 3.0 dash plus the length of the gap above.
+            NewTxt.PatternLength = 3.0 + 0.185 * TxtStr.Length
             LtpTbl.Add(NewTxt)
             ActTrn.AddNewlyCreatedDBObject(NewTxt, True)
             LtypeAddText = True
@@ -725,7 +726,7 @@ Public Module SupExtDatabase
         For Each ActObjId As ObjectId In ObjLtp
             ' Erased records are not opened.
             Dim ActLtpRec As LinetypeTableRecord = ActObjId.GetObject(OpenMode.ForRead, False)
-            SubDic.Add(ActLtpRec.Name, ActObjId)
+            If IncXrf OrElse Not ActLtpRec.IsDependent Then SubDic.Add(ActLtpRec.Name, ActObjId)
         Next
         'Sort dictionary alphabetically
         Dim SlrDic As New Dictionary(Of String, ObjectId)
@@ -1331,10 +1332,10 @@ Public Module SupExtDatabase
     ''' <remarks></remarks>
     <Runtime.CompilerServices.Extension>
     Public Function StyleParms(ByRef DatBas As Database, ByVal StyOid As ObjectId) As String
-        ' This string is returned when the id is not a text style in the active drawing.
+        ' This string is returned when the id is not a text style in DatBas.
         Dim StrTmp As String = "False,,False,"
-        ' This reads the active drawing's text style table, not DatBas.
-        Dim ObjSty As TextStyleTable = ActDbs.TextStyleTableId.GetObject(OpenMode.ForRead)
+        ' This reads the text style table of DatBas.
+        Dim ObjSty As TextStyleTable = DatBas.TextStyleTableId.GetObject(OpenMode.ForRead)
         If ObjSty.Has(StyOid) Then
             Dim TxtStyRec As TextStyleTableRecord = StyOid.GetObject(OpenMode.ForRead)
             ' The parentheses are removed, leaving comma-separated values in the same form as the
@@ -1379,12 +1380,11 @@ Public Module SupExtDatabase
         Dim ObjOid As ObjectId = DatBas.ViewTableId
         ObjDat = ObjOid.GetObject(OpenMode.ForRead)
         For Each ObjOid In ObjDat
-            Using ObjVue As ViewTableRecord = ObjOid.GetObject(OpenMode.ForRead)
-                ' View names are compared uppercased, so the match ignores case.
-                If ObjVue.Name.ToUpper = VueNam.ToUpper Then
-                    Return ObjVue
-                End If
-            End Using
+            Dim ObjVue As ViewTableRecord = ObjOid.GetObject(OpenMode.ForRead)
+            ' View names are compared uppercased, so the match ignores case.
+            If ObjVue.Name.ToUpper = VueNam.ToUpper Then
+                Return ObjVue
+            End If
         Next
     End Function
     ''' <summary>
