@@ -116,7 +116,9 @@ Public Module SupExtDrawing
 								BmpSpy.CopyTo(BmpDat, 14)
 								Using MemStr As New MemoryStream(BmpDat)
 									Try
-										DwgAllDataVal.PrvBmp = CType(Image.FromStream(MemStr), Bitmap)
+										Using TmpImg As Image = Image.FromStream(MemStr)
+											DwgAllDataVal.PrvBmp = New Bitmap(TmpImg)
+										End Using
 									Catch ArgExc As ArgumentException
 										DwgAllDataVal.PrvBmp = Nothing
 									End Try
