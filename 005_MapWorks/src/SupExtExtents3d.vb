@@ -168,7 +168,7 @@ Public Module SupExtExtents3d
         Dim BolLst As New List(Of Boolean)
 
         For Each TmpPnt As Autodesk.AutoCAD.Geometry.Point3d In Points3D(ChkExt)
-            BolLst.Add(Encloses(WrkExt, TmpPnt, True))
+            BolLst.Add(Encloses(WrkExt, TmpPnt, IgnElv))
         Next
 
         Return GenBoolean.AllTrue(BolLst)
