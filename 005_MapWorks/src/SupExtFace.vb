@@ -53,6 +53,11 @@ Public Module SupExtFace
             Dim Y As Double = (Pnts(0).Y + Pnts(1).Y + Pnts(2).Y) / 3.0
             Dim Z As Double = (Pnts(0).Z + Pnts(1).Z + Pnts(2).Z) / 3.0
             Centroid = New Point3d(X, Y, Z)
+        Else
+            Dim X As Double = (FacObj.GetVertexAt(0).X + FacObj.GetVertexAt(1).X + FacObj.GetVertexAt(2).X + FacObj.GetVertexAt(3).X) / 4.0
+            Dim Y As Double = (FacObj.GetVertexAt(0).Y + FacObj.GetVertexAt(1).Y + FacObj.GetVertexAt(2).Y + FacObj.GetVertexAt(3).Y) / 4.0
+            Dim Z As Double = (FacObj.GetVertexAt(0).Z + FacObj.GetVertexAt(1).Z + FacObj.GetVertexAt(2).Z + FacObj.GetVertexAt(3).Z) / 4.0
+            Centroid = New Point3d(X, Y, Z)
         End If
     End Function
     <System.Runtime.CompilerServices.Extension()>
@@ -89,7 +94,7 @@ Public Module SupExtFace
 
         Dim Vals As New List(Of Integer)({0, 1, 2, 0})
         For i As Integer = 0 To Vals.Count - 2
-            Dim Len As Double = ExtMath.Distance(FacObj.GetVertexAt(i + 0), FacObj.GetVertexAt(i + 1), False)
+            Dim Len As Double = ExtMath.Distance(FacObj.GetVertexAt(Vals(i)), FacObj.GetVertexAt(Vals(i + 1)), False)
             ' Zero-length edges come from repeated vertices. They are dropped unless IncZer is
             ' set.
             If Len > 0 Then
