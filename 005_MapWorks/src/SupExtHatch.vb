@@ -27,8 +27,9 @@ Public Module SupExtHatch
                     Using NewPly As New Polyline(LoopRow)
                         For PlyIdx As Integer = 0 To LoopPly.Count - 1
                             Dim LoopVtx As BulgeVertex = LoopPly(PlyIdx)
-                            NewPly.AddVertexAt(PlyIdx, LoopVtx.Vertex, LoopVtx.Bulge, 1.0, 1.0)
+                            NewPly.AddVertexAt(PlyIdx, LoopVtx.Vertex, LoopVtx.Bulge, 0.0, 0.0)
                         Next
+                        NewPly.Closed = True
                         BlkTblRcd.AppendEntity(NewPly)
                         EntTrn.AddNewlyCreatedDBObject(NewPly, True)
                         CreBnd.Add(NewPly.ObjectId)
@@ -58,6 +59,11 @@ Public Module SupExtHatch
                                             NewPly.AddVertexAt(NewPly.NumberOfVertices, LoopArc.StartPoint, BulgeFromAngles(LoopArc.StartAngle, LoopArc.EndAngle, LoopArc.IsClockWise), 0.0, 0.0)
                                         End If
                                         LoopBul = BulgeFromAngles(LoopArc.StartAngle, LoopArc.EndAngle, LoopArc.IsClockWise)
+                                        If LoopArc.StartPoint = LoopArc.EndPoint Then
+                                            LoopBul = If(LoopArc.IsClockWise, -1.0, 1.0)
+                                            NewPly.SetBulgeAt(NewPly.NumberOfVertices - 1, LoopBul)
+                                            NewPly.AddVertexAt(NewPly.NumberOfVertices, LoopArc.Center + (LoopArc.Center - LoopArc.StartPoint), LoopBul, 0.0, 0.0)
+                                        End If
                                         ' A bulge belongs to the vertex where the arc begins, the
                                         ' last one added, so it must be set before the arc's end
                                         ' vertex is added.
@@ -65,6 +71,8 @@ Public Module SupExtHatch
                                         NewPly.AddVertexAt(NewPly.NumberOfVertices, LoopArc.EndPoint, 0.0, 0.0, 0.0)
                                 End Select
                             Next
+                            ' A loop of only ellipse or spline edges has no vertex and gives no boundary.
+                            If NewPly.NumberOfVertices = 0 Then Continue For
                             ' A loop that returns to its start would repeat the first point, so
                             ' the duplicate is removed and Closed supplies the closing segment.
                             If NewPly.GetPoint2dAt(NewPly.NumberOfVertices - 1) = NewPly.GetPoint2dAt(0) Then
@@ -90,17 +98,18 @@ Public Module SupExtHatch
         For IdxLop As Integer = 0 To HatObj.NumberOfLoops - 1
             Dim LopTyp = HatObj.LoopTypeAt(IdxLop)
             Dim LoopAt = HatObj.GetLoopAt(IdxLop)
-            ' Here the whole loop type is compared, so only a loop whose type is exactly Polyline
-            ' takes the bulge-vertex path.
-            Select Case CInt(HatObj.LoopTypeAt(IdxLop))
+            ' Only the Polyline bit is tested, so any loop carrying that flag takes the
+            ' bulge-vertex path.
+            Select Case CInt(HatObj.LoopTypeAt(IdxLop)) And HatchLoopTypes.Polyline
                 Case HatchLoopTypes.Polyline
                     Dim LoopPly As BulgeVertexCollection = LoopAt.Polyline
                     Dim LoopRow As Integer = LoopPly.Count
                     Dim NewPly As New Polyline(LoopRow)
                     For PlyIdx As Integer = 0 To LoopPly.Count - 1
                         Dim LoopVtx As BulgeVertex = LoopPly(PlyIdx)
-                        NewPly.AddVertexAt(PlyIdx, LoopVtx.Vertex, LoopVtx.Bulge, 1.0, 1.0)
+                        NewPly.AddVertexAt(PlyIdx, LoopVtx.Vertex, LoopVtx.Bulge, 0.0, 0.0)
                     Next
+                    NewPly.Closed = True
                     Dim LoopTyp As String = IIf(LoopAt.LoopType.ToString.Contains("External"), "O", "I")
                     ResLst.Add(New KeyValuePair(Of String, Polyline)(LoopTyp, NewPly))
                 Case Else
@@ -123,11 +132,16 @@ Public Module SupExtHatch
                                         NewPly.AddVertexAt(NewPly.NumberOfVertices, LoopArc.StartPoint, BulgeFromAngles(LoopArc.StartAngle, LoopArc.EndAngle, LoopArc.IsClockWise), 0.0, 0.0)
                                     End If
                                     LoopBul = BulgeFromAngles(LoopArc.StartAngle, LoopArc.EndAngle, LoopArc.IsClockWise)
+                                    If LoopArc.StartPoint = LoopArc.EndPoint Then
+                                        LoopBul = If(LoopArc.IsClockWise, -1.0, 1.0)
+                                        NewPly.SetBulgeAt(NewPly.NumberOfVertices - 1, LoopBul)
+                                        NewPly.AddVertexAt(NewPly.NumberOfVertices, LoopArc.Center + (LoopArc.Center - LoopArc.StartPoint), LoopBul, 0.0, 0.0)
+                                    End If
                                     NewPly.SetBulgeAt(NewPly.NumberOfVertices - 1, LoopBul)
                                     NewPly.AddVertexAt(NewPly.NumberOfVertices, LoopArc.EndPoint, 0.0, 0.0, 0.0)
                             End Select
                         Next
-                        If NewPly.GetPoint2dAt(NewPly.NumberOfVertices - 1) = NewPly.GetPoint2dAt(0) Then
+                        If NewPly.NumberOfVertices > 0 AndAlso NewPly.GetPoint2dAt(NewPly.NumberOfVertices - 1) = NewPly.GetPoint2dAt(0) Then
                             NewPly.RemoveVertexAt(NewPly.NumberOfVertices - 1)
                             NewPly.Closed = True
                         End If
