@@ -25,9 +25,10 @@ Public Module SupExtLine
         Dim VarCur As Double = ((LinObj.EndPoint.Y - LinObj.StartPoint.Y) * (PrjPnt.X - LinObj.StartPoint.X) - (LinObj.EndPoint.X - LinObj.StartPoint.X) * (PrjPnt.Y - LinObj.StartPoint.Y)) / (((LinObj.EndPoint.Y - LinObj.StartPoint.Y) ^ 2 + (LinObj.EndPoint.X - LinObj.StartPoint.X) ^ 2))
         Dim Px_Add As Double = PrjPnt.X - VarCur * (LinObj.EndPoint.Y - LinObj.StartPoint.Y)
         Dim Py_Add As Double = PrjPnt.Y + VarCur * (LinObj.EndPoint.X - LinObj.StartPoint.X)
-        Dim Distan As Double = ExtMath.Distance(LinObj.StartPoint, New Point3d(Px_Add, Py_Add, 0.0), False)
+        Dim Distan As Double = ((Px_Add - LinObj.StartPoint.X) * (LinObj.EndPoint.X - LinObj.StartPoint.X) + (Py_Add - LinObj.StartPoint.Y) * (LinObj.EndPoint.Y - LinObj.StartPoint.Y)) / ExtMath.Distance(LinObj.StartPoint, LinObj.EndPoint, False)
         Dim Whole_Length As Double = ExtMath.Distance(LinObj.StartPoint, LinObj.EndPoint, False)
-        ' Z follows the 2D distance from start, e.g. 3 of 10 with Z 0 to 5 gives 1.5.
+        ' Z follows the signed 2D distance from start, negative behind it, e.g. 3 of 10 with Z 0 to 5
+        ' gives 1.5.
         Dim PntZ As Double = (LinObj.StartPoint.Z + Distan / Whole_Length * (LinObj.EndPoint.Z - LinObj.StartPoint.Z))
         Return New Point3d(Px_Add, Py_Add, PntZ)
     End Function
