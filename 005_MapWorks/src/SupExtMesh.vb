@@ -47,7 +47,7 @@ Public Module SupExtMesh
                 Triangles.Add(New Triangle(WrkPtc(WrkIdc(WrkInd + 1)), WrkPtc(WrkIdc(WrkInd + 2)), WrkPtc(WrkIdc(WrkInd + 3)), 0))
             ElseIf MxSize = 4 Then
                 Triangles.Add(New Triangle(WrkPtc(WrkIdc(WrkInd + 1)), WrkPtc(WrkIdc(WrkInd + 2)), WrkPtc(WrkIdc(WrkInd + 3)), 0))
-                Triangles.Add(New Triangle(WrkPtc(WrkIdc(WrkInd + 2)), WrkPtc(WrkIdc(WrkInd + 3)), WrkPtc(WrkIdc(WrkInd + 4)), 0))
+                Triangles.Add(New Triangle(WrkPtc(WrkIdc(WrkInd + 1)), WrkPtc(WrkIdc(WrkInd + 3)), WrkPtc(WrkIdc(WrkInd + 4)), 0))
             End If
             ' Faces that are neither triangles nor quads produce nothing, but their indices are
             ' still skipped.
@@ -90,7 +90,7 @@ Public Module SupExtMesh
                     Triangles.Add(New Triangle(WrkPtc3d(0), WrkPtc3d(1), WrkPtc3d(2), 0))
                 ElseIf WrkPtc3d.Count = 4 Then
                     Triangles.Add(New Triangle(WrkPtc3d(0), WrkPtc3d(1), WrkPtc3d(2), 0))
-                    Triangles.Add(New Triangle(WrkPtc3d(1), WrkPtc3d(2), WrkPtc3d(3), 0))
+                    Triangles.Add(New Triangle(WrkPtc3d(0), WrkPtc3d(2), WrkPtc3d(3), 0))
                 End If
             End If
         Next
@@ -193,7 +193,7 @@ Public Module SupExtMesh
         ' and order.
         Dim IndLst As Int32Collection = MesObj.FaceArray
         Dim VtxLst As List(Of Point3d) = MesObj.Vertices.ToList3D
-        VtxLst = VtxLst.Flattened(0)
+        VtxLst = VtxLst.Flattened(NewElv)
         MesObj.SetSubDMesh(VtxLst.ToCollection, IndLst, 0)
     End Sub
 
@@ -251,7 +251,7 @@ Public Module SupExtMesh
                 Triangles.Add(New Triangle(VtxLst(IdcLst(Index + 1)), VtxLst(IdcLst(Index + 2)), VtxLst(IdcLst(Index + 3)), 0))
             ElseIf MesSiz = 4 Then
                 Triangles.Add(New Triangle(VtxLst(IdcLst(Index + 1)), VtxLst(IdcLst(Index + 2)), VtxLst(IdcLst(Index + 3)), 0))
-                Triangles.Add(New Triangle(VtxLst(IdcLst(Index + 2)), VtxLst(IdcLst(Index + 3)), VtxLst(IdcLst(Index + 4)), 0))
+                Triangles.Add(New Triangle(VtxLst(IdcLst(Index + 1)), VtxLst(IdcLst(Index + 3)), VtxLst(IdcLst(Index + 4)), 0))
             End If
             Index += MesSiz + 1
         End While
