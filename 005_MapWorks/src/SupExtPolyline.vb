@@ -208,6 +208,7 @@ Public Module SupExtPolyline
                 End If
             End If
         Next SEI
+        SDI.Add(PlnObj.NumberOfVertices - 1)
         Dim O0I As New List(Of Integer)
         For SEI As Integer = 0 To PlnObj.NumberOfVertices - 1
             If Not SDI.Contains(SEI) Then O0I.Add(SEI)
@@ -303,7 +304,7 @@ Public Module SupExtPolyline
                 Dim CGF As Double = ExtMath.Distance(P9F, H8F, False)
                 ' The corner takes the first point's elevation only for a flat outline, and only
                 ' when it is off the direct closing line by more than a degree.
-                If CInt(Math.Abs(S8F - CFF)) > 1.0 AndAlso SupExtPoint3d.IsFlat(PrcDat, -1) Then SupExtPoint3d.SetElevAbsolute(H8F, PrcDat(0).Z)
+                If Math.Abs(S8F - CFF) > 1.0 AndAlso SupExtPoint3d.IsFlat(PrcDat, -1) Then SupExtPoint3d.SetElevAbsolute(H8F, PrcDat(0).Z)
             Else
                 Exit Function
             End If
