@@ -231,9 +231,9 @@ Public Module SupExtRasterRef
                 'In this scenario we're going to fill white
                 'the pixels outside of the given region to maintain
                 'the original image sizing characteristics
-                Dim SavReg As New Rectangle(UprLef.X, UprLef.Y, _
+                Dim SavReg As New Rectangle(UprLef.X, LowRig.Y, _
                                             LowRig.X - UprLef.X, _
-                                            LowRig.Y - UprLef.Y)
+                                            UprLef.Y - LowRig.Y)
 
                 'Create a new bitmap with the original size of the image
                 Using NewCrp As New Bitmap(ImgRef.ImageWidth, ImgRef.ImageHeight)
@@ -284,7 +284,7 @@ Public Module SupExtRasterRef
         Next MapPnt
 
         'Setup the graphics path for the clipping area
-        Dim GrfPth As New Drawing2D.GraphicsPath
+        Using GrfPth As New Drawing2D.GraphicsPath
 
         'Add the polygon from the given boundary points
         GrfPth.AddPolygon(BmpPts.ToArray)
@@ -313,6 +313,8 @@ Public Module SupExtRasterRef
                 NewBmp.Save(FilNam, FormatByExt(IO.Path.GetExtension(FilNam)))
 
             End Using
+
+        End Using
 
         End Using
 
