@@ -46,7 +46,8 @@ Public Module SupExtRegion
                 NumOth = 0
                 CrvNdx = -1
 
-                For i = 0 To ExpCol.Count - 1
+                i = 0
+                While i < ExpCol.Count
 
                     Dim CrvObj As Curve
                     CrvObj = TryCast(ExpCol(i), Curve)
@@ -65,7 +66,7 @@ Public Module SupExtRegion
                             ' from being skipped.
                             i -= 1
                             If ExpCol.Count = 0 Then
-                                Exit For
+                                Exit While
                             End If
 
                         Else
@@ -80,7 +81,9 @@ Public Module SupExtRegion
 
                     End If
 
-                Next i
+                    i += 1
+
+                End While
 
                 If CrvNdx >= 0 Then
 
