@@ -43,7 +43,7 @@ Public Module SupExtScale3d
         Else
 
             'Return the average
-            Return (SclFac.X + SclFac.Y + SclFac.Z) * 0.33333333
+            Return (SclFac.X + SclFac.Y + SclFac.Z) / 3
 
         End If
 
