@@ -109,7 +109,7 @@ Public Module SupExtTable
             Dim TblStlObj As TableStyle =
                     TblObj.TableStyle.GetObject(OpenMode.ForRead)
 
-            If Not TblStlObj.IsTitleSuppressed Then
+            If Not TblStlObj.IsTitleSuppressed AndAlso Not TblStlObj.IsHeaderSuppressed Then
                 HeaderRow += 1
             End If
 
