@@ -7,7 +7,7 @@ Public Module SupExtXmlFile
     Public Function Coordinates(ChkNod As Xml.XmlNode) As List(Of Point3d)
         Dim Ret As New List(Of Point3d)
         '24.06.11
-        Dim CrdLst As New List(Of String)(ChkNod.InnerText.Replace(" ", ",").Split(",", StringSplitOptions.None))
+        Dim CrdLst As New List(Of String)(ChkNod.InnerText.Split(New Char() {" "c, ","c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries))
         ' A missing srsDimension means 2. Any value other than 2 or 3 returns an empty list.
         Dim SrsDim As Integer = DotNetSupp.GenStrings.ToInteger(TryFetch(ChkNod.Attributes, "srsDimension", "2"))
         If SrsDim = 2 Then
@@ -19,7 +19,7 @@ Public Module SupExtXmlFile
                 Ret.Add(Pnt3d)
             Next I
         ElseIf SrsDim = 3 Then
-            For I As Integer = 0 To CrdLst.Count - 2 Step 3
+            For I As Integer = 0 To CrdLst.Count - 3 Step 3
                 Dim Pnt3d As New Point3d(DotNetSupp.GenStrings.ToDouble(CrdLst(I + 0)),
                                          DotNetSupp.GenStrings.ToDouble(CrdLst(I + 1)),
                                          DotNetSupp.GenStrings.ToDouble(CrdLst(I + 2)))
