@@ -65,6 +65,9 @@ Partial Public Class SurContour
     ''' </summary>
     Private Sub Accept_Click(sender As System.Object, e As System.EventArgs) Handles Accept.Click
 
+        ' Drawing objects need a selection before contours can be made.
+        If SrcObj.Checked AndAlso OidLst Is Nothing Then Exit Sub
+
         'Declare Contour List
         Dim ConLst As New List(Of Double)
 
@@ -115,7 +118,8 @@ Partial Public Class SurContour
                 End If
 
                 'Get polylines with DSMW_BOUNDTAG
-                Dim BndSrc As List(Of KeyValuePair(Of Integer, List(Of Point3d))) = GetTaggedData(OidLst, "DSMW_BOUNDTAG", "")
+                Dim BndSrc As List(Of KeyValuePair(Of Integer, List(Of Point3d))) = Nothing
+                If DwgBnd.Checked Then BndSrc = GetTaggedData(OidLst, "DSMW_BOUNDTAG", "")
 
                 'If a triangulated source
                 If ConTri.Checked Then
@@ -244,7 +248,7 @@ Partial Public Class SurContour
                 ' If any level has a fractional part, labels use as many decimal places as
                 ' ConInt.Text has after its point. For "0.25": 4 - 1 - 1 = 2, giving "0.00".
                 For Each ConElv As Decimal In ConLst
-                    If (ConElv Mod 1) > 0 Then
+                    If (ConElv Mod 1) <> 0 Then
                         ConDp = "0." & StrDup(ConInt.Text.Length - ConInt.Text.IndexOf(".") - 1, "0")
                         Exit For
                     End If
@@ -484,9 +488,9 @@ Partial Public Class SurContour
         SplMin.Enabled = ConGrd.Checked
         SplMax.Enabled = ConGrd.Checked
 
-        ' Any method change, including the call during Load, resets the output to Polyline. This
-        ' overrides a restored Spline setting.
-        DrwPln.Checked = True
+        ' Any method change, including the call during Load, sets the output to Polyline only
+        ' when Spline is not chosen, so a restored Spline setting is kept.
+        If Not DrwSpl.Checked Then DrwPln.Checked = True
 
     End Sub
 
