@@ -110,6 +110,6 @@ Public Class SurDisplayBlock
     End Sub
 
     Private Sub SurLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles SurLst.SelectedIndexChanged
-        If SurLst.SelectedItems.Count <> 1 Then SurSta.Text = "(" & SurLst.SelectedItems.Count & ") Surfaces Selected"
+        SurSta.Text = "(" & SurLst.SelectedItems.Count & ") Surfaces Selected"
     End Sub
 End Class
