@@ -54,7 +54,7 @@ Public Class SurGradePath
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Beginning Point: " & SupExtPoint3d.ToStringXYZ(StrVal, "0.00"), True)
 
                         Dim StrAzm As New List(Of Double)
-                        Dim DirExt As List(Of Point3d) = BgnTin.ExitPoints(StrVal, AimGrd, 2)
+                        Dim DirExt As List(Of Point3d) = BgnTin.ExitPoints(StrVal, AimGrd, StrPrc)
                         If DirExt.Count > 0 Then
                             For Each AxtPnt As Point3d In DirExt
                                 Dim AxtAzm As Double = ExtMath.Azimuth(StrVal, AxtPnt)
@@ -139,6 +139,7 @@ Public Class SurGradePath
 
                 ElseIf MthPol.Checked = True Then
                     Surfaces.Activate(Me.SurNam.Text)
+                    Try
 
                     Dim PolDat As Double = Surfaces.ElevAtPoint(StrVal, SurNam.Text)
                     ' Elevations at or below -32000 are handled as no elevation. At 720 and 709
@@ -213,8 +214,8 @@ Public Class SurGradePath
                                     EndPrj = True
                                 End If
                             Else
-                                ' GrdDat stays -1 when no candidate azimuth falls within
-                                ' tolerance.
+                                ' GrdDif stays at Double.MaxValue when no candidate azimuth
+                                ' falls within tolerance; GrdDat itself can be below -1.
                                 Dim GrdDat As Double = -1
                                 Dim GrdLst As New List(Of Double)
                                 ' Candidate azimuths fan out from the last heading and get coarser
@@ -253,7 +254,7 @@ Public Class SurGradePath
                                     End If
                                 Next
 
-                                If GrdDat > -1 Then
+                                If GrdDif < Double.MaxValue Then
                                     PrjAzm = GrdDat
                                     Dim EndPnt As Point3d = ExtMath.PntPolar(StrVal, PrjAzm, PrjDst, -9999)
                                     PolDat = Surfaces.ElevAtPoint(EndPnt, SurNam.Text)
@@ -287,11 +288,13 @@ Public Class SurGradePath
                                 GenSystem.DoEvents()
                             End If
                         Loop Until EndPrj = True
-                        ' Reached only when a starting elevation was found.
-                        Surfaces.Deactivate()
                     Else
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Error Obtaining Starting Elevation !!!", True)
                     End If
+                    Finally
+                        ' Runs on every path out of the polar trace.
+                        Surfaces.Deactivate()
+                    End Try
                 End If
                 SupExtEditor.EchoString(SupExtEditor.ActEdt, vbCrLf & vbCrLf, True)
 
