@@ -59,9 +59,11 @@ Public Class SurGradeVecs
                             Dim Ref As BlockReference = Id.GetObject(OpenMode.ForRead)
                             Dim Atts As Dictionary(Of String, String) = SupExtBlockRef.GetAttributes(Ref)
                             Dim Ang As Double = Math2Azimuth(Ref.Rotation)
-                            ' Every selected block must carry the chosen slope attribute; a
-                            ' missing tag makes the dictionary indexer throw and stops the whole
-                            ' run.
+                            ' Blocks without the chosen slope attribute are passed over.
+                            If Not Atts.ContainsKey(SlpLst.Text) Then
+                                ProgressBump(ActEdt)
+                                Continue For
+                            End If
                             Dim Slu As Double = Atts(SlpLst.Text).ToSlope
                             Dim Elv As Double = PriSur.ElevationAt(Ref.Position)
                             Dim Pnt1 As Point3d = New Point3d(Ref.Position.X, Ref.Position.Y, Elv)
@@ -220,6 +222,7 @@ Public Class SurGradeVecs
     End Sub
 
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+        GenRegistry.RegPutValue("MapWorks", ObjKey, "BlkVal", Me.BlkLst.Text)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "DrwLst", Me.DrwLst.Text)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "SetElv", Me.SetElv.Checked)
         GenRegistry.RegPutValue("MapWorks", ObjKey, "DelOld", Me.DelOld.Checked)
