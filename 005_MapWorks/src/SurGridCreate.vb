@@ -259,7 +259,7 @@ Public Class SurGridCreate
                         Else
 
                             '-Initialize
-                            Dim Pow As Double = CDbl(InvVal.Text)
+                            Dim Pow As Double = GenStrings.ToDouble(InvVal.Text)
                             ' An empty radius means no distance limit, the same as on the single
                             ' tab.
                             Dim Rad As Double = Double.MaxValue
@@ -296,7 +296,7 @@ Public Class SurGridCreate
                         End If
 
                         '-Add Description
-                        GrdHed.DesStr = "[" & CurLay & "] " & GrdDes.Text
+                        GrdSur.Description = "[" & CurLay & "] " & GrdDes.Text
 
                         '-Store to File or Drawing
                         Dim Saved As Boolean = False
@@ -368,8 +368,8 @@ Public Class SurGridCreate
                 Dim ColCnt As Integer = CInt((MaxPnt.X - MinPnt.X) / CelVal)
                 ' The size estimate allows 8 bytes per cell, one Double each. For example, 5000
                 ' cells times 8 bytes divided by 1024 shows as 39KB.
-                CelDat.Text = Format((RowCnt * ColCnt), "") & " Cells," &
-                    Format(((RowCnt * ColCnt * 8) / 1024), "0") & "KB"
+                CelDat.Text = Format((CLng(RowCnt) * ColCnt), "") & " Cells," &
+                    Format(((CLng(RowCnt) * ColCnt * 8) / 1024), "0") & "KB"
 
             End If
 
@@ -434,6 +434,8 @@ Public Class SurGridCreate
         RegPutValue("MapWorks", ObjKey, "CelSiz", CelSiz.Text)
         RegPutValue("MapWorks", ObjKey, "AppBnd", AppBnd.Checked)
         RegPutValue("MapWorks", ObjKey, "AppBrk", AppBrk.Checked)
+        RegPutValue("MapWorks", ObjKey, "SngDwg", SngDwg.Checked)
+        RegPutValue("MapWorks", ObjKey, "SngExt", SngExt.Checked)
 
     End Sub
 
@@ -584,20 +586,21 @@ Public Class SurGridCreate
                 '-Save TIN
                 SrcInf.Text = "(" & PntLst.Count & ") Points Extracted"
 
-                '-Show Form
-                FormShow(ActEdt, Me, False)
-
             End If
+
+            '-Show Form
+            FormShow(ActEdt, Me, False)
 
         ElseIf SngTin.Checked Then
 
             '-Selection Dialog
-            Dim OpnDlg As New OpenFileDialog
+            Using OpnDlg As New OpenFileDialog
             With OpnDlg
                 .Filter = ExtFilters(TinImportFilters)
                 .Title = "Select Source TIN"
                 If .ShowDialog = DialogResult.OK Then SrcInf.Text = .FileName
             End With
+            End Using
 
         End If
 
@@ -616,7 +619,7 @@ Public Class SurGridCreate
     Private Sub ExtSel_Click(sender As Object, e As EventArgs) Handles ExtSel.Click
 
         '-Selection Dialog
-        Dim SavDlg As New SaveFileDialog
+        Using SavDlg As New SaveFileDialog
         With SavDlg
 
             '-Set Filter
@@ -640,6 +643,7 @@ Public Class SurGridCreate
             End If
 
         End With
+        End Using
 
     End Sub
 
@@ -655,12 +659,11 @@ Public Class SurGridCreate
             .AllowZero = False
             .AllowNegative = False
         End With
-        ' The picked distance is stored rounded to whole units. For example, 12.6 becomes "13",
-        ' and anything under 0.5 becomes "0".
+        ' The picked distance is stored as measured, without rounding.
         Dim CelDis As PromptDoubleResult = ActEdt.GetDistance(CelOpt)
 
         '-Process Selection
-        If CelDis.Status = PromptStatus.OK Then CelSiz.Text = CelDis.Value.ToString("0")
+        If CelDis.Status = PromptStatus.OK Then CelSiz.Text = CelDis.Value.ToString()
 
         '-Show Form
         FormShow(ActEdt, Me, False)
