@@ -24,6 +24,11 @@ Public Class SurGridRecon
     ''' </summary>
     Dim ObjKey As String = "SurGrdRec"
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
+        ' Check Target
+        If (String.IsNullOrEmpty(TarFil.Text)) Then
+            MsgBox("Specify Target File!", vbExclamation Or vbOKOnly, Me.Text)
+            Exit Sub
+        End If
         ' Check Input
         If (GenStrings.IsValid(CelWid.Text) AndAlso
             GenStrings.IsValid(CelHgt.Text)) Then
@@ -53,7 +58,7 @@ Public Class SurGridRecon
                     .NulVal = -9999
                 End With
                 ' Extract Grid Segments
-                Dim LatVal As Double = 0.5
+                Dim LatVal As Double = Math.Min(0.5, Math.Min(GrdHed.CelWid, GrdHed.CelHgt) / 2)
                 EchoString(ActEdt, "DS> Finding Grid Points ... ", False)
                 DoEvents()
                 ' Row 0 sits at NorMin and column 0 at EasMin, so rows run northward and columns
