@@ -29,6 +29,11 @@ Public Class SurMakeSolid
                     ' With base 100, Z 110 and factor 2.0, the point moves to 100 + 10 × 2 = 120.
                     SetElevAbsolute(TinCrd(N), VerBas.Value + (TinCrd(N).Z - VerBas.Value) * VerExg.Value)
                 Next
+                If TinHdr.NumEdg > 0 Then
+                    For N = 0 To SecCrd.Length - 1
+                        SetElevAbsolute(SecCrd(N), VerBas.Value + (SecCrd(N).Z - VerBas.Value) * VerExg.Value)
+                    Next
+                End If
             End If
 
             Dim SolVrn As New Int32Collection
