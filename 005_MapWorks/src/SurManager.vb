@@ -177,6 +177,7 @@ Public Class SurManager
                         SurGrd.Rows.Add(SurNam.ToUpper, SurTyp)
                         SurGrd.CurrentCell = Nothing
                         IsInit = False
+                        Call SurGrd_SelectionChanged(Nothing, Nothing)
                     Else
                         MsgBox("Error Importing Surface", MsgBoxStyle.Exclamation, Me.Text)
                     End If
