@@ -420,6 +420,8 @@ Partial Public Class SurMassPoints
                             XdnVal = XadVal - XupVal
                             YdnVal = YadVal - YupVal
                             If Math.Sqrt(YdnVal * YdnVal + XdnVal * XdnVal) >= DisVal Then
+                                XupVal = XadVal
+                                YupVal = YadVal
                                 WriteByte(WriFil, ClaVal1, 1)
                                 WriteDouble(WriFil, XadVal, 1)
                                 WriteDouble(WriFil, YadVal, 1)
