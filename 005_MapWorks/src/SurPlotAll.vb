@@ -358,13 +358,12 @@ Public Class SurPlotAll
                                 Pt3 = Project.TransformPoint(SrcTxt.Text, DwgCod, Pt3)
                             End If
 
-                            Call SupExtPoint3d.CheckAdd(VtxLst, Pt1)
-                            Call SupExtPoint3d.CheckAdd(VtxLst, Pt2)
-                            Call SupExtPoint3d.CheckAdd(VtxLst, Pt3)
-
                             If CheckPoint(Pt1) AndAlso CheckPoint(Pt2) AndAlso CheckPoint(Pt3) Then
-                                ' VtxLst is filled before the checks, so it also holds vertices of
-                                ' triangles that are then skipped.
+                                ' VtxLst is filled after the checks, with the exaggerated points
+                                ' that are looked up below.
+                                Call SupExtPoint3d.CheckAdd(VtxLst, Pt1)
+                                Call SupExtPoint3d.CheckAdd(VtxLst, Pt2)
+                                Call SupExtPoint3d.CheckAdd(VtxLst, Pt3)
                                 VtxId0 = VtxLst.IndexOf(Pt1)
                                 VtxId1 = VtxLst.IndexOf(Pt2)
                                 VtxId2 = VtxLst.IndexOf(Pt3)
@@ -413,9 +412,10 @@ Public Class SurPlotAll
                 If TinHed.NumEdg = 0 Then TinEdgeSet(TinHed, TinEdg, TinLnk)
                 Dim BndPts() As Point3d = Nothing
                 Call TinGetBorder(TinHed, TinEdg, TinLnk, TinPts, BndPts)
+                If PrjAct Then BndPts = Project.TransformPoints(SrcTxt.Text, DwgCod, New List(Of Point3d)(BndPts)).ToArray()
 
-                ' The outline uses TinPts as read, without the reprojection or exaggeration
-                ' applied to the interior, and is flattened through To2D.
+                ' The outline is reprojected like the interior, but without the exaggeration,
+                ' and is flattened through To2D.
                 Dim BndPly As New Polyline(BndPts.Length)
                 BndPly.SetDatabaseDefaults()
                 BndPly.ColorIndex = 256
@@ -543,11 +543,17 @@ Public Class SurPlotAll
                     End If
                 End If
 
-                ' Polygon meshes are offered only when the vertex count is under 32767. Example:
-                ' 180 x 180 = 32400 is allowed, 200 x 200 = 40000 is not.
+                ' Polygon meshes are offered only when the vertex count is under 32767, polyface
+                ' meshes up to 32767, their largest Short face index. Example: 180 x 180 = 32400 is
+                ' allowed, 200 x 200 = 40000 is not. A choice no longer offered becomes a SubD mesh.
                 DrwPgm.Enabled = (GrdHed.NumCol * GrdHed.NumRow) < 32767
-                DrwPfm.Enabled = True
+                DrwPfm.Enabled = (GrdHed.NumCol * GrdHed.NumRow) <= 32767
                 DrwSdm.Enabled = True
+                If (Not DrwPgm.Enabled AndAlso DrwPgm.Checked) OrElse (Not DrwPfm.Enabled AndAlso DrwPfm.Checked) Then
+                    DrwPgm.Checked = False
+                    DrwPfm.Checked = False
+                    DrwSdm.Checked = True
+                End If
             Else
                 LodFil = ComSurFileIO.ReadTinFile(FilNam, TinHed, TinEdg, TinLnk, TinPts)
                 If LodFil Then
@@ -778,8 +784,8 @@ Public Class SurPlotAll
         Dim UR As Point3d = MaxPnt
 
         If GenStrings.IsValid(SrcTxt.Text) AndAlso GenStrings.IsValid(DwgCod) Then
-            Project.TransformPoint(DwgCod, SrcTxt.Text, LL)
-            Project.TransformPoint(DwgCod, SrcTxt.Text, UR)
+            LL = Project.TransformPoint(SrcTxt.Text, DwgCod, LL)
+            UR = Project.TransformPoint(SrcTxt.Text, DwgCod, UR)
         End If
 
         Select Case ProCmd
