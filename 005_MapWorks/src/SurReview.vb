@@ -36,6 +36,9 @@ Public Class SurReview
 		Me.Close()
 	End Sub
 	Private Sub CpyClp_Click(sender As Object, e As EventArgs) Handles CpyClp.Click
+		If String.IsNullOrEmpty(CurFil) Then
+			Exit Sub
+		End If
 		Clipboard.SetText(CurFil)
 	End Sub
 	Private Sub DirTreAdd(ByVal ParNod As TreeNode)
