@@ -109,6 +109,7 @@ Public Class SurShapeRead
         ' coordinates were reprojected.
         If GenStrings.IsValid(FilCod) AndAlso GenStrings.IsValid(DwgCod) AndAlso Not FilCod.ToUpper.Equals(DwgCod.ToUpper) Then
             ext = Project.TransformExtents(FilCod, DwgCod, ext)
+            min = ext.MinPoint : max = ext.MaxPoint
         End If
         ' Zoom To And Draws An Extents Rectangle
         SupExtEditor.ZoomWindow(SupExtEditor.ActEdt(), ext.MinPoint, ext.MaxPoint, 0.05F)
@@ -122,6 +123,7 @@ Public Class SurShapeRead
     Private Sub FldLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles FldLst.SelectedIndexChanged
         ' The list is sorted, so fields are looked up by name rather than by index; an unlisted
         ' type code leaves the previous type text showing.
+        If Not FldDic.ContainsKey(FldLst.Text) Then Exit Sub
         With FldDic(FldLst.Text)
             Select Case .FldTyp
                 Case "C" : FldTyp.Text = "Character"
@@ -174,6 +176,7 @@ Public Class SurShapeRead
                         MaxNor.Text = shp.Extents.MaxPoint.Y.ToString("0.00")
                         MaxEas.Text = shp.Extents.MaxPoint.X.ToString("0.00")
                         DatLyo.ResumeLayout()
+                        FldLst.Items.Clear() : FldDic.Clear()
                         For Each fld As GenDataTable.DataField In shp.FieldList
                             FldDic.Add(fld.FldNam, fld)
                             FldLst.Items.Add(fld.FldNam)
