@@ -99,7 +99,7 @@ ByVal e As System.EventArgs) Handles ExtSel.Click
 '**
 '** Get File Name
 '**
-        Dim SavFil As New SaveFileDialog
+        Using SavFil As New SaveFileDialog
         SavFil.Filter = ExtFilters(TinExportFilters)
         SavFil.Title = "Specify Target File"
         SavFil.OverwritePrompt = False
@@ -114,7 +114,7 @@ ByVal e As System.EventArgs) Handles ExtSel.Click
 '** STL - Resolve ASCII or BINARY
 '**
             If IO.Path.GetExtension(ExtFil.Text).ToUpper = ".STL" Then
-                If SavFil.Filter.ToUpper.Contains("BINARY") = True Then
+                If SavFil.Filter.Split("|"c)((SavFil.FilterIndex - 1) * 2).ToUpper.Contains("BINARY") = True Then
                     TinOpt = 2
                 Else
                     TinOpt = 1
@@ -122,6 +122,7 @@ ByVal e As System.EventArgs) Handles ExtSel.Click
             End If
 '**
         End If
+        End Using
 '**
     End Sub
 '**
