@@ -142,6 +142,8 @@ Public Class SurTinRecon
                             CurPts = SupExtFace.UniquePoints(CurEnt)
                         ElseIf TypeOf CurEnt Is Solid Then
                             CurPts = SupExtSolid2d.UniquePoints(CurEnt)
+                        Else
+                            Continue For
                         End If
                         ' Every face is turned clockwise so that the triangles built from
                         ' different faces share one winding.
