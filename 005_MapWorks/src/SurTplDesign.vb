@@ -78,7 +78,8 @@ Public Class SurTplDesign
                             Dim KeyTrm As String = GenDateTime.DateTimeKey(Nothing) & "-"
                             Dim ParDst As New Dictionary(Of String, List(Of Point3d))
                             ProgressInit(ActEdt, "Evaluating:", CLng(PthLen / StrInt))
-                            For StrDst As Double = 0 To PthLen Step StrInt
+                            For StrIdx As Integer = 0 To StrNum
+                                Dim StrDst As Double = If(StrIdx = StrNum, PthLen, StrIdx * StrInt)
                                 Dim StrPnt As Point3d = SupExtCurve.PointAtDist(PthFlt, StrDst, True)
                                 Dim StrAng As Double = SupExtCurve.DirectionAtPoint(PthFlt, StrPnt, 0.01)
                                 ' Distance is measured on the flat copy, and its parameter is then
@@ -127,6 +128,7 @@ Public Class SurTplDesign
                                 Next
                                 ' Auxilary Points
                                 Dim DstOff As Double = 100.0
+                                Dim InsOff As Integer = 0
                                 For Each AuxPor As KeyValuePair(Of Point2d, Point2d) In AuxPts
                                     Dim Ori As Point2d = AuxPor.Key
                                     Dim Dst As Point2d = AuxPor.Value
@@ -143,7 +145,7 @@ Public Class SurTplDesign
                                         Ins = PthPts.LastIndexOf(Ori)
                                     End If
                                     If Ins > -1 Then
-                                        Dim Orx As Point3d = PntDat(Ins)
+                                        Dim Orx As Point3d = PntDat(Ins + InsOff)
                                         Dim OrxElv As Double = Surfaces.ElevAtPoint(Orx, SurNam.Text)
                                         Dim DelH As Double = Dst.Y - Ori.Y
                                         Dim DelX As Double = Dst.X - Ori.X
@@ -164,6 +166,7 @@ Public Class SurTplDesign
                                             ' ordered left to right.
                                             If Ins = 0 Then
                                                 PntDat.Insert(0, AxrInt)
+                                                InsOff += 1
                                                 Dim AxrKey As String = KeyTrm & "LFT"
                                                 If Not ParDst.ContainsKey(AxrKey) Then
                                                     ParDst.Add(AxrKey, New List(Of Point3d)({AxrInt}))
