@@ -461,6 +461,8 @@ Public Class SurWebElev
         If TilMth.Checked Then
             KeyReq = False
             GrdApi.Enabled = False
+        ElseIf GrdMth.Checked Then
+            WebSrv_SelectedIndexChanged(Nothing, Nothing)
         End If
 
     End Sub
