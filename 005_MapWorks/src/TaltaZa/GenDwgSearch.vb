@@ -32,8 +32,19 @@ Public Class GenDwgSearch
                         ' (*.dwg)" gives "*.dwg". Every item must end in "(*.xxx)" with a
                         ' three-letter extension.
                         Dim FilTyp As String = FilExt.Substring(FilExt.Length - 6, 5)
-                        Dim FilArr() As String = Directory.GetFiles(TopFol.Text, FilTyp, SearchOption.AllDirectories)
-                        EnqLst.AddRange(FilArr)
+                        Try
+                            Dim FilArr() As String = Directory.GetFiles(TopFol.Text, FilTyp, SearchOption.AllDirectories)
+                            EnqLst.AddRange(FilArr)
+                        Catch ex As IOException
+                            ErrStr = ex.Message
+                            Exit For
+                        Catch ex As UnauthorizedAccessException
+                            ErrStr = ex.Message
+                            Exit For
+                        Catch ex As ArgumentException
+                            ErrStr = ex.Message
+                            Exit For
+                        End Try
                     Next
                 Else
                     ErrStr = "No Top Folder Specified"
