@@ -148,7 +148,7 @@ Public Class GenLtpMan
 						Dim TxsRec As TextStyleTableRecord = TxsTabRec(TxtSty.Text).GetObject(OpenMode.ForRead)
 						LinRec.SetShapeStyleAt(0, TxsRec.ObjectId)
 						LinRec.SetShapeOffsetAt(0, New Autodesk.AutoCAD.Geometry.Vector2d(0.1, -0.03125))
-						LinRec.PatternLength = 0.625
+						LinRec.PatternLength = 3.0 + Math.Abs(-0.185 * TxtStr.Text.Length)
 						LinTabRec.Add(LinRec)
 						Trans.AddNewlyCreatedDBObject(LinRec, True)
 					Else
@@ -525,7 +525,9 @@ Public Class GenLtpMan
 		If GenStrings.IsValid(TxtStr.Text.Trim) Then
 			' The style name is used as a font family. A name that is not an installed family
 			' falls back to the default font. Blank text leaves the previous preview in place.
+			Dim OldFnt As Font = PreLbl.Font
 			PreLbl.Font = New Font(TxtSty.Text, 14)
+			If PreLbl.Parent IsNot Nothing AndAlso OldFnt IsNot PreLbl.Parent.Font Then OldFnt.Dispose()
 			PreLbl.Text = TxtStr.Text
 		End If
 	End Sub
