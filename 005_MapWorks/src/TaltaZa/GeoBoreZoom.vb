@@ -21,7 +21,7 @@ Public Class GeoBoreZoom
             Dim NxtIdt As ObjectId = WrkDic(CorLst.Text)
             Dim CorObj As BlockReference = CType(NxtIdt.GetObject(OpenMode.ForRead), BlockReference)
 
-            ZoomCenter(ActEdt, CorObj.Position, 0.05)
+            ZoomCenter(ActEdt, CorObj.Position, CDbl(ZomScl.Text))
 
             WorTra.Commit()
         End Using
