@@ -26,7 +26,6 @@ Public Class ImgPltRasters
     Private Pc3Key As String = "TaltaZa PlotToPNG.pc3"
     Private AppNam As String = "AeccPlanProd50ViewportType"
     Private PntDic As New Dictionary(Of String, List(Of Point3d))
-    Private PrmDic As New Dictionary(Of String, List(Of Double))
     ''' <summary>
     ''' Read once when the form is created. Any INSUNITS value other than 6 gives the inch suffix.
     ''' </summary>
@@ -57,7 +56,7 @@ Public Class ImgPltRasters
                     '  ==========================
                     PrgBar.SetValue(0)
                     For Rv As Integer = 0 To PrcGrd.RowCount - 1
-                        If PrcGrd.Item("ChkCol", Rv).Value = True Then
+                        If PrcGrd.Item("ChkCol", Rv).Value = True AndAlso PrcGrd.Rows(Rv).Tag IsNot Nothing Then
                             '  ====================
                             '  == Get Layout ID ==
                             '  ====================
@@ -179,7 +178,7 @@ Public Class ImgPltRasters
                                     '  ==========================
                                     '  == Write World File from List of Parameters ==
                                     '  ==========================
-                                    Dim TxtPrm As List(Of Double) = CType(PrmDic.Item(Ldr.LayoutName), List(Of Double))
+                                    Dim TxtPrm As List(Of Double) = ComSupport.WorldFileParms(PntDic.Item(Ldr.LayoutName), PrcGrd.Item("WidPix", Rv).Value, PrcGrd.Item("HgtPix", Rv).Value)
                                     ' The world file is overwritten, not appended. It holds one
                                     ' value per line with 16 decimals, in the order WorldFileParms
                                     ' returned them.
@@ -435,15 +434,13 @@ Public Class ImgPltRasters
                                     '  == Height/Width Values From Extents ==
                                     '  == Calculate World Pixel Width/Height ==
                                     '  ==========================
-                                    Dim HgtPix As Integer = CType(SupExtExtents2d.Height(LayExt), Double).ToInteger * CType(PpiLst.Text, String).ToInteger
-                                    Dim WidPix As Integer = CType(SupExtExtents2d.Width(LayExt), Double).ToInteger * CType(PpiLst.Text, String).ToInteger
-                                    Dim TexPrm As List(Of Double) = ComSupport.WorldFileParms(PrmLst, WidPix, HgtPix)
-                                    PrmDic.Add(Ldr.LayoutName, TexPrm)
+                                    Dim HgtPix As Integer = CType(CType(SupExtExtents2d.Height(LayExt), Double) * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
+                                    Dim WidPix As Integer = CType(CType(SupExtExtents2d.Width(LayExt), Double) * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
                                     '  ==========================
                                     '  == Add To DataGridView Columns ==
                                     '  ==========================
-                                    PrcGrd.Item("HgtCol", RowIdx).Value = LayExt.MaxPoint.Y.RoundTo(1)
-                                    PrcGrd.Item("WidCol", RowIdx).Value = LayExt.MaxPoint.X.RoundTo(1)
+                                    PrcGrd.Item("HgtCol", RowIdx).Value = CType(SupExtExtents2d.Height(LayExt), Double).RoundTo(1)
+                                    PrcGrd.Item("WidCol", RowIdx).Value = CType(SupExtExtents2d.Width(LayExt), Double).RoundTo(1)
                                     PrcGrd.Item("HgtPix", RowIdx).Value = HgtPix
                                     PrcGrd.Item("WidPix", RowIdx).Value = WidPix
                                     PrcGrd.Item("ChkCol", RowIdx).Value = False
@@ -496,7 +493,7 @@ Public Class ImgPltRasters
     Private Sub OutSel_Click(sender As Object, e As EventArgs) Handles OutSel.Click
         Using FolDlg As New FolderBrowserDialog With {.Description = "Select Folder", .ShowNewFolderButton = False, .SelectedPath = OutFol.Text}
             If FolDlg.ShowDialog = DialogResult.OK Then
-                OutFol.Text = FolDlg.SelectedPath
+                OutFol.Text = FolDlg.SelectedPath.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
             End If
         End Using
     End Sub
@@ -628,8 +625,8 @@ Public Class ImgPltRasters
                 For Rv As Integer = 0 To PrcGrd.RowCount - 1
                     Dim HgtInc As Double = PrcGrd.Item("HgtCol", Rv).Value
                     Dim WidInc As Double = PrcGrd.Item("WidCol", Rv).Value
-                    Dim HgtPix As Integer = CType(HgtInc, Double).ToInteger * CType(PpiLst.Text, String).ToInteger
-                    Dim WidPix As Integer = CType(WidInc, Double).ToInteger * CType(PpiLst.Text, String).ToInteger
+                    Dim HgtPix As Integer = CType(HgtInc * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
+                    Dim WidPix As Integer = CType(WidInc * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
                     Dim MstAln As String = ""
                     ' The media list is sorted and searched for a name containing "width x height"
                     ' with two decimals, for example "7200.00 x 4800.00". Width comes first, and
