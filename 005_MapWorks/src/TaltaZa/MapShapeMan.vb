@@ -117,7 +117,7 @@ Partial Public Class MapShapeMan
                             'Next Is The Conglomerated DataTable Translated Into "SHP" TableName Group Level Record DataTable
                             For Each XtrTbl In ShpSet  'Process All XData For Defined Collection Of DataTables
                                 Dim ExtTab As System.Data.DataTable = EntityData.GetDataTable(XtrTbl, EntSet, True)
-                                If ExtTab.Rows.Count > 0 Then 'There Are Records Of The Current DataTable In This Group
+                                If ExtTab.Rows.Count > 0 AndAlso Not NonExp.Contains(XtrTbl.ToUpper) Then 'There Are Records Of The Current DataTable In This Group
                                     Dim dtnod As TreeNode = GrpNod.Nodes.Add(XtrTbl & "_DATA", XtrTbl)
                                     TreeViewExt.HideCheckBox(dtnod)
                                     For Each TblCol As System.Data.DataColumn In ExtTab.Columns
