@@ -93,9 +93,9 @@ Namespace Global.MapWorks
                                 PIP_NET.BegStr = NET_PIPE.Item("UpstreamID")
                                 PIP_NET.EndStr = NET_PIPE.Item("DownstreamID")
                                 PIP_NET.PipMat = NET_PIPE.Item("Material")
-                                PIP_NET.PipThk = NET_PIPE.Item("Thickness")
+                                PIP_NET.PipThk = NET_PIPE.Item("Thickness") / 12.0
                                 ' The invert is raised by half the pipe thickness. For example, an
-                                ' invert of 100 with a thickness of 0.5 gives 100.25.
+                                ' invert of 100 with a 6 in (0.5 ft) wall gives 100.25.
                                 PIP_NET.BegElv = NET_PIPE.Item("InvertIn") + PIP_NET.PipThk * 0.5
                                 PIP_NET.EndElv = NET_PIPE.Item("InvertOut") + PIP_NET.PipThk * 0.5
                                 If NET_PIPE.Item("Shape") = "Circular" Then
