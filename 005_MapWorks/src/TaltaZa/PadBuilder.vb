@@ -109,7 +109,7 @@ Public Class PadBuilder
                     End If
                 End If
             Next
-            If VecCnt = 2 Then
+            If VecCnt = 2 AndAlso Not OutLst.Contains(VecPrj) Then
                 Dim PntHlf As Point3d = SupExtPoint3d.HalfWayTo(VecPrj.EndPnt, Vec0.EndPnt)
                 Dim VecHlf As New Segment(VecPrj.BegPnt, PntHlf)
                 ChpDic.Add(I, VecHlf)
@@ -129,7 +129,7 @@ Public Class PadBuilder
     ''' </summary>
     Public Function CalcVolumes() As Dictionary(Of String, String)
         Dim RetDic As New Dictionary(Of String, String)
-        Dim VecSgs As List(Of Segment) = GetVectors()
+        Dim VecSgs As New List(Of Segment)(GetVectors())
         If SegmentList.HasIntersects(VecSgs) Then Return RetDic
         Using Acctn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
             Dim PadLin As Curve = TryCast(PadPts.ToPolyline, Curve)
