@@ -15,6 +15,7 @@ Public Class PrjExcelParse
         If GenStrings.IsValid(RowBeg.Text) AndAlso GenStrings.IsValid(RowEnd.Text) Then
 
             Dim ExcelRef As Object
+            Dim PrgRun As Boolean = False
 
             Try
                 Dim LineDat As New List(Of Object)
@@ -33,9 +34,17 @@ Public Class PrjExcelParse
                 ' Rows 5 to 12 give 8 progress steps.
                 Dim ExcCnt As Integer = EndRow - StrRow + 1
                 SupExtEditor.ProgressInit(SupExtEditor.ActEdt(), "Processing: ", ExcCnt)
+                PrgRun = True
                 For RowIdx As Integer = StrRow To EndRow
-                    Dim SouNor As Double = ValueCheck(ExcelRef.Cells(RowIdx, SrcNor.Tag).Value)
-                    Dim SouEas As Double = ValueCheck(ExcelRef.Cells(RowIdx, SrcEas.Tag).Value)
+                    Dim SouNor As Double
+                    Dim SouEas As Double
+                    Try
+                        SouNor = ValueCheck(ExcelRef.Cells(RowIdx, SrcNor.Tag).Value)
+                        SouEas = ValueCheck(ExcelRef.Cells(RowIdx, SrcEas.Tag).Value)
+                    Catch
+                        SupExtEditor.ProgressBump(SupExtEditor.ActEdt())
+                        Continue For
+                    End Try
                     ' Point3d takes easting as X and northing as Y; the writes below put Y back in
                     ' the north column and X in the east column.
                     Dim SouPnt As New Point3d(SouEas, SouNor, 0)
@@ -47,6 +56,7 @@ Public Class PrjExcelParse
                 SupExtEditor.ProgressStop(SupExtEditor.ActEdt())
 
             Catch exc As Exception
+                If PrgRun Then SupExtEditor.ProgressStop(SupExtEditor.ActEdt())
                 MsgBox("Excel Does Not Appear Ready", MsgBoxStyle.Exclamation, Text)
             Finally
                 ExcelRef = Nothing
@@ -68,6 +78,7 @@ Public Class PrjExcelParse
             CurRow = ActRng.Row
             CurCol = ActRng.Column
         Catch exc As Exception
+            CurRow = 0 : CurCol = 0
             MsgBox("Excel Does Not Appear Ready", MsgBoxStyle.Exclamation, Text)
         Finally
         End Try
@@ -94,7 +105,7 @@ Public Class PrjExcelParse
         SrcEas.Text = RegGetValue("TaltaZa", ObjKey, "SrcEas", "")
         TarNor.Text = RegGetValue("TaltaZa", ObjKey, "TarNor", "")
         TarEas.Text = RegGetValue("TaltaZa", ObjKey, "TarEas", "")
-        For Lop As Byte = 64 To 90
+        For Lop As Byte = 65 To 90
             Dim EdtChr As String = Chr(Lop)
             SrcNor.Items.Add(EdtChr)
             SrcEas.Items.Add(EdtChr)
@@ -123,26 +134,26 @@ Public Class PrjExcelParse
 
     Private Sub RowBge_Click(sender As Object, e As EventArgs) Handles RowBge.Click
         ExcelCurrent()
-        RowBeg.Text = CurRow.ToString
+        If CurRow > 0 Then RowBeg.Text = CurRow.ToString
 
     End Sub
 
     Private Sub RowEge_Click(sender As Object, e As EventArgs) Handles RowEge.Click
         ExcelCurrent()
-        RowEnd.Text = CurRow.ToString
+        If CurRow > 0 Then RowEnd.Text = CurRow.ToString
 
     End Sub
 
     Private Sub SrcEge_Click(sender As Object, e As EventArgs) Handles SrcEge.Click
         ExcelCurrent()
         ' This is the inverse of the Asc - 64 mapping in Accept_Click: column 3 gives "C".
-        SrcEas.Text = Chr(64 + CurCol)
+        If CurCol > 0 Then SrcEas.Text = Chr(64 + CurCol)
 
     End Sub
 
     Private Sub SrcNge_Click(sender As Object, e As EventArgs) Handles SrcNge.Click
         ExcelCurrent()
-        SrcNor.Text = Chr(64 + CurCol)
+        If CurCol > 0 Then SrcNor.Text = Chr(64 + CurCol)
 
     End Sub
 
@@ -170,13 +181,13 @@ Public Class PrjExcelParse
 
     Private Sub TarEge_Click(sender As Object, e As EventArgs) Handles TarEge.Click
         ExcelCurrent()
-        TarEas.Text = Chr(64 + CurCol)
+        If CurCol > 0 Then TarEas.Text = Chr(64 + CurCol)
 
     End Sub
 
     Private Sub TarNge_Click(sender As Object, e As EventArgs) Handles TarNge.Click
         ExcelCurrent()
-        TarNor.Text = Chr(64 + CurCol)
+        If CurCol > 0 Then TarNor.Text = Chr(64 + CurCol)
 
     End Sub
 
