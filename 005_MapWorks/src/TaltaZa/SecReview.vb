@@ -163,8 +163,10 @@ Public Class SecReview
 
                     ' ImgBmp is disposed when the Using ends, so a clone is kept for display, copy
                     ' and save.
+                    Dim OldBmp As Bitmap = DisBmp
                     DisBmp = CType(ImgBmp.Clone, Bitmap)
                     PicBox.Image = DisBmp
+                    If OldBmp IsNot Nothing Then OldBmp.Dispose()
 
                     Exit Sub
 
@@ -296,6 +298,7 @@ Public Class SecReview
                     Dim ImgCnt As Integer = 0
 
                     Dim MulBmp As Bitmap = Nothing
+                    Try
 
                     ' Set block table base object
                     SupExtEditor.ProgressInit(SupExtEditor.ActEdt, "Processing: ", SecLst.SelectedItems.Count)
@@ -316,8 +319,9 @@ Public Class SecReview
                                 Else
                                     ' Save each successive page
                                     EncPrm.Param(0) = New EncoderParameter(MultiEnc, CLng(EncoderValue.FrameDimensionPage))
-                                    Dim PagBmp As Bitmap = CType(ImgBmp.Clone, Bitmap)
-                                    MulBmp.SaveAdd(PagBmp, EncPrm)
+                                    Using PagBmp As Bitmap = CType(ImgBmp.Clone, Bitmap)
+                                        MulBmp.SaveAdd(PagBmp, EncPrm)
+                                    End Using
                                 End If
                                 ' The last page is detected by count, so Flush runs only when this
                                 ' is the final selected item.
@@ -333,6 +337,9 @@ Public Class SecReview
                         SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
                         ActTra.Commit()
                     End Using
+                    Finally
+                        If MulBmp IsNot Nothing Then MulBmp.Dispose()
+                    End Try
 
                     Exit Sub
 
