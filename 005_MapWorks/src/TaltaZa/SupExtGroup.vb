@@ -14,8 +14,9 @@ Public Module SupExtGroup
         Dim ValOid As New ObjectIdCollection
 
         For Each Hndl As Long In HndCol
-            ' False means no id is created for a handle that is not in the database.
-            ValOid.Add(SupExtDatabase.ActDbs.GetObjectId(False, New Handle(Hndl), 0))
+            ' A handle that is not in the database gives no id and is skipped.
+            Dim Oid As ObjectId
+            If SupExtDatabase.ActDbs.TryGetObjectId(New Handle(Hndl), Oid) Then ValOid.Add(Oid)
         Next
 
         ' Unlike AddObjectIds, this does not filter out ids that are already in the group.
