@@ -221,7 +221,9 @@ End Function
 Public Function Boundary(ByVal TxtObj As DBText) As List(Of Point3d)
 
     Dim PtxLst As New List(Of Point3d)
-    PtxLst = Boundary(ToMtext(TxtObj))
+    Using MtxTmp As MText = ToMtext(TxtObj)
+        PtxLst = Boundary(MtxTmp)
+    End Using
 
     Return PtxLst
 
