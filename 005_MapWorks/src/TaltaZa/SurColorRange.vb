@@ -24,9 +24,9 @@ Public Class SurColorRange
             Dim Row2 As DataGridViewRow
             Row1 = CType(x, DataGridViewRow)
             Row2 = CType(y, DataGridViewRow)
-            If Row1.Cells(0).Value > Row2.Cells(0).Value Then
+            If CDbl(Row1.Cells(0).Value) > CDbl(Row2.Cells(0).Value) Then
                 Compare = 1
-            ElseIf Row1.Cells(0).Value < Row2.Cells(0).Value Then
+            ElseIf CDbl(Row1.Cells(0).Value) < CDbl(Row2.Cells(0).Value) Then
                 Compare = -1
             Else
                 Compare = 0
@@ -39,7 +39,7 @@ Public Class SurColorRange
     '
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
 
-        Dim RngDis As Dictionary(Of Double, Color)
+        Dim RngDis As SortedDictionary(Of Double, Color)
         Dim FncCol As Integer
         Dim PrvPct As Integer
         Dim CurPct As Integer
@@ -52,13 +52,13 @@ Public Class SurColorRange
             '
             ' Build Range Values
             '
-            RngDis = New Dictionary(Of Double, Color)
+            RngDis = New SortedDictionary(Of Double, Color)
             For FncCol = 0 To WrkGrd.RowCount - 2
                 RngVal = CDbl(WrkGrd.Item(0, FncCol).Value)
                 RedVal = CInt(WrkGrd.Item(1, FncCol).Value)
                 GrnVal = CInt(WrkGrd.Item(2, FncCol).Value)
                 BluVal = CInt(WrkGrd.Item(3, FncCol).Value)
-                RngDis.Add(RngVal, Color.FromArgb(255, RedVal, GrnVal, BluVal))
+                RngDis(RngVal) = Color.FromArgb(255, RedVal, GrnVal, BluVal)
             Next
             '
             ' Process Faces
@@ -168,7 +168,7 @@ Public Class SurColorRange
     Private Sub RngBld_Click(sender As Object, e As EventArgs) Handles RngBld.Click
 
         If MinVal.Text.Length > 0 AndAlso MaxVal.Text.Length > 0 Then
-            If IsNumeric(MinVal.Text) AndAlso IsNumeric(MaxVal.Text) Then
+            If IsNumeric(MinVal.Text) AndAlso IsNumeric(MaxVal.Text) AndAlso IsNumeric(IntVal.Text) AndAlso CDbl(IntVal.Text) <> 0 Then
                 '
                 ' Process Rows
                 '
@@ -196,7 +196,7 @@ Public Class SurColorRange
                 '
                 For ValInc As Double = MyMin To MyMax Step MyInc
                     Dim RowInc As Integer = WrkGrd.Rows.Add()
-                    Dim CurPct As Double = (ValInc - MyMin) / (MyMax - MyMin)
+                    Dim CurPct As Double = If(MyMax = MyMin, 0.0, (ValInc - MyMin) / (MyMax - MyMin))
                     WrkGrd.Item(0, RowInc).Value = ValInc.ToString("f2")
                     WrkGrd.Item(1, RowInc).Value = CInt(MinClr.R + (DifR * CurPct))
                     WrkGrd.Item(2, RowInc).Value = CInt(MinClr.G + (DifG * CurPct))
@@ -343,7 +343,12 @@ Public Class SurColorRange
         Dim ColRed As String = CStr(WrkGrd.Item(1, GrdRow).Value)
         Dim ColGrn As String = CStr(WrkGrd.Item(2, GrdRow).Value)
         Dim ColBlu As String = CStr(WrkGrd.Item(3, GrdRow).Value)
-        Dim ColDef As Color = Color.FromArgb(255, ColRed, ColGrn, ColBlu)
+        Dim ColDef As Color
+        Try
+            ColDef = Color.FromArgb(255, ColRed, ColGrn, ColBlu)
+        Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            Exit Sub
+        End Try
         WrkGrd.Item(4, GrdRow).Style.BackColor = ColDef
 
     End Sub
