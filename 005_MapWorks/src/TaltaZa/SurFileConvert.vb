@@ -84,7 +84,7 @@ Public Class SurFileConvert
             ' closing bracket. For example, "Comma Separated Values X,Y,Z (*.csv)" gives ".csv".
             ' The text must be at least 5 characters long.
             Dim ChkStr As String = ExpFmt.Text.Substring(ExpFmt.Text.Length - 5, 4).ToLower
-            SurExpType(ChkStr)
+            Dim BatFmt As String = SurExpType(ChkStr)
             For I As Integer = 0 To MulGrd.Rows.Count - 1
               ' Scrolls and selects so the row being converted stays visible.
               MulGrd.FirstDisplayedScrollingRowIndex = I
@@ -92,9 +92,10 @@ Public Class SurFileConvert
               ' Column 1 holds the folder with a trailing backslash (added in MulAdd_Click) and
               ' column 0 holds the file name, so joining them gives the full path.
               Dim InpWrk As String = MulGrd.Item(1, I).Value & MulGrd.Item(0, I).Value
-              ' The output path keeps the input's folder and name and swaps only the extension.
-              ' For example, "C:\s\a.tin" with ".csv" gives "C:\s\a.csv".
+              ' The output path keeps the input's name and swaps the extension, and uses the output
+              ' folder when one is set. For example, "C:\s\a.tin" with ".csv" gives "C:\s\a.csv".
               Dim TarWrk As String = System.IO.Path.ChangeExtension(InpWrk, ChkStr)
+              If OutFol.Text.Length > 0 Then TarWrk = Path.Combine(OutFol.Text, Path.ChangeExtension(MulGrd.Item(0, I).Value, ChkStr))
 
               ' This gives the bare uppercase extension, e.g. "GRD". SurImpType takes a
               ' three-character value as the extension itself.
@@ -104,22 +105,25 @@ Public Class SurFileConvert
               Select Case SurImpType(tmp)
                 Case "GRD"
                   Dim xGrd As New GridSurface : xGrd.LoadFile(InpWrk)
-                  Select Case TarFmt
+                  Select Case BatFmt
                     Case "GRD"
                       xGrd.SaveFile(TarWrk, GrdOpt)
                     Case "TIN"
                       Dim xtin As New TinSurface : xtin.ConvertGrid(xGrd)
                       xtin.SaveFile(TarWrk, TinOpt)
+                    Case "PNT"
+                      Dim GrdPnt As List(Of Point3d) = xGrd.GetPoints()
+                      SupExtPoint3d.Save(GrdPnt, TarWrk) : GrdPnt.Clear()
                   End Select
                   xGrd = Nothing
                 Case "TIN"
                   Dim xTin As New TinSurface : xTin.LoadFile(InpWrk)
-                  Select Case TarFmt
+                  Select Case BatFmt
                     Case "GRD"
                       Dim xgrd As New GridSurface(GenDateTime.DateTimeKey(Nothing), xTin.Extents, Siz)
                       xgrd.ApplyTriangulation(xTin)
                       xgrd.SaveFile(TarWrk, GrdOpt)
-                    Case "TIN"
+                    Case "TIN", "PNT"
                       xTin.SaveFile(TarWrk, TinOpt)
                   End Select
                   xTin = Nothing
@@ -171,6 +175,7 @@ Public Class SurFileConvert
     TarGrd.Checked = GenRegistry.RegGetValue("TaltaZa", ObjKey, "TarGrd", True)
     TarTin.Checked = GenRegistry.RegGetValue("TaltaZa", ObjKey, "TarTin", False)
     TarCsv.Checked = GenRegistry.RegGetValue("TaltaZa", ObjKey, "TarCsv", False)
+    TarFmt = IIf(TarCsv.Checked, "CSV", IIf(TarTin.Checked, "TIN", "GRD"))
     Call MulFillOpts()
   End Sub
 
@@ -209,6 +214,7 @@ Public Class SurFileConvert
   End Sub
 
   Private Sub SourceTypeChanged(sender As Object, e As EventArgs) Handles SrcGrd.CheckedChanged, SrcTin.CheckedChanged
+    SrcFmt = IIf(SrcTin.Checked, "TIN", "GRD")
     TarGrd.Checked = SrcGrd.Checked
     TarTin.Checked = SrcTin.Checked
     ' This must run after the two lines above. Checking TarGrd or TarTin unchecks TarCsv, which
@@ -253,7 +259,7 @@ Public Class SurFileConvert
   Private Sub MulAdd_Click(sender As Object, e As EventArgs) Handles MulAdd.Click
     Dim dlg As New OpenFileDialog
     dlg.Title = "Select Data Files"
-    dlg.Filter = GenSystem.ExtFilters(GridSupport.GrdExportFilters)
+    dlg.Filter = GenSystem.ExtFilters(GridSupport.GrdImportFilters) & "|" & GenSystem.ExtFilters(TinSupport.TinImportFilters)
     dlg.Multiselect = True
     If dlg.ShowDialog = DialogResult.OK Then
       Dim PthNam As String, FilNam As String
