@@ -41,6 +41,7 @@ Namespace Global.MapWorks
             Dim TotPtr As UInt32 = 0
             Dim StrDte As DateTime = Now
             Dim BinFil As String = Path.GetTempFileName()
+            Try
             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Reading [" & PrcGrd.RowCount.ToString & "] File(s) ... ", False)
             GenSystem.DoEvents()
             Using BinWrt As New BinaryWriter(File.Open(BinFil, FileMode.Create))
@@ -72,6 +73,7 @@ Namespace Global.MapWorks
                         Dim CurCls As Byte = 0
                         Dim LasFil As New LASzip.Net.LasZip
                         LasFil.open_reader(PrcFln, True)
+                        Try
                         Dim FilMin As New Point3d(LasFil.header.min_x, LasFil.header.min_y, LasFil.header.min_z)
                         Dim FilMax As New Point3d(LasFil.header.max_x, LasFil.header.max_y, LasFil.header.max_z)
                         ' The header extents are projected so the overlap test compares them with
@@ -108,12 +110,14 @@ Namespace Global.MapWorks
                                     GenBinary.WriteDouble(BinWrt, PntCrd(0), 1)
                                     GenBinary.WriteDouble(BinWrt, PntCrd(1), 1)
                                     GenBinary.WriteDouble(BinWrt, PntCrd(2), 1)
-                                    UpdatePerc(CShort(CurPts / CDbl(TotPts) * 100))
                                     CurPts += 1
                                 End If
+                                UpdatePerc(CShort((Pnt + 1) / CDbl(TotPts) * 100))
                             Next Pnt
                         End If
+                        Finally
                         LasFil.close_reader()
+                        End Try
                         LasFil = Nothing
                         ' Only kept points are counted, because TotPtr must equal the number of
                         ' records in the temporary file.
@@ -303,13 +307,15 @@ Namespace Global.MapWorks
                         OutGrd.ApplyTriangulation(OutTin)
                         ' The grid is loaded into the drawing by file path, so it is written to a
                         ' temporary .asc file and deleted once the load is committed.
-                        Dim PthFln As String = Path.GetTempFileName & ".asc"
+                        Dim TmpFln As String = Path.GetTempFileName
+                        Dim PthFln As String = TmpFln & ".asc"
                         OutGrd.SaveFile(PthFln, 0)
                         Using CurTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                             Surfaces.LoadGridFile(PthFln, GrdNam.Text, "")
                             CurTrn.Commit()
                         End Using
                         File.Delete(PthFln)
+                        File.Delete(TmpFln)
                         GenForms.SetValue(OutPro, 100)
                         OutTin = Nothing
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Creating Surface File ... " & Now.Subtract(StrKey).TotalSeconds.ToString("0.000 Seconds"), True)
@@ -423,12 +429,14 @@ Namespace Global.MapWorks
             SupExtEditor.EchoString(SupExtEditor.ActEdt, "", True)
             GenSystem.DoEvents()
             SupExtEditor.ActEdt.UpdateScreen()
+            Finally
             StaLab.Text = "Ready"
             PrcTog.Text = "Start"
             ' The temporary file is deleted and PrcAct cleared on every path through the method,
             ' including when no points were found.
             File.Delete(BinFil)
             PrcAct = False
+            End Try
         End Sub
 
     End Class
