@@ -61,7 +61,7 @@ Public Class SurPadDesJig
         PntOpt.Message = "DS> Drop Point:"
         '
         Dim PntRes As PromptPointResult = JigPmt.AcquirePoint(PntOpt)
-        Dim DltVec As Vector3d = LstPnt.GetVectorTo(PntRes.Value)
+        Dim DltVec As Vector3d = If(PntRes.Status = PromptStatus.Keyword, New Vector3d, LstPnt.GetVectorTo(PntRes.Value))
         '
         If PntRes.Status = PromptStatus.Keyword Then
             Select Case PntRes.StringResult
@@ -76,10 +76,10 @@ Public Class SurPadDesJig
             PrcAct = True
             '
             MsgStr = "Calculating ..."
-            ' Elevations shown are read from the outline before this sample's move.
+            BldCls.MovePadBase(DltVec)
+            ' Elevations shown are read from the outline after this sample's move.
             Dim PadPts As List(Of Point3d) = BldCls.GetPadBase
             Dim PadExt As Extents3d = PadPts.Extents
-            BldCls.MovePadBase(DltVec)
             '
             Using Acctn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                 BldCls.BuildVectors()
@@ -103,8 +103,8 @@ Public Class SurPadDesJig
             '
             PrcAct = False
         End If
-        ' Updated every sample so each move is relative to the previous cursor position.
-        LstPnt = PntRes.Value
+        ' Updated every point sample so each move is relative to the previous cursor position.
+        If PntRes.Status <> PromptStatus.Keyword Then LstPnt = PntRes.Value
         '
         If PntRes.Value = JigPnt Then Return SamplerStatus.NoChange
         JigPnt = PntRes.Value
