@@ -470,6 +470,7 @@ Public Class TinFile
                         FileOpen(FilNum, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
                         FileGet(FilNum, UseHed)
                         Call SetVarsFromHeader(UseHed)
+                        Dim HdrVal As Boolean = True
                         If Not HdrOnl Then
                             Dim NodPnt As New Point3d
                             Dim RemLen As Long = LOF(FilNum) - Seek(FilNum) + 1
@@ -506,11 +507,13 @@ Public Class TinFile
                                     TriFac.Id3 = CUInt(TriArr(I).Id3)
                                     _TriLst.Add(TriFac)
                                 Next
+                            Else
+                                HdrVal = False
                             End If
                         End If
                         FileClose(FilNum)
 
-                        _ValSur = True
+                        _ValSur = HdrVal
                     End If
                 End Using
             Case ".NET"
@@ -537,12 +540,13 @@ Public Class TinFile
                                     Dim EdgSeg As New TinEdge
                                     EdgSeg.Id1 = CUInt(CDbl(RelLst(1)) - 1)
                                     EdgSeg.Id2 = CUInt(CDbl(RelLst(2)) - 1)
-                                    EdgSeg.Int = CDbl(RelLst(3)) - 1 <> 0
+                                    EdgSeg.Int = CDbl(RelLst(3)) <> 0
                                     _EdgLst.Add(EdgSeg)
                                 Case "TRIANGLES"
                                     Dim TriLnk As New List(Of Integer)
                                     Dim LinLst As TinEdge
                                     For F = 1 To 3
+                                        If CDbl(RelLst(F)) = 0 Then Continue For
                                         LinLst = _EdgLst(CInt(CDbl(RelLst(F)) - 1))
                                         If Not TriLnk.Contains(CInt(LinLst.Id1)) Then TriLnk.Add(CInt(LinLst.Id1))
                                         If Not TriLnk.Contains(CInt(LinLst.Id2)) Then TriLnk.Add(CInt(LinLst.Id2))
@@ -918,8 +922,8 @@ Public Class TinFile
                             End Select
                             Dim EdgSeg As New TinEdge
 
-                            EdgSeg.Id1 = CUInt(Vtx1)
-                            EdgSeg.Id2 = CUInt(Vtx2)
+                            EdgSeg.Id1 = CUInt(Vtx1 - 1)
+                            EdgSeg.Id2 = CUInt(Vtx2 - 1)
                             _EdgLst.Add(EdgSeg)
                         Next
 
@@ -962,7 +966,7 @@ Public Class TinFile
                             SolNod = SrcNod.SelectNodes(".//lx:Surface", NspMng)
                             For Each DevNod As System.Xml.XmlNode In SolNod
                                 UseTin = True
-                                DefNod = SrcNod.SelectNodes(".//lx:Definition", NspMng)(0)
+                                DefNod = DevNod.SelectNodes(".//lx:Definition", NspMng)(0)
                                 For ItmVal = 0 To DefNod.Attributes.Count - 1
                                     PntAtt = DefNod.Attributes(ItmVal)
                                     If PntAtt.Name = "surfType" Then
@@ -1152,7 +1156,7 @@ Public Class TinFile
                     IfcHnd += 1
                     '--- Owner history
                     Dim PerId As Integer = IfcHnd
-                    IfcWtr.WriteLine("#" & IfcHnd & "=IFCPERSON(" & Loguser & ",$,$,$,$,$,$,$);")
+                    IfcWtr.WriteLine("#" & IfcHnd & "=IFCPERSON('" & Loguser & "',$,$,$,$,$,$,$);")
                     IfcHnd += 1
                     Dim UsrOrgId As Integer = IfcHnd
                     IfcWtr.WriteLine("#" & IfcHnd & "=IFCORGANIZATION($,'AlreMex LLC',$,$,$);")
@@ -1420,7 +1424,7 @@ Public Class TinFile
                     Call NETWtr.WriteLine("EDGES")
                     For LidEdg = 0 To _EdgLst.Count - 1
                         Call NETWtr.WriteLine(String.Format("{0} {1} {2} {3}", LidEdg + 1 _
-                                        , _EdgLst(LidEdg).Id1, _EdgLst(LidEdg).Id2, GenBoolean.ToByte(_EdgLst(LidEdg).Int)))
+                                        , _EdgLst(LidEdg).Id1 + 1, _EdgLst(LidEdg).Id2 + 1, GenBoolean.ToByte(_EdgLst(LidEdg).Int)))
                     Next
                     Call NETWtr.WriteLine("TRIANGLES")
 
@@ -1449,9 +1453,9 @@ Public Class TinFile
                         If EdgA3 > EdgB3 Then GenSystem.SwapWith(EdgA3, EdgB3)
 
                         For E = 0 To _EdgLst.Count - 1
-                            If _EdgLst(E).Id1 = EdgA1 AndAlso _EdgLst(E).Id2 = EdgB1 Then TriEd1 = E
-                            If _EdgLst(E).Id1 = EdgA2 AndAlso _EdgLst(E).Id2 = EdgB2 Then TriEd2 = E
-                            If _EdgLst(E).Id1 = EdgA3 AndAlso _EdgLst(E).Id2 = EdgB3 Then TriEd3 = E
+                            If _EdgLst(E).Id1 = EdgA1 AndAlso _EdgLst(E).Id2 = EdgB1 Then TriEd1 = E + 1
+                            If _EdgLst(E).Id1 = EdgA2 AndAlso _EdgLst(E).Id2 = EdgB2 Then TriEd2 = E + 1
+                            If _EdgLst(E).Id1 = EdgA3 AndAlso _EdgLst(E).Id2 = EdgB3 Then TriEd3 = E + 1
                         Next
                         Call NETWtr.WriteLine(String.Format("{0} {1} {2} {3}", LidTri + 1 _
                                                             , TriEd1, TriEd2, TriEd3))
@@ -1468,7 +1472,7 @@ Public Class TinFile
                     Dim TN3Pnt1 As Point3d
                     Dim TN3Pnt2 As Point3d
                     Dim TN3Pnt3 As Point3d
-                    For LidTri As UInteger = 0 To _TriLst.Count - 1
+                    For LidTri As Integer = 0 To _TriLst.Count - 1
                         TN3Pnt1 = _PntLst(_TriLst(CInt(LidTri)).Id1)
                         TN3Pnt2 = _PntLst(_TriLst(CInt(LidTri)).Id2)
                         TN3Pnt3 = _PntLst(_TriLst(CInt(LidTri)).Id3)
@@ -1635,7 +1639,7 @@ Public Class TinFile
             GenSystem.DoEvents()
         End If
         Thread.CurrentThread.CurrentCulture = CurCul
-        _ValSur = True
+        If Export Then _ValSur = True
     End Function
 
 End Class
