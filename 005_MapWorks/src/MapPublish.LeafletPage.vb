@@ -348,6 +348,10 @@ Partial Public Class MapPublish
                            If hat.PatternName.ToUpper = "SOLID" Then
                               ' outline
                               Dim plys As List(Of Polyline) = SupExtHatch.ToPolylines(hat).Select(Function(P) P.Value).ToList
+                              sB.Append(MultiPoly(prjctr, ent.Handle.ToString, GenColor.Adjust(SupExtEntity.TrueColor(ent), ColAdj.Value), plys))
+                              For Each ply As Polyline In plys
+                                 ply.Dispose()
+                              Next
                               Continue For
 
                            Else
