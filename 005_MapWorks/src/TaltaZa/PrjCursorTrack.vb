@@ -175,10 +175,10 @@ Public Class PrjCursorTrack
     End Sub
 
     Private Sub DocCommandEnded(sender As Object, e As CommandEventArgs)
-        ' Both the system refresh and the ID echo run only while tracking is enabled and Echo ID
-        ' Results is checked.
+        ' Both the system refresh and the ID echo run only while tracking is enabled; the ID echo
+        ' also needs Echo ID Results checked.
         If SysEna.Checked Then
-            If CrdEch.Checked Then
+            If CrdEch.Checked OrElse e.GlobalCommandName.ToUpper <> "ID" Then
                 ' These commands can change the drawing's coordinate system, so the row 0 code is
                 ' re-read.
                 If e.GlobalCommandName.ToUpper = "ADESETCRDSYS" Then
@@ -274,9 +274,11 @@ Public Class PrjCursorTrack
                         CrdGrd(3, RowIdx).Value = NewElv
                     End If
                 Next
-                CrdGrd.ResumeLayout()
                 CrdGrd.CurrentCell = Nothing
             Catch ex As Exception
+                Diagnostics.Debug.WriteLine(ex.Message)
+            Finally
+                CrdGrd.ResumeLayout()
             End Try
         End If
     End Sub
