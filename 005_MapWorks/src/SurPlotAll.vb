@@ -405,10 +405,10 @@ Public Class SurPlotAll
             End If
 
             'Border
-            If DrwExt.Checked AndAlso Not TypGrd.Checked Then
-                ' The border is drawn only for TINs, and also when Draw Interior is off. Edges are
-                ' derived from the triangles when the file carried none, since the exterior edges
-                ' are found from them.
+            If DrwExt.Checked AndAlso Not TypGrd.Checked AndAlso TinHed.NumTri > 0 Then
+                ' The border is drawn only for TINs with triangles, and also when Draw Interior is
+                ' off. Edges are derived from the triangles when the file carried none, since the
+                ' exterior edges are found from them.
                 If TinHed.NumEdg = 0 Then TinEdgeSet(TinHed, TinEdg, TinLnk)
                 Dim BndPts() As Point3d = Nothing
                 Call TinGetBorder(TinHed, TinEdg, TinLnk, TinPts, BndPts)
