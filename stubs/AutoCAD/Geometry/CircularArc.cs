@@ -52,6 +52,7 @@ namespace Autodesk.AutoCAD.Geometry
             var a = Angle(p);
             while (a < start - 1e-12) a += 2 * Math.PI;
             while (a > start + 2 * Math.PI) a -= 2 * Math.PI;
+            if (a > end && a - 2 * Math.PI > start - 1e-9) a -= 2 * Math.PI; // the start point, rounded to just under a full turn
             return a;
         }
         public override Point3d GetClosestPointTo3d(Point3d p)
@@ -156,6 +157,7 @@ namespace Autodesk.AutoCAD.Geometry
             var a = Angle(p);
             while (a < start - 1e-12) a += 2 * Math.PI;
             while (a > start + 2 * Math.PI) a -= 2 * Math.PI;
+            if (a > end && a - 2 * Math.PI > start - 1e-9) a -= 2 * Math.PI; // the start point, rounded to just under a full turn
             return a;
         }
         public override Point2d GetClosestPointTo2d(Point2d p)
