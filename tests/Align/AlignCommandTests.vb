@@ -141,6 +141,16 @@ Namespace Align
         End Sub
 
         <Fact>
+        Public Sub SecConPtsTakesTheFirstOfTwoPointsAtOneOffset()
+            ' Offset 10 is added twice, so two points stand 10 right of each station; the first is used.
+            Dim Res As Run.Result = Acad(Road, {"AliPntAdd", ">set StaInc 50", ">set OfsTxt 0", ">click OfsAdd", ">set OfsTxt 10", ">click OfsAdd", ">set OfsTxt 10", ">click OfsAdd",
+                                                ">set PntElv 100", ">set PntDes XS", ">set PntGrp XS", ">click Accept",
+                                                "SecConPts", ">pick GrpLst XS", ">set SerNam XS-Sections", ">click Accept", "LIST"})
+            Assert.Contains("verts = [(50,0,100); (50,-10,100)]", Res.Output)
+            Assert.Equal(5, Regex.Matches(Res.Output, "\(1000,XS-Sections\)").Count)
+        End Sub
+
+        <Fact>
         Public Sub AliStaCenLabelsStationsWithTheDataBlocks()
             ' The label blocks come from the data folder (Data\AliMajCen.dwg, AliMinMrk.dwg, ...).
             Dim Res As Run.Result = Acad(Road, {"AliStaCen", ">set MajInt 100", ">set MinInt 50", ">click Accept", "LIST"})

@@ -60,6 +60,28 @@ Namespace Align
             Assert.Equal(20, Directory.GetFiles(Dir, "grid R0*.laz").Sum(Function(T) LidarCommandTests.ReadLas(T).Count))
         End Sub
 
+        <Fact>
+        Public Sub SecSmpLidChainOrderStepsFromEachPointToTheNearestOneLeft()
+            ' Ground points every 1 along the sample line of station 1050, 20 left to 15 right: the
+            ' chain from 20 left takes each next point once, so one line runs down to 15 right.
+            Run.ResetSettings("SecSmpLid")
+            Try
+                Dim Dir As String = Run.TempDir()
+                Dim Pts As New List(Of LidarCommandTests.LasPoint)
+                For Y As Integer = -15 To 20
+                    Pts.Add(New LidarCommandTests.LasPoint With {.X = 50, .Y = Y, .Z = 100 + 0.1 * Y, .C = 2})
+                Next
+                LidarCommandTests.WriteLas(Path.Combine(Dir, "line.las"), Pts)
+                Dim Res As Run.Result = AlignCommandTests.Acad(AlignCommandTests.Road, {"SecSmpLin", ">set MaxLft 20", ">set MaxRgt 15", ">set StaInt 50", ">click SmpAdd", ">click Accept",
+                    "SecSmpLid", ">set FilNam " & Dir & "/line.las", ">set ClsStr 2", ">check OrdOfs off", ">check OrdCha on", ">click Accept", "LIST"})
+                Assert.Equal(1, Text.RegularExpressions.Regex.Matches(Res.Output, "(?m)^POLYLINE .*layer LidarSamples").Count)
+                Assert.Contains("(50,19,101.9); (50,18,101.8)", Res.Output)
+                Assert.Contains("(50,-15,98.5)", Res.Output)
+            Finally
+                Run.ResetSettings("SecSmpLid")
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

@@ -168,6 +168,13 @@ Namespace Align
         End Sub
 
         <Fact>
+        Public Sub ProSmpSurSamplesThePathEndOnce()
+            ' The 100-unit path is a multiple of 10, so its end is a regular station as well.
+            Dim Res As Run.Result = Acad(Tin, {"ProSmpSur", ">set SmpDis 10", ">check DrwPts on", ">click PikPts", "0,0", "0,100", ">click Accept", "500,500", "LIST"})
+            Assert.Equal(1, Res.Output.Split({"pos = (0,100,108.125)"}, StringSplitOptions.None).Length - 1)
+        End Sub
+
+        <Fact>
         Public Sub ProSmpSurRefusesAZeroSampleDistance()
             ' A zero distance is refused instead of stepping the stations forever; 10 then samples as usual.
             Dim Res As Run.Result = Acad(Tin, {"ProSmpSur", ">set SmpDis 0", ">check DrwPts on", ">click PikPts", "0,0", "0,100", ">click OK",

@@ -32,6 +32,23 @@ Namespace Align
         End Sub
 
         <Fact>
+        Public Sub SecSmpMulTakesAZeroIntervalAndFindsTheValuesOfFractionalOffsets()
+            ' A zero interval samples the centerline only instead of stepping for ever; with 10, the
+            ' edge 18.4 left gives -18.4, shown under -18 (station 1000, x 0).
+            Run.ResetSettings("SecSmpMul")
+            Try
+                Dim Dir As String = Run.TempDir()
+                Acad(Samples, {"SecSmpMul", ">set IntVal 0", ">set LftMax 18.4", ">set RgtMax 10", ">cell SurGrd 0 0 True", ">click ResPrc",
+                               ">set IntVal 10", ">click ResPrc", ">click TbrSav", ">file " & Dir & "/mul.csv", ">close"})
+                Dim Lines As String() = File.ReadAllLines(Path.Combine(Dir, "mul.csv"))
+                Assert.Equal("ColOne,ColTwo,-18,0,10", Lines(0))
+                Assert.Equal("EG,,103.244,102.222,101.667", Lines(2))
+            Finally
+                Run.ResetSettings("SecSmpMul")
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub SecSmpSurDeletesTheSectionsOfItsEarlierRun()
             Run.ResetSettings("SecSmpSur")
             Dim Res As Run.Result = Acad(Samples, {"SecSmpSur", ">check DelOld on", ">click Accept", "SecSmpSur", ">check DelOld on", ">click Accept", "LIST"})

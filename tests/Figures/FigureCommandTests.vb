@@ -239,6 +239,15 @@ Namespace Figures
         End Sub
 
         <Fact>
+        Public Sub FigGrdElvProjectCarriesTheGradeBackPastTheStart()
+            ' The middle vertex's foot on the chord lies 5 behind its start, so the grade of 1 in 1
+            ' gives it -5.
+            Dim Res As Run.Result = Run.Acad(Lines("3DPOLY", "10,0,0", "5,5,0", "20,0,0", "",
+                                                   "FigGrdElv", "22", "proJect", "", "", "0", "10", "LIST"))
+            Assert.Contains("verts = [(10,0,0); (5,5,-5); (20,0,10)]", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub FigDrwMidDrawsTheCentrelineBetweenTwoFigures()
             Dim Res As Run.Result = Run.Acad(Lines("PLINE", "0,0", "100,0", "", "PLINE", "0,20", "100,20", "",
                                                    "FigDrwMid", "ALL", "Triangulation", "LIST"))

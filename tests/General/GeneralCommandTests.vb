@@ -426,9 +426,9 @@ Namespace General
             ' A manhole's size is the mean of its length and width, its wall 6 in.
             Assert.Contains("pos = (1000,500,0)" & vbLf & "  rot = 0" & vbLf & "  scale = (4.5,4.5,4.5)", Res.Output)
             Assert.Contains("(1000,NAME¦MH2) (1000,DESC¦) (1000,INVINN¦91) (1000,INVOUT¦90.5) (1000,STRMAT¦Concrete) (1000,STRTHK¦0.5)", Res.Output)
-            ' The pipe runs between the two manholes, 12 in (1 ft) across, its inverts raised by half its wall.
+            ' The pipe runs between the two manholes, 12 in (1 ft) across, its inverts raised by half its 0.5 in wall.
             Assert.Contains("pts = [(1000,500,0); (1100,500,0)]" & vbLf & "  scale = 1" & vbLf, Res.Output)
-            Assert.Contains("(1000,BEGELV¦92.25) (1000,ENDELV¦91.25) (1000,PIPMAT¦RCP)", Res.Output)
+            Assert.Contains("(1000,BEGELV¦92.0208333333333) (1000,ENDELV¦91.0208333333333) (1000,PIPMAT¦RCP)", Res.Output)
         End Sub
 
         <Fact>

@@ -28,6 +28,19 @@ Namespace Maps
             Assert.Contains("{p=(100,50),", Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub MapFilImpReadsAGmlCoordinateListOverIndentedLines()
+            Dim Dir As String = Run.TempDir()
+            Dim Gml As String = IO.Path.Combine(Dir, "road.gml")
+            ' One x y z triple a line, indented, as formatted GML is written.
+            IO.File.WriteAllText(Gml, "<?xml version=""1.0""?><gml:FeatureCollection xmlns:gml=""http://www.opengis.net/gml""><gml:featureMember><gml:curveProperty>" &
+                                 "<gml:LineString srsDimension=""3""><gml:posList>" & vbLf & "        0 0 1" & vbLf & "        10 0 2" & vbLf & "        10 10 3" & vbLf &
+                                 "      </gml:posList></gml:LineString></gml:curveProperty></gml:featureMember></gml:FeatureCollection>")
+            Dim Res As Run.Result = Run.Acad(Run.Lines("MapFilImp", ">click TbrOpn", ">file " & Gml, ">click Accept", "LIST"), Dir)
+            Assert.Contains("layer road_LineStrings", Res.Output)
+            Assert.Contains("{p=(10,10),", Res.Output)
+        End Sub
+
     End Class
 
 End Namespace

@@ -117,6 +117,22 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub MapFilImpKeepsNegativeBreaklineVerticesAndReadsAGpxRoute()
+            Dim Dir As String = Run.TempDir()
+            File.WriteAllText(Path.Combine(Dir, "brk.flt"), "S10 20 1" & vbLf & " -5 20 2" & vbLf & " -5 -8 3" & vbLf)
+            File.WriteAllText(Path.Combine(Dir, "trip.gpx"), "<?xml version=""1.0""?><gpx xmlns=""http://www.topografix.com/GPX/1/1"" version=""1.1"">" &
+                              "<rte><name>R1</name><rtept lat=""45.5"" lon=""-122.5""/><rtept lat=""45.25"" lon=""-122.75""/></rte></gpx>")
+            Dim Res As Run.Result = Run.Acad(Script("MapFilImp", ">click TbrOpn", ">file " & Path.Combine(Dir, "brk.flt"),
+                                                    ">click TbrOpn", ">file " & Path.Combine(Dir, "trip.gpx"), ">click Accept", "LIST"), Dir)
+            ' A vertex line starting with a minus sign stays in the breakline, sign and all.
+            Assert.Equal(1, Res.Output.Split({vbLf & "POLYLINE  handle"}, StringSplitOptions.None).Length - 1)
+            Assert.Contains("(-5,-8,3)", Res.Output)
+            ' A route of two points becomes one polyline, longitude as X.
+            Assert.Contains("layer trip", Res.Output)
+            Assert.Contains("{p=(-122.75,45.25),", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub MapFilExtDrawsATileBoxPerFile()
             Dim Dir As String = Run.TempDir()
             File.WriteAllText(Path.Combine(Dir, "e1.bln"), "3,1" & vbLf & "100,100" & vbLf & "110,100" & vbLf & "110,120" & vbLf)

@@ -102,6 +102,17 @@ Namespace Parcels
         End Sub
 
         <Fact>
+        Public Sub PlcDelIntWithAZeroIntervalErasesNothing()
+            Try
+                Dim Res As Run.Result = Run.Acad(Lines("PLINE", "0,0", "10,0", "10,10", "C",
+                                                       "PlcDelInt", ">click SelPol", "ALL", ">set MajInt 0", ">click Accept", "LIST"))
+                Assert.Contains("handle 22", Res.Output)
+            Finally
+                Run.ResetSettings("PlcDelInt")
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub ParManDiaMakesNumberedAndHatchedParcelsAndParDrwSetDrawsTheirSetbacks()
             ' Process with nothing selected is refused; the setback prompt refuses a pick that is
             ' not a parcel label. The four picks go round the lot clockwise, front edge first.
@@ -162,6 +173,19 @@ Namespace Parcels
             Assert.Single(Text.RegularExpressions.Regex.Matches(Res.Output, "Polyline Drawn").Cast(Of Object))
             Assert.Contains("DS> Polyline Drawn, Area: 10000.000, Length: 400.000", Res.Output)
             Assert.Contains("v = [{p=(10000,5000), b=0", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub ParRedTxtReadsAbbreviatedBearingsCoursesEndingInToAndASingleUnbrokenCourse()
+            Dim Dir As String = Run.TempDir()
+            File.WriteAllText(Path.Combine(Dir, "desc.txt"),
+                "Beginning at an iron pin; thence N 89 DEG 59 MIN 59 SEC E 100.00 feet to the; thence N 00°00'00"" E 100.00 feet to; " &
+                "thence S 89°59'59"" W 100.00 feet; thence S 00°00'00"" W 100.00 feet to the point of beginning." & vbCrLf)
+            File.WriteAllText(Path.Combine(Dir, "one.txt"), "N 00°00'00"" E 100.00 feet")
+            Dim Res As Run.Result = Run.Acad(Lines("ParRedTxt", ">click DesOpn", ">file " & Path.Combine(Dir, "desc.txt"), ">click DrwRes",
+                                                   ">click DesOpn", ">file " & Path.Combine(Dir, "one.txt"), ">show WrkGrd", ">close"), Dir)
+            Assert.Contains("DS> Polyline Drawn, Area: 10000.000, Length: 400.000", Res.Output)
+            Assert.Contains("[dialog] WrkGrd #1 = N000000E | ", Res.Output)
         End Sub
 
         <Fact>

@@ -33,6 +33,19 @@ Namespace Parcels
         End Sub
 
         <Fact>
+        Public Sub PlcVolCalAddsAnOutlineStandingApartFromAnOuterOneAndItsHole()
+            ' At 102: a hole of 100 inside an outer 900, and a separate 100 beside them, give 900.
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "vol.csv")
+            Run.Acad(Lines("PLINE", "0,0", "10,0", "10,10", "0,10", "C", "PLINE", "-10,-10", "20,-10", "20,20", "-10,20", "C",
+                           "PLINE", "40,0", "50,0", "50,10", "40,10", "C", "PLINE", "60,0", "70,0", "70,10", "60,10", "C",
+                           "PlcEdtElv", ">click TbrSel", "ALL", ">cell WrkGrd 0 3 102", ">cell WrkGrd 1 3 102", ">cell WrkGrd 2 3 102",
+                           ">cell WrkGrd 3 3 100", ">click TbrSav", ">close",
+                           "PlcVolCal", ">click SelPol", "ALL", ">click TbrSav", ">file " & Csv, ">close"), Dir)
+            Assert.Equal("102,900,500,2,2,1000,1000", File.ReadAllLines(Csv)(2))
+        End Sub
+
+        <Fact>
         Public Sub ParShpWrtWritesTheOuterRingClockwise()
             Dim Dir As String = Run.TempDir()
             Dim Shp As String = Path.Combine(Dir, "lots.shp")

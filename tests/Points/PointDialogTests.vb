@@ -150,12 +150,13 @@ Namespace Points
                 "PntAddObj", ">check PtsAlo on", ">check PtsInt off", ">check PrcVtx on", ">set DisDis 1", ">set IntNum 1",
                 ">set PntDes OBJ", ">set DesExc", ">click ObjSel", "ALL", ">click Accept", "LIST"))
             Assert.Equal(0, Res.ExitCode)
-            ' Each object's vertices, and 16 equal chords of it between them.
-            Assert.Equal(34, PointCommandTests.PointList(Res.Output).Count)
+            ' The interval (10) and Balanced apply: each object's vertices and 10 unit steps between them.
+            Assert.Equal(22, PointCommandTests.PointList(Res.Output).Count)
             Assert.Contains("pos = (0,0,0) atts = [""1""; ""0.000000""; ""OBJ""]", PointList(Res.Output))
-            Assert.Contains("pos = (6.25,0,0) atts = [""2""", PointList(Res.Output))
-            Assert.Contains("pos = (200,50,0) atts = [""26""", PointList(Res.Output))
-            Assert.Contains("pos = (250,50,0) atts = [""34""", PointList(Res.Output))
+            Assert.Contains("pos = (10,0,0) atts = [""2""", PointList(Res.Output))
+            Assert.Contains("pos = (200,10,0) atts = [""13""", PointList(Res.Output))
+            Assert.Contains("pos = (200,50,0) atts = [""17""", PointList(Res.Output))
+            Assert.Contains("pos = (250,50,0) atts = [""22""", PointList(Res.Output))
         End Sub
 
         <Fact>
@@ -293,6 +294,18 @@ Namespace Points
         End Sub
 
         <Fact>
+        Public Sub PntCnvBlkPutsTheLeaderTipWhereTheInsertPlacesIt()
+            ' The leader starts at 1,1 in the block, so the insert at 10,10 puts the point at 11,11.
+            Run.ResetSettings("PntCnvBlk")
+            Dim Dir As String = Run.TempDir()
+            Dim Dwg As String = Path.Combine(Dir, "tag.dwg")
+            Dim Res As Run.Result = Run.Acad(Lines("LEADER", "1,1", "3,3", "", "CURB", "SAVEAS", Dwg, "ERASE", "ALL", "INSERT", Dwg, "10,10,0",
+                                                   "1", "0", "PntCnvBlk", ">pick BlkPos Leader Tip", ">pick BlkLst *", ">pick BlkLst tag",
+                                                   ">click BlkSel", "ALL", ">click Accept", "LIST"), Dir)
+            Assert.Contains("pos = (11,11,0) atts = [""1""", PointList(Res.Output))
+        End Sub
+
+        <Fact>
         Public Sub PntCnvTxtTurnsNumberTextsIntoPoints()
             Dim Res As Run.Result = Run.Acad(Lines("TEXT", "10,20", "1", "0", "101", "TEXT", "30,40", "1", "0", "102", "PntCnvTxt",
                                                    ">check OthNon on", ">check TxtNum on", ">check TxtNot on", ">click GeoSel", "ALL",
@@ -336,6 +349,19 @@ Namespace Points
         End Sub
 
         <Fact>
+        Public Sub PntFilTxtNumbersTheLinesOfAFixedWidthFileWithNoPointColumn()
+            Run.ResetSettings("PntFilTxt")
+            Dim Dir As String = Run.TempDir()
+            Dim Prn As String = Path.Combine(Dir, "fix.prn")
+            File.WriteAllText(Prn, "1000      2000      50        IP" & vbLf & "1010      2010      51        CP" & vbLf)
+            Dim OutFil As String = Path.Combine(Dir, "ftxt.txt")
+            Run.Acad(Lines("PntFilTxt", ">click PriSel", ">file " & Prn, ">click Open", ">check TypSpc on", ">set PntBeg", ">set NorBeg 1",
+                           ">set NorWid 10", ">set EasBeg 11", ">set EasWid 10", ">set ElvBeg 21", ">set ElvWid 10", ">set DesBeg 31",
+                           ">set DesWid 10", ">set HdrIgn 0", ">click Process", ">click Save", ">file " & OutFil, ">close"), Dir)
+            Assert.Equal({"PNT,NOR,EAS,ELV,DES", "1,1000,2000,50,IP", "2,1010,2010,51,CP"}, File.ReadAllLines(OutFil))
+        End Sub
+
+        <Fact>
         Public Sub PntDrwAutConnectsThePointsOfACode()
             Run.ResetSettings("PntDrwAut")
             Dim Dir As String = Run.TempDir()
@@ -358,6 +384,20 @@ Namespace Points
                       ">cell WrkGrd 0 PntDes TRV", ">click CalCrd", ">pick TabPag TabPlt", ">click PltBeg", ">close", "PntInqLst", "ALL", "LIST"), Dir)
             Assert.Contains("10  20.0000  20.0000  5.0000  TRV", Res.Output)
             Assert.Contains("verts = [(10,20,5); (20,20,5)]", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub PntAddTrvReadsTheLastPointOfAnSdmsProjectFile()
+            ' The last point has no AC line after it and still becomes a row.
+            Dim Dir As String = Run.TempDir()
+            Dim Prj As String = Path.Combine(Dir, "job.prj")
+            File.WriteAllText(Prj, String.Join(vbCrLf, "AC OS", "PN 1", "YC 1000", "XC 2000", "ZC 50", "AC SS", "PN 2", "YC 1010", "XC 2010",
+                                               "ZC 51") & vbCrLf)
+            Dim Drd As String = Path.Combine(Dir, "job.drd")
+            Run.Acad(Lines("PntAddTrv", ">click TbrOpn", ">file " & Prj, ">click TbrSav", ">file " & Drd, ">close"), Dir)
+            Dim Rows As String() = File.ReadAllLines(Drd)
+            Assert.Equal("2", Rows(1))
+            Assert.Contains(Rows, Function(Row) Row.Contains("1010"))
         End Sub
 
         <Fact>

@@ -51,6 +51,15 @@ Namespace Points
             Assert.Contains("DS> Error: 60 Point Outside Surface !!!", Res.Output)
         End Sub
 
+        <Fact>
+        Public Sub PntFilImpReadsTheSignAndFirstDigitOfGsiValues()
+            Dim Dir As String = Run.TempDir()
+            Dim Gsi As String = Path.Combine(Dir, "g.gsi")
+            File.WriteAllText(Gsi, "110001+00000101 81..00+12000000 82..00-01000000 83..00+00005000 71....+000000IP " & vbLf)
+            Dim Res As Run.Result = Run.Acad(Lines(PointDialogTests.Import(Gsi)) & vbLf & Lines("PntInqLst", "ALL"), Dir)
+            Assert.Contains(vbLf & "101  -1,000.0000  12,000.0000  50.0000  IP" & vbLf, Res.Output)
+        End Sub
+
     End Class
 
 End Namespace

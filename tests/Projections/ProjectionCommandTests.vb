@@ -34,6 +34,17 @@ Namespace Projections
         End Sub
 
         <Fact>
+        Public Sub PrjCnvLlcReadsAShortFileWithABlankLine()
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "short.csv")
+            File.WriteAllText(Csv, "P1,42,-123" & vbCrLf & vbCrLf & "P2,37.75,-122.5" & vbCrLf)
+            Dim Res As Run.Result = Run.Acad(Lines(Utm10, "PrjCnvLlc", ">set SrcTxt LL84", ">set TarTxt UTM84-10N", ">check UseDPD on", ">check OutDwg on",
+                                                   ">click DatSel", ">file " & Csv, ">click PrcDat", ">click Accept", "LIST"), Dir)
+            Assert.Contains("pos = (500000,4649776.2248", Res.Output)
+            Assert.Contains("pos = (544047.4126", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub PrjAltSysSetsTheSystemPrjAltLstListsThePointsIn()
             Dim Dir As String = Run.TempDir()
             Dim Csv As String = Path.Combine(Dir, "alt.csv")
@@ -131,6 +142,14 @@ Namespace Projections
             Assert.Contains("DS> Block (*U1) Saved.", Res.Output)
             Assert.Contains("layer ALTPROJGRIDS  block *U1", Res.Output)
             Assert.Contains("xdata = (1001,DSCS_ALTGRID) (1000,1.0) (1000,LL84) (1000,41.95000000) (1000,-123.06666667) (1000,42.05000000) (1000,-122.93333333) (1000,60)", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub PrjAltGrdSavedTwiceKeepsOneReference()
+            Dim Res As Run.Result = Run.Acad(Lines(Utm10, "PrjAltGrd", ">set SysNam LL84", ">pick IntVal #5", ">click CrdPik",
+                                                   "495000,4645000", "505000,4655000", ">click TbrSav", ">click TbrSav", ">close", "LIST"))
+            Assert.Equal(2, Res.Output.Split({"DS> Block (*U1) Saved."}, StringSplitOptions.None).Length - 1)
+            Assert.Equal(1, Res.Output.Split({"layer ALTPROJGRIDS  block *U1"}, StringSplitOptions.None).Length - 1)
         End Sub
 
         <Fact>

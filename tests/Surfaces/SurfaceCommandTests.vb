@@ -354,13 +354,25 @@ Namespace Surfaces
 
         <Fact>
         Public Sub SurPltAllDrawsATinFileWithNoTrianglesWithoutAnError()
-            ' A GoCAD surface of three vertices and no triangles: there are no faces to draw.
+            ' A GoCAD surface of three vertices and no triangles: there are no faces and no border to draw.
             Dim Dir As String = Run.TempDir()
             Dim Ts As String = Path.Combine(Dir, "flat.ts")
             File.WriteAllLines(Ts, {"GOCAD TSurf 1", "VRTX 1 0 0 100", "VRTX 2 10 0 100", "VRTX 3 0 10 100", "END"})
-            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurPltAll", ">click FilSel", ">file " & Ts, ">check DrwFac on", ">click Accept"}), Dir)
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurPltAll", ">click FilSel", ">file " & Ts, ">check DrwFac on", ">check DrwExt on", ">click Accept"}), Dir)
             Assert.DoesNotContain("[dialog] error", Res.Output)
             Assert.Matches("DS> Generating Geometry \.\.\. [\d.]+ Seconds", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub SurPltAllDrawsAnUnGenTinFileAndItsBorder()
+            ' The .net file numbers nodes, edges and triangles from 1 and flags interior edges 1: read
+            ' back, it gives the four faces, and its border edges outline the 10 x 10 base.
+            Dim Dir As String = Run.TempDir()
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Pyramid.Concat({"SurFilExp", ">set FolNam " & Dir, ">pick TinFmt ESRI ArcInfo UnGenTin (*.net)",
+                ">pick TinLst EG", ">click Accept",
+                "SurPltAll", ">click FilSel", ">file " & Path.Combine(Dir, "EG.net"), ">check DrwFac on", ">check DrwExt on", ">click Accept", "LIST"})), Dir)
+            Assert.Equal(4, Text.RegularExpressions.Regex.Matches(Res.Output, "(?m)^3DFACE ").Count)
+            Assert.Contains("length = 40  area = 100", Res.Output)
         End Sub
 
         <Fact>
@@ -538,6 +550,19 @@ Namespace Surfaces
         End Sub
 
         <Fact>
+        Public Sub SurFilCvtConvertsABatchToTheChosenFormatInTheOutputFolder()
+            Dim Dir As String = Run.TempDir()
+            Dim Out As String = Path.Combine(Dir, "out")
+            Directory.CreateDirectory(Out)
+            Run.Acad(String.Join(vbLf, Pyramid.Concat({"SurFilExp", ">set FolNam " & Dir, ">pick TinFmt MapWorks Surface Tin (*.mst)", ">pick TinLst EG", ">click Accept",
+                "SurFilCvt", ">pick TabCon Multiple", ">click MulAdd", ">file " & Path.Combine(Dir, "EG.mst"), ">set OutFol " & Out,
+                ">pick ExpFmt LandXML Single Surface (*.xml)", ">click Accept"})), Dir)
+            Dim FacCnt As Integer
+            Assert.Equal(5, XmlSurface(Path.Combine(Out, "EG.xml"), FacCnt).Count)
+            Assert.Equal(4, FacCnt)
+        End Sub
+
+        <Fact>
         Public Sub SurMasPtsBuildsATinFromSurfaceFiles()
             Dim Dir As String = Run.TempDir()
             Dim Out As String = Path.Combine(Dir, "out")
@@ -605,6 +630,20 @@ Namespace Surfaces
         End Sub
 
         <Fact>
+        Public Sub SurShpRedReadsASecondShapefileInTheSameDialog()
+            ' Picking a shapefile again clears the field list first: no duplicate ELEV.
+            Dim Dir As String = Run.TempDir()
+            Dim Shp As String = Path.Combine(Dir, "pyr.shp")
+            WritePointShapes(Shp)
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurShpRed", ">click ShpSel", ">file " & Shp, ">click ShpSel", ">file " & Shp,
+                ">pick FldLst ELEV", ">set SurNam SH", ">click Accept"}.Concat(ExportXml("SH", Dir))), Dir)
+            Assert.DoesNotContain("[dialog] error", Res.Output)
+            Dim FacCnt As Integer
+            XmlSurface(Path.Combine(Dir, "SH.xml"), FacCnt)
+            Assert.Equal(4, FacCnt)
+        End Sub
+
+        <Fact>
         Public Sub SurSolMakBuildsASolidThatSurSolSplSplits()
             ' The solid runs from the pyramid down to 90; split at 95 the pyramid's faces lie above
             ' and the base below; the sides cross the split and go to neither.
@@ -656,6 +695,18 @@ Namespace Surfaces
             Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Faces(Dir).Concat({"SurColRng", ">click SelObj", "W -1,-1 11,11", ">check NorAzi on",
                 ">cell WrkGrd 0 0 0", ">cell WrkGrd 0 1 255", ">cell WrkGrd 0 2 0", ">cell WrkGrd 0 3 0",
                 ">cell WrkGrd 1 0 180", ">cell WrkGrd 1 1 0", ">cell WrkGrd 1 2 0", ">cell WrkGrd 1 3 255", ">click Accept", "LIST"})), Dir)
+            Assert.Matches("p = \[\(0,10,100\); \(5,5,105\); \(10,10,100\); \(10,10,100\)\]\s+hidden = [^\n]*\n\s+color = 255,0,0\b", Res.Output)
+            Assert.Matches("p = \[\(10,0,100\); \(5,5,105\); \(0,0,100\); \(0,0,100\)\]\s+hidden = [^\n]*\n\s+color = 0,0,255\b", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub SurColRngTakesTheHighestRangeReachedWhateverTheRowOrder()
+            ' The same ranges as above typed from 180 down, 180 twice: the faces take the same colours.
+            Dim Dir As String = Run.TempDir()
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Faces(Dir).Concat({"SurColRng", ">click SelObj", "W -1,-1 11,11", ">check NorAzi on",
+                ">cell WrkGrd 0 0 180", ">cell WrkGrd 0 1 0", ">cell WrkGrd 0 2 0", ">cell WrkGrd 0 3 255",
+                ">cell WrkGrd 1 0 0", ">cell WrkGrd 1 1 255", ">cell WrkGrd 1 2 0", ">cell WrkGrd 1 3 0",
+                ">cell WrkGrd 2 0 180", ">cell WrkGrd 2 1 0", ">cell WrkGrd 2 2 0", ">cell WrkGrd 2 3 255", ">click Accept", "LIST"})), Dir)
             Assert.Matches("p = \[\(0,10,100\); \(5,5,105\); \(10,10,100\); \(10,10,100\)\]\s+hidden = [^\n]*\n\s+color = 255,0,0\b", Res.Output)
             Assert.Matches("p = \[\(10,0,100\); \(5,5,105\); \(0,0,100\); \(0,0,100\)\]\s+hidden = [^\n]*\n\s+color = 0,0,255\b", Res.Output)
         End Sub
