@@ -536,6 +536,29 @@ Partial Public Class PntAddTraverse
 				Dim Pzy As String = ""
 				Dim Desc As String = ""
 
+				' Writes the observation gathered since the previous AC line.
+				Dim WriteObs As Action = Sub()
+					If OccNty.IsValid Then
+						Select Case OccNty
+							Case "OS", "SS", "BS"
+								If NtbOpn = "SP" Then
+									AddRecord("T", "", NtbOpn, "", "", "", "", "", "", "", ForNam, PntY, _
+											  PntX, Pzy, Desc)
+								Else
+									AddRecord("T", OccNamPt, NtbOpn, OccAzi, BakNamPt, TraHz, PrmHt, _
+											  TraDs, TraHd, TraSh, ForNam, PntY, PntX, Pzy, Desc)
+								End If
+
+								' Coordinates and description are cleared per point.
+								' Station, angles and heights carry into the next row.
+								PntY = ""
+								PntX = ""
+								Pzy = ""
+								Desc = ""
+						End Select
+					End If
+				End Sub
+
 				FileOpen(1, FilNam, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
 
 				Try
@@ -550,25 +573,7 @@ Partial Public Class PntAddTraverse
 						' An observation is written when the next AC line arrives, or at the end of
 						' the file, using the values gathered since the previous AC.
 						Case "AC"
-							If OccNty.IsValid Then
-								Select Case OccNty
-									Case "OS", "SS", "BS"
-										If NtbOpn = "SP" Then
-											AddRecord("T", "", NtbOpn, "", "", "", "", "", "", "", ForNam, PntY, _
-													  PntX, Pzy, Desc)
-										Else
-											AddRecord("T", OccNamPt, NtbOpn, OccAzi, BakNamPt, TraHz, PrmHt, _
-													  TraDs, TraHd, TraSh, ForNam, PntY, PntX, Pzy, Desc)
-										End If
-
-										' Coordinates and description are cleared per point.
-										' Station, angles and heights carry into the next row.
-										PntY = ""
-										PntX = ""
-										Pzy = ""
-										Desc = ""
-								End Select
-							End If
+							WriteObs()
 
 							liNUM = TraOp1
 
@@ -641,18 +646,7 @@ Partial Public Class PntAddTraverse
 				Loop Until EOF(1)
 
 				' The last point has no AC line after it, so it is written here.
-				If OccNty.IsValid Then
-					Select Case OccNty
-						Case "OS", "SS", "BS"
-							If NtbOpn = "SP" Then
-								AddRecord("T", "", NtbOpn, "", "", "", "", "", "", "", ForNam, PntY, _
-										  PntX, Pzy, Desc)
-							Else
-								AddRecord("T", OccNamPt, NtbOpn, OccAzi, BakNamPt, TraHz, PrmHt, _
-										  TraDs, TraHd, TraSh, ForNam, PntY, PntX, Pzy, Desc)
-							End If
-					End Select
-				End If
+				WriteObs()
 				Finally
 				FileClose(1)
 				End Try
