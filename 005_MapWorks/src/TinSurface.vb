@@ -263,6 +263,7 @@ Public Class TinSurface
                         ' splits the triangles already split by earlier ones.
                         _TriLst.Clear()
                         _TriLst.AddRange(CrsSeg.ToArray)
+                        _EdgLst.Clear()
                         _PntCnt = _PntLst.Count
                         _TriCnt = _TriLst.Count
 
@@ -501,6 +502,7 @@ Public Class TinSurface
                     Next
                     Dim TriMsh As IMesh
                     TriMsh = New GenericMesher().Triangulate(TngVrt)
+                    _TriLst.Clear()
                     Dim Tri As TinTriangle
                     Tri = New TinTriangle
                     For Each Sid As TriangleNet.Topology.Triangle In TriMsh.Triangles
@@ -512,6 +514,9 @@ Public Class TinSurface
                     If _PmtStr = True Then SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> FastMesh Triangulation ... " & Now.Subtract(_StrTim).TotalSeconds.ToString("0.000 Seconds"), True) : GenSystem.DoEvents()
             End Select
 
+            _PntCnt = _PntLst.Count
+            _TriCnt = _TriLst.Count
+            _EdgLst.Clear()
             _ValSur = True
             Return True
         End If
@@ -646,6 +651,8 @@ Public Class TinSurface
         Dim PtNxty As Double
 
         _PntLst.Clear()
+        _TriLst.Clear()
+        _EdgLst.Clear()
 
         _ExtBox = GrdObj.Extents
         Dim IdxAry As Integer(,)
@@ -738,6 +745,8 @@ Public Class TinSurface
         SupExtEditor.ProgressStop(SupExtEditor.ActEdt)
         _PrjCod = GrdObj.PrjCod
         _DatTim = GrdObj.DatTim
+        _PntCnt = _PntLst.Count
+        _TriCnt = _TriLst.Count
         _ValSur = True
 
     End Sub
@@ -1128,12 +1137,14 @@ Public Class TinSurface
         Dim Point As Point3d()
         TinEdg = Nothing : TinTri = Nothing : Point = Nothing
         If ComSurFileIO.ReadTinFile(FilNam, SurHdr, TinEdg, TinTri, Point, False) Then
-            ' The header extents are added to the current box rather than replacing it.
+            ' The header extents replace the current box.
             GetHeader(SurHdr)
             _PntLst = New List(Of Point3d)(Point)
             If Not TinEdg Is Nothing Then _EdgLst = New List(Of TinEdge)(TinEdg)
             _TriLst = New List(Of TinTriangle)(TinTri)
             _CurNam = Path.GetFileNameWithoutExtension(FilNam)
+            _PntCnt = _PntLst.Count
+            _TriCnt = _TriLst.Count
             _ValSur = True
             LoadFile = True
         End If
@@ -1228,6 +1239,7 @@ Public Class TinSurface
                             ' when the points were read.
                             If GenDouble.FuzzEqual(GenDouble.Subtract(ExtEasMax, ExtEasMin), 0, 0.00000001) = True Or GenDouble.FuzzEqual(GenDouble.Subtract(ExtNorMax, ExtNorMin), 0, 0.00000001) = True Or GenDouble.FuzzEqual(GenDouble.Subtract(ExtElvMax, ExtElvMin), 0, 0.00000001) = True Then
                                 Dim AutoExt As New Extents3d
+                                If _PntLst.Count > 0 Then AutoExt = New Extents3d(_PntLst(0), _PntLst(0))
                                 For Each PntEst As Point3d In _PntLst
                                     AutoExt.AddPoint(PntEst)
                                 Next
@@ -1265,9 +1277,9 @@ Public Class TinSurface
                         ' When the read succeeds, LoadFile replaces this date with the one in the
                         ' file header.
                         _DatTim = Directory.GetLastWriteTime(LnkPth)
-                        LoadFile(LnkPth)
+                        Dim LodRes As Boolean = LoadFile(LnkPth)
                         _LnkFil = LnkPth
-                        LoadTin = True
+                        LoadTin = LodRes
                     End If
                 End If
 
@@ -1574,8 +1586,9 @@ Public Class TinSurface
         TinEdg.Sort(AddressOf EdgeComp)
 
         _EdgLst.Clear()
+        If TinEdg.Count = 0 Then Exit Sub
         Dim iCnt As Short = 0
-        ' The first edge seeds the run, so at least one edge must exist.
+        ' The first edge seeds the run, so an empty list leaves no edges above.
         Dim CurPrt As TinEdge = TinEdg(0)
         For Each CurEdg In TinEdg
             If CurEdg.Id1 = CurPrt.Id1 And CurEdg.Id2 = CurPrt.Id2 Then
@@ -1630,6 +1643,8 @@ Public Class TinSurface
         Next
 
         _ExtBox = SupExtPoint3d.Extents(_PntLst)
+        _PntCnt = _PntLst.Count
+        _TriCnt = _TriLst.Count
         _ValSur = True
 
     End Sub
@@ -1755,7 +1770,7 @@ Public Class TinSurface
                 TinLstOne.Add(New Triangle(ComPntOne, ComPntTwo, ComPntTre, 0))
 
             Else 'If a point falls outside this surface, add a flat triangle
-                Dim TriLev As New Triangle(SupExtPoint3d.Flattened(ComPntOne, 0), SupExtPoint3d.Flattened(ComPntTwo, 0), SupExtPoint3d.Flattened(ComPntTre, 0), 0)
+                Dim TriLev As New Triangle(SupExtPoint3d.Flattened(CurTin1Pnt1, 0), SupExtPoint3d.Flattened(CurTin1Pnt2, 0), SupExtPoint3d.Flattened(CurTin1Pnt3, 0), 0)
                 TinLstOne.Add(TriLev)
                 TinLstTwo.Add(TriLev)
             End If
@@ -1790,7 +1805,7 @@ Public Class TinSurface
         _DesStr = UseHed.DesStr
         _PrjCod = UseHed.PrjCod.ToString
         _DatTim = UseHed.DatTim
-        _ExtBox.AddPoint(New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin))
+        _ExtBox = New Extents3d(New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin), New Point3d(UseHed.EasMin, UseHed.NorMin, UseHed.ElvMin))
         _ExtBox.AddPoint(New Point3d(UseHed.EasMax, UseHed.NorMax, UseHed.ElvMax))
 
     End Sub
