@@ -225,7 +225,7 @@ Public Class Triangle
     Public Sub New(ByVal P1 As Point3d, ByVal P2 As Point3d, ByVal P3 As Point3d, Optional ByVal ID As Integer = 0)
         _P1 = P1 : _P2 = P2 : _P3 = P3
         _I1 = -1 : _I2 = -1 : _I3 = -1
-        _ID = -1
+        _ID = ID
     End Sub
     Public Sub New(ByVal P1 As Point3d, ByVal P2 As Point3d, ByVal P3 As Point3d, ByVal I1 As Integer, ByVal I2 As Integer, ByVal I3 As Integer)
         _P1 = P1 : _P2 = P2 : _P3 = P3
