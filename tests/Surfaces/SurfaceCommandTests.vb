@@ -88,6 +88,21 @@ Namespace Surfaces
         End Sub
 
         <Fact>
+        Public Sub SurDatRepCountsThePointsAndTrianglesOfATinLinkedToAFile()
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "report.csv")
+            Run.Acad(String.Join(vbLf, Pyramid.Take(10).Concat({"SurTinMak", ">click SrcSel", "ALL", ">check IgnZer on", ">check StoExt on",
+                                                               ">set ExtFil " & Path.Combine(Dir, "LK.mst"), ">check LnkExt on", ">click Accept",
+                                                               "SurDatRep", ">click TbrSav", ">file " & Csv, ">close"})), Dir)
+            Dim Lines As String() = File.ReadAllLines(Csv)
+            Dim Head As List(Of String) = Fields(Lines(0))
+            Dim Vals As List(Of String) = Fields(Lines(1))
+            Assert.Equal("LK", Vals(Head.IndexOf("SurfaceName")))
+            Assert.Equal("5", Vals(Head.IndexOf("NumberOfPoints")))
+            Assert.Equal("4", Vals(Head.IndexOf("NumberOfTriangles")))
+        End Sub
+
+        <Fact>
         Public Sub SurDisBlkOpensItsDialog()
             ' With no surface in the drawing, SurDisBlk's OK stays disabled.
             Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurDisBlk", ">click Accept", ">close"}))
@@ -242,6 +257,18 @@ Namespace Surfaces
             Dim Pts As List(Of Double()) = XmlSurface(Path.Combine(Dir, "BN.xml"), FacCnt)
             Assert.Equal(3, FacCnt)
             Assert.Equal(5, Pts.Count)
+        End Sub
+
+        <Fact>
+        Public Sub SurTagBndAwayFromEveryFaceLeavesATinWithNoTriangles()
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {
+                "POINT", "0,0,100", "POINT", "10,0,100", "POINT", "10,10,100", "POINT", "0,10,100", "POINT", "5,5,105",
+                "PLINE", "20,20", "30,20", "30,30", "20,30", "C",
+                "SurTagBnd", "Assign", "Exterior", "L", "eXit",
+                "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check AppBnd on", ">check AppBrk off", ">check StoEmb on",
+                ">set EmbNam BN", ">click Accept"}))
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Contains("DS> Saving TIN in Drawing", Res.Output)
         End Sub
 
         <Fact>
