@@ -1238,11 +1238,7 @@ Public Class TinSurface
                             ' unusable, so they are rebuilt from the points. This only happens
                             ' when the points were read.
                             If GenDouble.FuzzEqual(GenDouble.Subtract(ExtEasMax, ExtEasMin), 0, 0.00000001) = True Or GenDouble.FuzzEqual(GenDouble.Subtract(ExtNorMax, ExtNorMin), 0, 0.00000001) = True Or GenDouble.FuzzEqual(GenDouble.Subtract(ExtElvMax, ExtElvMin), 0, 0.00000001) = True Then
-                                Dim AutoExt As New Extents3d
-                                If _PntLst.Count > 0 Then AutoExt = New Extents3d(_PntLst(0), _PntLst(0))
-                                For Each PntEst As Point3d In _PntLst
-                                    AutoExt.AddPoint(PntEst)
-                                Next
+                                Dim AutoExt As Extents3d = SupExtPoint3d.Extents(_PntLst)
                                 ExtEasMin = AutoExt.MinPoint.X : ExtNorMin = AutoExt.MinPoint.Y : ExtElvMin = AutoExt.MinPoint.Z
                                 ExtEasMax = AutoExt.MaxPoint.X : ExtNorMax = AutoExt.MaxPoint.Y : ExtElvMax = AutoExt.MaxPoint.Z
                             End If

@@ -818,6 +818,8 @@ Namespace Global.MapWorks
     <System.Runtime.CompilerServices.Extension()>
     Public Function Extents(ChkLst As List(Of Point3d)) As Extents3d
       Dim NewExt As New Extents3d
+      ' A new box is zero in AutoCAD, so it starts at the first point rather than the origin.
+      If ChkLst.Count > 0 Then NewExt = New Extents3d(ChkLst(0), ChkLst(0))
       For Each TstPnt As Point3d In ChkLst
         NewExt.AddPoint(TstPnt)
       Next
