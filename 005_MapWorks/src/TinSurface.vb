@@ -1273,9 +1273,8 @@ Public Class TinSurface
                         ' When the read succeeds, LoadFile replaces this date with the one in the
                         ' file header.
                         _DatTim = Directory.GetLastWriteTime(LnkPth)
-                        Dim LodRes As Boolean = LoadFile(LnkPth)
+                        LoadTin = LoadFile(LnkPth)
                         _LnkFil = LnkPth
-                        LoadTin = LodRes
                     End If
                 End If
 
