@@ -36,7 +36,7 @@ Namespace Figures
             Assert.Contains("length = 40  area = 100", Res.Output)
         End Sub
 
-        ' The label commands load their label blocks from bin/Data (005_MapWorks/Data).
+        ' The label commands load their label blocks from bin/Data (MapWorks/Data).
         <Fact>
         Public Sub LabDirTwoLabelsTheBearingAndDistanceBetweenTwoPoints()
             Dim Res As Run.Result = Run.Acad(Lines("LabDirTwo", "0,0", "100,0", "", "LIST"))
