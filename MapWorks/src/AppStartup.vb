@@ -16,10 +16,10 @@ Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.Runtime.SystemObjects
 
 Imports DotNetSupp
-Imports LasZipNet80
-Imports LibTiffNet80
-Imports LibJsonNet80
-Imports LibPolygon80
+Imports LASzip.Net
+Imports BitMiracle.LibTiff.Classic
+Imports Newtonsoft.Json
+Imports Clipper2Lib
 
 ''' <summary>
 ''' AutoCAD extension entry point. Initialize gates loading on the licence and, without Update.exe,

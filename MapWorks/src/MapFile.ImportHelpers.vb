@@ -7,8 +7,8 @@ Imports DotNetSupp
 Imports DotNetSupp.GenStrings
 Imports System.Runtime.InteropServices
 Imports System.Xml
-Imports LibDwyer80
-Imports LibPolygon80
+Imports TriangleNet
+Imports Clipper2Lib
 Partial Public Class MapFile
 
 

@@ -5,7 +5,7 @@ Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.Geometry
 Imports Autodesk.AutoCAD.Runtime
 Imports System.IO.Compression
-Imports LibJsonNet80
+Imports Newtonsoft.Json
 #End If
 
 

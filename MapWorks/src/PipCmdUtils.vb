@@ -25,7 +25,7 @@ Imports System.Runtime.InteropServices
 Imports MapWorks.DotNetSupp
 Imports DotNetSupp
 Imports OpenMcdf
-Imports LibDwyer
+Imports TriangleNet
 Imports MapWorks.SupExtDocument
 
 ''' <summary>
