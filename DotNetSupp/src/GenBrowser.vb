@@ -365,8 +365,7 @@ Public Module GenBrowser
                     objApp.Selection.Columns.AutoFit
                     objApp.Selection.Rows.AutoFit
 
-                    ' -4135 and -4105 are Excel's manual and automatic calculation modes.
-                    ' Manual mode and screen updating off keep the cell loop from
+                    ' Manual calculation and screen updating off keep the cell loop from
                     ' recalculating and redrawing on each write.
                     objApp.Calculation = -4135 : objApp.ScreenUpdating = False
 

@@ -140,7 +140,7 @@ Public Module GenColor
     End Function
 
     ''' <summary>
-    ''' StrBlu holds red and StrRed holds blue, so the output is alpha, blue, green, red. For
+    ''' The output is alpha, blue, green, red, each as two hex digits. For
     ''' example, FromArgb(255, 10, 20, 30) gives "#FF1E140A".
     ''' </summary>
     Public Function ToEarthABGR(SysCol As Color) As String

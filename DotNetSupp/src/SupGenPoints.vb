@@ -313,7 +313,7 @@ Public Module SupGenPoints
                         ' the shifted X is not negative, so the test below restores the sign.
                         ' Worked example: the square (10,10),(11,10),(11,11),(10,11) shifts to the
                         ' origin, CurArea is -1, and CenXFC sums to 3. Then 3 / -6 = -0.5, which
-                        ' is flipped to 0.5 and moved back to 10.5. A zero-area chain makes TenAre
+                        ' is flipped to 0.5 and moved back to 10.5. A zero-area chain makes SixAre
                         ' 0, so the results become NaN or infinity.
                         CenYFC /= TenAre
                         CenXFC /= TenAre

@@ -178,7 +178,7 @@ Public Class ComSysSelect
             Dim NewYin As Integer = -1
             If GenStrings.IsValid(UniLst.Text) Then
                 For R1 As Integer = 0 To WrkGrd.RowCount - 1
-                    ' NewYin records the first row left visible, so it can be scrolled to and
+                    ' FstRow records the first row left visible, so it can be scrolled to and
                     ' selected.
                     WrkGrd.Rows(R1).Visible = (WrkGrd.Rows(R1).Tag = UniLst.Text)
                     If NewYin = -1 AndAlso WrkGrd.Rows(R1).Visible = True Then NewYin = R1

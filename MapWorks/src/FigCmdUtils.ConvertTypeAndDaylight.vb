@@ -86,7 +86,7 @@ Partial Module FigCmdUtils
                 '
                 If idfig.ObjectClass.Name = "AcDbArc" Then
 
-                    ' An arc is rebuilt as plain points: its start, the points sampled at elvdft,
+                    ' An arc is rebuilt as plain points: its start, the points sampled at arcord,
                     ' then its end. This replaces whatever GetData returned for it.
                     With (CType(etyfig, Arc))
                         '

@@ -284,7 +284,7 @@ Namespace Figures
 
         <Fact>
         Public Sub DrwMapGrdRefusesAZeroIntervalAndKeepsTheDialogOpen()
-            ' A zero step never moved the grid loops on: the command hung adding lines.
+            ' A zero grid interval is refused and the dialog stays open.
             Run.ResetSettings("DrwMapGrd")
             Try
                 Dim Res As Run.Result = Run.Acad(Lines("DrwMapGrd", ">click CrdPik", "1000,500", "1200,700", ">set HorInt 0", ">click Accept",
@@ -298,7 +298,7 @@ Namespace Figures
 
         <Fact>
         Public Sub DrwThiPolAsksAgainWhenTheBoundaryPickedIsNoPolyline()
-            ' The line was taken as the boundary and cast to a polyline, which threw.
+            ' A line picked as the boundary is refused with a message and the boundary is asked for again.
             Dim Dir As String = Run.TempDir()
             Dim Csv As String = IO.Path.Combine(Dir, "t.csv")
             IO.File.WriteAllText(Csv, "1,10,10,1,A" & vbLf & "2,10,30,1,B" & vbLf & "3,30,20,1,C" & vbLf)
@@ -311,7 +311,7 @@ Namespace Figures
 
         <Fact>
         Public Sub DrwWrpPtsWrapsPointsSpanningMoreThan214Kilometres()
-            ' Offsets of 300000 units in 0.0001-unit steps pass the 32-bit range: CInt threw an overflow.
+            ' Offsets of 300000 units in 0.0001-unit steps pass the 32-bit range; the points are still wrapped.
             Dim Res As Run.Result = Run.Acad(Lines("3DPOLY", "0,0,1", "300000,0,1", "300000,300000,1", "0,300000,1", "150000,150000,2", "",
                                                    "DrwWrpPts", "L", "1000000", "LIST"))
             Assert.Matches("LWPOLYLINE  handle \w+  layer 0\s+v = \[[^\n]*\{p=\(300000,300000\), b=0, sw=0, ew=0\}", Res.Output)
@@ -319,7 +319,7 @@ Namespace Figures
 
         <Fact>
         Public Sub DrwPrkGeoCountsTheStallsOfAnAngledRowAtItsStep()
-            ' 60-degree stalls 9 wide step 10.39 along the row: 9 stalls fit in 100 (the count was 100 \ 9 = 11).
+            ' 60-degree stalls 9 wide step 10.39 along the row: 9 stalls fit in 100 at that step, not 100 \ 9 = 11 at the width.
             Run.ResetSettings("DrwPrkGeo")
             Try
                 Dim Res As Run.Result = Run.Acad(Lines("DrwPrkGeo", "Params", ">set StaAng 60", ">set StaLen 18", ">set StaWid 9", ">set StrWid 0", ">click Accept",

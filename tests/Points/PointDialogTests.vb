@@ -490,8 +490,8 @@ Namespace Points
             Assert.Contains("102  1,010.0000  2,010.0000  51.0000  CP", Back.Output)
         End Sub
 
-        ' The two report tests need DotNetSupp's GenBrowser.ReportGenerate to stop waiting on Mono's
-        ' WebBrowser (requests.md: ReportGenerate hang); until then they hang.
+        ' The two report tests rely on DotNetSupp's GenBrowser.ReportGenerate returning when Mono's
+        ' WebBrowser has no engine behind it and stays Uninitialized.
         <Fact>
         Public Sub PntInqRepTabulatesAGroupAndExportsTheTable()
             Dim Dir As String = Run.TempDir()
