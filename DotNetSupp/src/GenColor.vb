@@ -36,7 +36,7 @@ Public Module GenColor
             GrnCnt = Math.Min(GrnCnt, 255)
             BluCnt = Math.Max(BluCnt, 0)
             BluCnt = Math.Min(BluCnt, 255)
-            SysCol = Color.FromArgb(CInt(SysCol.A), CInt(RedCnt), CInt(GrnCnt), CInt(BluCnt))
+            SysCol = Color.FromArgb(CInt(SysCol.A), RedCnt, GrnCnt, BluCnt)
         End If
         Return SysCol
     End Function

@@ -66,7 +66,7 @@ Public Module GenConvert
         Dim OffVal As Integer = 0
         Dim CnvDbl As Double
         For X As Integer = 0 To ValCnt - 1
-            CnvDbl = BitConverter.ToDouble(SrcDat, CInt(OffVal + &H0))
+            CnvDbl = BitConverter.ToDouble(SrcDat, OffVal + &H0)
             TmpVal.Add(CnvDbl)
             OffVal += 8
         Next
@@ -81,13 +81,11 @@ Public Module GenConvert
     End Function
 
     Public Function CInt32(PrcVal As Object) As Int32
-        Dim Temp As Integer = CInt(PrcVal)
-        Return CInt(Temp)
+        Return CInt(PrcVal)
     End Function
 
     Public Function CInt64(PrcVal As Object) As Int64
-        Dim Temp As Long = CLng(PrcVal)
-        Return CLng(Temp)
+        Return CLng(PrcVal)
     End Function
 
     Public Function Dec2Dms(DecVal As Double, Optional NumDec As Integer = 0) As String
@@ -286,7 +284,7 @@ Public Module GenConvert
         ' All bytes are reversed whatever the platform order, so applying this twice restores the
         ' value.
         Array.Reverse(TmpVal)
-        RtnVal = BitConverter.ToDouble(TmpVal, CInt(&H0))
+        RtnVal = BitConverter.ToDouble(TmpVal, &H0)
         Return RtnVal
     End Function
 
@@ -303,7 +301,7 @@ Public Module GenConvert
         Dim RtnVal As Integer 'return value to function call
         TmpVal = BitConverter.GetBytes(PrcInt) 'convert our integer data to byte array
         Array.Reverse(TmpVal)
-        RtnVal = BitConverter.ToInt32(TmpVal, CInt(&H0))
+        RtnVal = BitConverter.ToInt32(TmpVal, &H0)
         Return RtnVal
     End Function
 
@@ -313,7 +311,7 @@ Public Module GenConvert
         Dim RtnVal As Single 'return value to function call
         TmpVal = BitConverter.GetBytes(PrcSng) 'convert our single data to byte array
         Array.Reverse(TmpVal)
-        RtnVal = BitConverter.ToSingle(TmpVal, CInt(&H0))
+        RtnVal = BitConverter.ToSingle(TmpVal, &H0)
         Return RtnVal
     End Function
 

@@ -135,7 +135,7 @@ Public Module GenStrings
   Public Function AsciiCode(ChrStr As String) As Byte
     Dim AscObj As ASCIIEncoding = New ASCIIEncoding()
     If String.IsNullOrEmpty(ChrStr) Then Return 0
-    Return CType(AscObj.GetBytes(ChrStr)(0), Byte)
+    Return AscObj.GetBytes(ChrStr)(0)
   End Function
 
   Public Function AsciiTotal(ChrStr As String) As Integer

@@ -514,9 +514,9 @@ Public Class GenVectFont
 	End Function
 	Private Function MakeTrueType(ByVal FntNam As String, ByVal FntBld As Boolean, ByVal FntIta As Boolean, Optional ByVal FntUnd As Boolean = False) As Font
 		Dim TruSty As FontStyle = FontStyle.Regular
-		If FntBld Then TruSty = CType(TruSty Or FontStyle.Bold, FontStyle)
-		If FntIta Then TruSty = CType(TruSty Or FontStyle.Italic, FontStyle)
-		If FntUnd Then TruSty = CType(TruSty Or FontStyle.Underline, FontStyle)
+		If FntBld Then TruSty = TruSty Or FontStyle.Bold
+		If FntIta Then TruSty = TruSty Or FontStyle.Italic
+		If FntUnd Then TruSty = TruSty Or FontStyle.Underline
 		' The Font is created at _FntRes size, the same size BuildOutline uses for its path units.
 		Return New Font(FntNam, _FntRes, TruSty)
 	End Function

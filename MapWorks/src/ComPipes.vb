@@ -142,9 +142,7 @@ Module ComPipes
   End Function
 
   Public Function NetworkStyles(ParOpt As Integer) As Dictionary(Of String, ObjectId)
-    Dim NetDic = New Dictionary(Of String, ObjectId)
-
-    Return NetDic
+    Return New Dictionary(Of String, ObjectId)
   End Function
 
   Public Function PipeAdd2D(NetOid As ObjectId, PipDat As NetPipe, StyOid As ObjectId) As ObjectId

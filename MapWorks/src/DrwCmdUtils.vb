@@ -276,7 +276,7 @@ Module DrwCmdUtils
                                                 Using rbf As New ResultBuffer
                                                     rbf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))
                                                     rbf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "DFB"))
-                                                    rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, CInt(0)))
+                                                    rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, 0))
                                                     ' Assigning XData replaces only the data under the
                                                     ' application names in the buffer. Data of other
                                                     ' applications on the text stays.
@@ -319,7 +319,7 @@ Module DrwCmdUtils
                                             Using rbf As New ResultBuffer
                                                 rbf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))
                                                 rbf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "DFB"))
-                                                rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, CInt(0)))
+                                                rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, 0))
                                                 mtx.XData = rbf
                                             End Using
                                             oIds.Add(oId)

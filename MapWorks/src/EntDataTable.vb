@@ -340,7 +340,7 @@ Public Class EntDataTable
             Dim psr As PromptSelectionResult = ActEdt.SelectAll(flt)
             If psr.Status = PromptStatus.OK Then Ids.AddRange(psr.Value.GetObjectIds)
         ElseIf LnkGrp.Checked Then      'All entities of same type stored in selected group only
-            Dim grp As Group = GroupByName(CType(LnkNam.Text, String))
+            Dim grp As Group = GroupByName(LnkNam.Text)
             Ids.AddRange(ObjectIds(grp, DxfTyp.Text))
         ElseIf LnkLay.Checked Then      'All entities of same type stored in selected layer only
             Dim ltv As New List(Of TypedValue)

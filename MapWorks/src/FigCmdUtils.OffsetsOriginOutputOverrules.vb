@@ -49,11 +49,11 @@ Partial Module FigCmdUtils
 
         Dim objIds As New List(Of AcDbMgd.ObjectId)
 
-        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "FloDir", CType(FloDir.StringResult, Object))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "FloDir", FloDir.StringResult)
 
-        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "HorDis", CType(HorDis.Value, Object))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "HorDis", HorDis.Value)
 
-        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "VerDis", CType(VerDis.Value, Object))
+        DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigDrwOfs", "VerDis", VerDis.Value)
 
         ' The answers are saved before any figure is processed, so they become the next defaults
         ' even if offsetting fails or nothing is created.
@@ -341,48 +341,48 @@ Partial Module FigCmdUtils
 
                     DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "ColVal", Dialog.ColVal.Text)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabArc", CType(Dialog.LabArc.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabArc", Dialog.LabArc.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabLin", CType(Dialog.LabLin.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabLin", Dialog.LabLin.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabFac", CType(Dialog.LabFac.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabFac", Dialog.LabFac.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabFea", CType(Dialog.LabFea.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabFea", Dialog.LabFea.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabPln", CType(Dialog.LabPln.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabPln", Dialog.LabPln.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabPl3", CType(Dialog.LabPl3.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "LabPl3", Dialog.LabPl3.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "DrwCol", CType(Dialog.DrwCol.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "DrwCol", Dialog.DrwCol.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "DrwSeg", CType(Dialog.DrwSeg.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "DrwSeg", Dialog.DrwSeg.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "DrwVtx", CType(Dialog.DrwVtx.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "DrwVtx", Dialog.DrwVtx.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "MinLen", CType(Dialog.MinLen.Value, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "MinLen", Dialog.MinLen.Value)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "RefObj", CType(Dialog.RefObj.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "RefObj", Dialog.RefObj.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "SegArr", CType(Dialog.SegArr.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "SegArr", Dialog.SegArr.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "SegGrd", CType(Dialog.SegGrd.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "SegGrd", Dialog.SegGrd.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "SegDis", CType(Dialog.SegDis.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "SegDis", Dialog.SegDis.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxTic", CType(Dialog.VtxTic.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxTic", Dialog.VtxTic.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxSta", CType(Dialog.VtxSta.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxSta", Dialog.VtxSta.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxElv", CType(Dialog.VtxElv.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxElv", Dialog.VtxElv.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxLhl", CType(Dialog.VtxLhl.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxLhl", Dialog.VtxLhl.Checked)
 
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxOhl", CType(Dialog.VtxOhl.Checked, Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "VtxOhl", Dialog.VtxOhl.Checked)
 
                     ' The grid's last row is not saved. The count and the loop below both stop one
                     ' short of RowCount and must stay in step, or loading would read a missing
                     ' key.
-                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "ColCnt", CType((Dialog.WrkGrd.RowCount - 1), Object))
+                    DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, "ColCnt", Dialog.WrkGrd.RowCount - 1)
 
                     For Index As Integer = 0 To Dialog.WrkGrd.RowCount - 2
 
@@ -390,7 +390,7 @@ Partial Module FigCmdUtils
 
                         Dim RegVal As String = CType(Dialog.WrkGrd.Item(0, Index).Value & "¦" & Dialog.WrkGrd.Item(1, Index).Value & "¦" & Dialog.WrkGrd.Item(2, Index).Value & "¦" & Dialog.WrkGrd.Item(3, Index).Value, String)
 
-                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, RegKey, CType(RegVal, Object))
+                        DotNetSupp.GenRegistry.RegPutValue("MapWorks", RegApp, RegKey, RegVal)
 
                     Next
 
@@ -451,41 +451,41 @@ Partial Module FigCmdUtils
                     ' A non-numeric colour text throws here.
                     AppSupport.AppOvrObj.DrwLabCol = CType(Dialog.ColVal.Text, Integer)
 
-                    AppSupport.AppOvrObj.DrwSegCol = CType(Dialog.DrwCol.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwSegCol = Dialog.DrwCol.Checked
 
-                    AppSupport.AppOvrObj.DrwSegLbl = CType(Dialog.DrwSeg.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwSegLbl = Dialog.DrwSeg.Checked
 
-                    AppSupport.AppOvrObj.DrwSegArr = CType(Dialog.SegArr.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwSegArr = Dialog.SegArr.Checked
 
-                    AppSupport.AppOvrObj.DrwSegGrd = CType(Dialog.SegGrd.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwSegGrd = Dialog.SegGrd.Checked
 
-                    AppSupport.AppOvrObj.DrwSegDis = CType(Dialog.SegDis.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwSegDis = Dialog.SegDis.Checked
 
-                    AppSupport.AppOvrObj.DrwVtxLbl = CType(Dialog.DrwVtx.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwVtxLbl = Dialog.DrwVtx.Checked
 
-                    AppSupport.AppOvrObj.DrwVtxTic = CType(Dialog.VtxTic.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwVtxTic = Dialog.VtxTic.Checked
 
-                    AppSupport.AppOvrObj.DrwVtxSta = CType(Dialog.VtxSta.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwVtxSta = Dialog.VtxSta.Checked
 
-                    AppSupport.AppOvrObj.DrwVtxElv = CType(Dialog.VtxElv.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwVtxElv = Dialog.VtxElv.Checked
 
-                    AppSupport.AppOvrObj.DrwVtxLhl = CType(Dialog.VtxLhl.Checked, Boolean)
+                    AppSupport.AppOvrObj.DrwVtxLhl = Dialog.VtxLhl.Checked
 
                     AppSupport.AppOvrObj.PrmMinLen = CType(Dialog.MinLen.Value, Double)
 
-                    AppSupport.AppOvrObj.PrcRefObj = CType(Dialog.RefObj.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcRefObj = Dialog.RefObj.Checked
 
-                    AppSupport.AppOvrObj.PrcArcObj = CType(Dialog.LabArc.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcArcObj = Dialog.LabArc.Checked
 
-                    AppSupport.AppOvrObj.PrcFacObj = CType(Dialog.LabFac.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcFacObj = Dialog.LabFac.Checked
 
-                    AppSupport.AppOvrObj.PrcLinObj = CType(Dialog.LabLin.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcLinObj = Dialog.LabLin.Checked
 
-                    AppSupport.AppOvrObj.PrcPlnObj = CType(Dialog.LabPln.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcPlnObj = Dialog.LabPln.Checked
 
-                    AppSupport.AppOvrObj.PrcPl3Obj = CType(Dialog.LabPl3.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcPl3Obj = Dialog.LabPl3.Checked
 
-                    AppSupport.AppOvrObj.PrcFeaObj = CType(Dialog.LabFea.Checked, Boolean)
+                    AppSupport.AppOvrObj.PrcFeaObj = Dialog.LabFea.Checked
 
                     Dim clrDic As New Dictionary(Of Double, Drawing.Color)
 

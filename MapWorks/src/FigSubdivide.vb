@@ -48,9 +48,9 @@ Public Class FigSubdivide
                     Using Dsp As New ResultBuffer()
                         ' 5005 passes a string and 5002 a 2D point to the command. The trailing
                         ' empty string plays the role of Enter and ends BOUNDARY.
-                        Dsp.Add(New TypedValue(CType(5005, Integer), "_-BOUNDARY"))
-                        Dsp.Add(New TypedValue(CType(5002, Integer), BndPnt))
-                        Dsp.Add(New TypedValue(CType(5005, Integer), ""))
+                        Dsp.Add(New TypedValue(5005, "_-BOUNDARY"))
+                        Dsp.Add(New TypedValue(5002, BndPnt))
+                        Dsp.Add(New TypedValue(5005, ""))
                         SupExtEditor.RunCommand(Dsp)
                     End Using
 

@@ -545,7 +545,7 @@ Public Class GeoBoreColumns
                     ' The hole name is the last "¦"-separated part of the second xdata value,
                     ' upper-cased to match the list. Matches are added to the selection and
                     ' nothing is deselected.
-                    Dim BlkDat As String = GenStrings.SplitLast(CType(CObj(CType(BlkOid.GetObject(OpenMode.ForRead), BlockReference).GetXDataForApplication(GeoDatNam).AsArray)(1), TypedValue).Value.ToString, "¦")
+                    Dim BlkDat As String = GenStrings.SplitLast(CType(BlkOid.GetObject(OpenMode.ForRead), BlockReference).GetXDataForApplication(GeoDatNam).AsArray(1).Value.ToString, "¦")
                     For J As Integer = 0 To CorLst.Items.Count - 1
                         If CorLst.Items(J) = BlkDat.ToUpper Then
                             CorLst.SetSelected(J, True)

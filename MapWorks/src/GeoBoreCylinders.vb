@@ -46,7 +46,7 @@ Public Class GeoBoreCylinders
                         Dim CurPnt As Double = TmpBlk.Position.Z
                         For J As Integer = 0 To TmpDat.Rows.Count - 1
                             Dim CurCod = CStr(TmpDat.Rows(J).Item("Code"))
-                            Dim CurThk = CDbl(CStr(TmpDat.Rows(J).Item("Thick")).ToDouble)
+                            Dim CurThk = CStr(TmpDat.Rows(J).Item("Thick")).ToDouble
                             Dim TmpCyl As Entity = Nothing
                             If DrwCir.Checked Then
                                 Dim TmpPnt = New Point3d(TmpBlk.Position.X, TmpBlk.Position.Y, CurPnt - CurThk)

@@ -219,7 +219,7 @@ Module GeoBoreSupport
             For Each PntObj In PntSel.Value.GetObjectIds
                 ' AsArray(0) is the registered application name, so index 1 is the first string
                 ' entry. The hole name is taken as the text after its last "¦".
-                Dim PntNam As String = SplitLast(CType(CType(PntObj.GetObject(OpenMode.ForRead), BlockReference).GetXDataForApplication(GeoDatNam).AsArray(1), TypedValue).Value.ToString, "¦")
+                Dim PntNam As String = SplitLast(CType(PntObj.GetObject(OpenMode.ForRead), BlockReference).GetXDataForApplication(GeoDatNam).AsArray(1).Value.ToString, "¦")
                 ' Names are compared without regard to case; when two blocks share a name, only
                 ' the first one found is kept.
                 If PntSet.ContainsKey(PntNam) = False Then

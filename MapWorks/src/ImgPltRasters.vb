@@ -434,13 +434,13 @@ Public Class ImgPltRasters
                                     '  == Height/Width Values From Extents ==
                                     '  == Calculate World Pixel Width/Height ==
                                     '  ==========================
-                                    Dim HgtPix As Integer = CType(CType(SupExtExtents2d.Height(LayExt), Double) * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
-                                    Dim WidPix As Integer = CType(CType(SupExtExtents2d.Width(LayExt), Double) * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
+                                    Dim HgtPix As Integer = (SupExtExtents2d.Height(LayExt) * PpiLst.Text.ToInteger).ToInteger
+                                    Dim WidPix As Integer = (SupExtExtents2d.Width(LayExt) * PpiLst.Text.ToInteger).ToInteger
                                     '  ==========================
                                     '  == Add To DataGridView Columns ==
                                     '  ==========================
-                                    PrcGrd.Item("HgtCol", RowIdx).Value = CType(SupExtExtents2d.Height(LayExt), Double).RoundTo(1)
-                                    PrcGrd.Item("WidCol", RowIdx).Value = CType(SupExtExtents2d.Width(LayExt), Double).RoundTo(1)
+                                    PrcGrd.Item("HgtCol", RowIdx).Value = SupExtExtents2d.Height(LayExt).RoundTo(1)
+                                    PrcGrd.Item("WidCol", RowIdx).Value = SupExtExtents2d.Width(LayExt).RoundTo(1)
                                     PrcGrd.Item("HgtPix", RowIdx).Value = HgtPix
                                     PrcGrd.Item("WidPix", RowIdx).Value = WidPix
                                     PrcGrd.Item("ChkCol", RowIdx).Value = False
@@ -625,8 +625,8 @@ Public Class ImgPltRasters
                 For Rv As Integer = 0 To PrcGrd.RowCount - 1
                     Dim HgtInc As Double = PrcGrd.Item("HgtCol", Rv).Value
                     Dim WidInc As Double = PrcGrd.Item("WidCol", Rv).Value
-                    Dim HgtPix As Integer = CType(HgtInc * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
-                    Dim WidPix As Integer = CType(WidInc * CType(PpiLst.Text, String).ToInteger, Double).ToInteger
+                    Dim HgtPix As Integer = (HgtInc * PpiLst.Text.ToInteger).ToInteger
+                    Dim WidPix As Integer = (WidInc * PpiLst.Text.ToInteger).ToInteger
                     Dim MstAln As String = ""
                     ' The media list is sorted and searched for a name containing "width x height"
                     ' with two decimals, for example "7200.00 x 4800.00". Width comes first, and
@@ -645,7 +645,7 @@ Public Class ImgPltRasters
                     PrcGrd.Item("WidPix", Rv).Value = WidPix
                     ' Every recalculation overwrites the check box. A row is checked only when a
                     ' sheet size was found, otherwise it is cleared and flagged.
-                    If CType(MstAln, String).IsValid Then
+                    If MstAln.IsValid Then
                         PrcGrd.Item("ChkCol", Rv).Value = True
                         PrcGrd.Item("SizCol", Rv).Value = MstAln
                     Else

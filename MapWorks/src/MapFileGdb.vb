@@ -1067,8 +1067,7 @@ Public Class MapFileGdb
 
         'Classify Data
 
-        Dim ProLst As List(Of GenDataTable.DataField) = GenDataTable.FieldAnalyze(ExtAry)
-        Return ProLst
+        Return GenDataTable.FieldAnalyze(ExtAry)
 
     End Function
 

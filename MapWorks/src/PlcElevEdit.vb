@@ -38,7 +38,7 @@ Public Class PlcElevEdit
                     Dim Row As Integer = WrkGrd.Rows.Add(Plines.Handle.ToString, Plines.Area, Plines.Length, Plines.Elevation)
                     ' The ObjectId kept in the row tag is what saving and zooming use to reopen
                     ' the polyline.
-                    CType(WrkGrd.Rows.Item(Row), DataGridViewRow).Tag = Poly
+                    WrkGrd.Rows.Item(Row).Tag = Poly
                 Next
                 Trans.Commit()
             End Using

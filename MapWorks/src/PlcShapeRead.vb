@@ -40,7 +40,7 @@ Public Class PlcShapeRead
             If Shp.FileType <> ShapeSupport.ShapeType.Polyline Then
                 ErrStr = "Shape File Does Not Contain Polylines !!!"
             Else
-                Dim ObjCnt As Integer = CInt(Shp.Count)
+                Dim ObjCnt As Integer = Shp.Count
                 Dim ObjDat As New Dictionary(Of String, String)
                 '---Initialize Progress Meter
                 Call SupExtEditor.ProgressInit(SupExtEditor.ActEdt(), "Processing", ObjCnt)

@@ -51,8 +51,7 @@ Public Class PntAddDialog
                 PntGrp.Text = CStr(PntGrp.Items(0))
             End If
 
-            Dim PntNxt As Integer = CInt(Points.GetNext)
-            PntNum.Text = PntNxt.ToString
+            PntNum.Text = Points.GetNext.ToString
 
             PntElv.Items.AddRange(SupGenDictionary.KeyArray(Surfaces.GetNameDict))
 

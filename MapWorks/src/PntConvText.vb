@@ -567,7 +567,7 @@ Public Class PntConvText
     PtsOpt.Only2d = True
     Dim PtsRes As PromptDoubleResult = ActEdt.GetDistance(PtsOpt)
     ' The value is rounded to two places, so a picked 12.3456 shows as "12.35".
-    If PtsRes.Status = PromptStatus.OK Then MaxDis.Text = CStr(Format(PtsRes.Value, "0.00"))
+    If PtsRes.Status = PromptStatus.OK Then MaxDis.Text = Format(PtsRes.Value, "0.00")
     FormShow(ActEdt, Me, False)
 
   End Sub
@@ -615,7 +615,7 @@ Public Class PntConvText
     Dim PtsOpt As New PromptDistanceOptions(vbCrLf & "DS> Distance:")
     PtsOpt.Only2d = True
     Dim PtsRes As PromptDoubleResult = ActEdt.GetDistance(PtsOpt)
-    If PtsRes.Status = PromptStatus.OK Then LinLen.Text = CStr(Format(PtsRes.Value, "0.00"))
+    If PtsRes.Status = PromptStatus.OK Then LinLen.Text = Format(PtsRes.Value, "0.00")
     FormShow(ActEdt, Me, False)
 
   End Sub

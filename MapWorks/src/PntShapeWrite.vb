@@ -107,8 +107,8 @@ Public Class PntShapeWrite
                             ShpBin.Write(GenConvert.EndianInteger(RecNum)) 'ShpRecNum)
                             ShpBin.Write(GenConvert.EndianInteger(ContLen)) 'ShpRecLen)
                             ShpBin.Write(CType(1, Integer)) 'ShpRecTyp
-                            ShpBin.Write(CType(Pnt.Easting, Double)) 'X
-                            ShpBin.Write(CType(Pnt.Northing, Double)) 'Y
+                            ShpBin.Write(Pnt.Easting) 'X
+                            ShpBin.Write(Pnt.Northing) 'Y
                             Dim NewRow As DataRow = DatTbl.Rows.Add
                             Dim Dct As Dictionary(Of String, String) = Pnt.Extended
                             For Each NamStr As String In DatTbl.Columns.Cast(Of DataColumn).Select(Function(col) col.ColumnName)

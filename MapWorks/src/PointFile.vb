@@ -1365,7 +1365,7 @@ Public Class PointFile
                 FileOpen(FilHan, FilNam, Microsoft.VisualBasic.OpenMode.Binary)
                 FilePut(FilHan, TdsHdr)
                 For Each Pnt As SurveyPoint In _PntLst
-                    TdsRcd.Pnt = CStr(Pnt.Point & StrDup(10, Chr(0)))
+                    TdsRcd.Pnt = Pnt.Point & StrDup(10, Chr(0))
                     TdsRcd.Nor = Pnt.Northing
                     TdsRcd.Eas = Pnt.Easting
                     TdsRcd.Elv = Pnt.Elevation

@@ -286,8 +286,8 @@ Public Class PrjCoordEntry
             SrcDes.Text = Project.DisplayDescription(Src)
 
             ' Both unit labels show the source system's unit.
-            UniOne.Text = CStr(SupExtUnits.UnitName(Src.UniVal)).ToCase(DotNetSupp.GenStrings.CaseMethod.PROPER)
-            UniTwo.Text = CStr(SupExtUnits.UnitName(Src.UniVal)).ToCase(DotNetSupp.GenStrings.CaseMethod.PROPER)
+            UniOne.Text = SupExtUnits.UnitName(Src.UniVal).ToCase(DotNetSupp.GenStrings.CaseMethod.PROPER)
+            UniTwo.Text = SupExtUnits.UnitName(Src.UniVal).ToCase(DotNetSupp.GenStrings.CaseMethod.PROPER)
 
             ' Keeps the method consistent with the system type: projected "P" uses methods 1 or 2,
             ' and geographic "G" uses 3 to 6.

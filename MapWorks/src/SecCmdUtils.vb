@@ -904,7 +904,7 @@ Module SecCmdUtils
                                 Dim SmpEnt As Polyline = curOid.GetObject(OpenMode.ForRead)
                                 Dim SmpXdr As ResultBuffer = SmpEnt.GetXDataForApplication("DSMW_SECSMP")
                                 If SmpXdr IsNot Nothing Then
-                                    Dim AliInf As Alignments.AlignInfo = Alignments.GetInfo(SupExtObjectId.ObjMix2Oid(CType(SmpXdr.AsArray(2), TypedValue).Value))
+                                    Dim AliInf As Alignments.AlignInfo = Alignments.GetInfo(SupExtObjectId.ObjMix2Oid(SmpXdr.AsArray(2).Value))
                                     Dim HorEnt As Polyline = AliInf.HorOid.GetObject(OpenMode.ForRead)
                                     Dim VueNam As String = AliInf.AliNam & " " & Format(GenDouble.RoundTo(AliInf.BegSta + HorEnt.GetDistAtPoint(SmpEnt.GetPoint3dAt(1)), 1), MapDefault.AliStaFmt)
                                     For Each VueInf As ComSections.SectViewData In ComSections.ViewGetSelection(True)

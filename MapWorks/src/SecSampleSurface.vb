@@ -57,7 +57,7 @@ Public Class SecSampleSurface
 
                                         For Each Oid As ObjectId In Res.Value.GetObjectIds
 
-                                            Dim Arr As Array = DirectCast(DirectCast(Oid.GetObject(OpenMode.ForRead), Entity), Entity).GetXDataForApplication("DSMW_SECSRC").AsArray
+                                            Dim Arr As Array = DirectCast(Oid.GetObject(OpenMode.ForRead), Entity).GetXDataForApplication("DSMW_SECSRC").AsArray
 
                                             ' Xdata slot 2 holds the alignment handle and slot 3 the
                                             ' series text. Both must match, ignoring case, before

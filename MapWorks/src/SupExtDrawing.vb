@@ -347,25 +347,25 @@ Public Module SupExtDrawing
 	Public Function DwgVersMax() As Integer
 		Select Case Fix(VersionNum(ActEdt()))
 			Case = 18
-				Return CType(18, Integer)
+				Return 18
 			Case = 19
-				Return CType(19, Integer)
+				Return 19
 			Case = 20
-				Return CType(19, Integer)
+				Return 19
 			Case = 21
-				Return CType(19, Integer)
+				Return 19
 			Case = 22
-				Return CType(22, Integer)
+				Return 22
 			Case = 23
-				Return CType(22, Integer)
+				Return 22
 			Case = 24
-				Return CType(22, Integer)
+				Return 22
 			Case = 25
-				Return CType(22, Integer)
+				Return 22
 			Case = 26
-				Return CType(22, Integer)
+				Return 22
 			Case Else
-				Return CType(0, Integer)
+				Return 0
 		End Select
 	End Function
 

@@ -11,7 +11,7 @@ Public Class SurDisplayBlock
 
     Private Sub Accept_Click(sender As Object, e As EventArgs) Handles Accept.Click
         ' SelectedIndex is -1 when no surface is picked.
-        If CInt(SurLst.SelectedIndex) > -1 Then
+        If SurLst.SelectedIndex > -1 Then
             Dim BTR As BlockTableRecord
             With Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
                 Using Tr As Transaction = .TransactionManager.StartTransaction()

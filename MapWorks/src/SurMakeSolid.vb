@@ -227,7 +227,7 @@ Public Class SurMakeSolid
                     ' at 1. Entry (FilterIndex − 1) × 2 is therefore the chosen filter's
                     ' description: FilterIndex 2 gives entry 2. OutOpt is 2 when that description
                     ' contains "BINARY", 1 for other STL and 0 for any other extension.
-                    If FilExp(CType(Dialog.FilterIndex - 1, Integer) * 2).ToUpper.Contains("BINARY") Then
+                    If FilExp((Dialog.FilterIndex - 1) * 2).ToUpper.Contains("BINARY") Then
                         OutOpt = 2
                     Else
                         OutOpt = 1

@@ -45,7 +45,7 @@ Namespace Global.MapWorks
             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Reading [" & PrcGrd.RowCount.ToString & "] File(s) ... ", False)
             GenSystem.DoEvents()
             Using BinWrt As New BinaryWriter(File.Open(BinFil, FileMode.Create))
-                For PrcRow As Int32 = 0 To CInt(PrcGrd.Rows.Count) - 1
+                For PrcRow As Int32 = 0 To PrcGrd.Rows.Count - 1
                     ' The current row is scrolled into view and selected so the grid shows which
                     ' file is being read.
                     PrcGrd.FirstDisplayedScrollingRowIndex = PrcRow
@@ -329,7 +329,7 @@ Namespace Global.MapWorks
                         Using CurTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                             Dim CurSpc As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
                             Dim ClsLay As New Dictionary(Of Byte, ObjectId)
-                            For ClsRow As Int32 = 0 To CInt(ClaGrd.RowCount) - 1
+                            For ClsRow As Int32 = 0 To ClaGrd.RowCount - 1
                                 If ClaGrd(0, ClsRow).Value = True Then
                                     Dim LayNam As String = CStr(ClaGrd(2, ClsRow).Value)
                                     Dim LayCol As String = CStr(ClaGrd(3, ClsRow).Value)

@@ -313,7 +313,7 @@ Public Class SurPlotAll
                     ElseIf DrwFac.Checked Then
                         ' Each triangle's vertices are reprojected separately, so a point shared
                         ' by several triangles is converted once per triangle.
-                        For Idx As Integer = 0 To CInt(TinHed.NumTri - 1)
+                        For Idx As Integer = 0 To TinHed.NumTri - 1
                             Dim Pt1 As Point3d = TinPts(TinLnk(Idx).Id1)
                             Dim Pt2 As Point3d = TinPts(TinLnk(Idx).Id2)
                             Dim Pt3 As Point3d = TinPts(TinLnk(Idx).Id3)
@@ -344,7 +344,7 @@ Public Class SurPlotAll
                     ElseIf DrwSdm.Checked Then
                         Dim VtxLst As New List(Of Point3d)
                         Dim VtxCol As New Int32Collection
-                        For Idx As Integer = 0 To CInt(TinHed.NumTri - 1)
+                        For Idx As Integer = 0 To TinHed.NumTri - 1
                             Dim VtxId0 As Integer
                             Dim VtxId1 As Integer
                             Dim VtxId2 As Integer

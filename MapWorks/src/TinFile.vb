@@ -1473,9 +1473,9 @@ Public Class TinFile
                     Dim TN3Pnt2 As Point3d
                     Dim TN3Pnt3 As Point3d
                     For LidTri As Integer = 0 To _TriLst.Count - 1
-                        TN3Pnt1 = _PntLst(_TriLst(CInt(LidTri)).Id1)
-                        TN3Pnt2 = _PntLst(_TriLst(CInt(LidTri)).Id2)
-                        TN3Pnt3 = _PntLst(_TriLst(CInt(LidTri)).Id3)
+                        TN3Pnt1 = _PntLst(_TriLst(LidTri).Id1)
+                        TN3Pnt2 = _PntLst(_TriLst(LidTri).Id2)
+                        TN3Pnt3 = _PntLst(_TriLst(LidTri).Id3)
                         Call TN3Wtr.WriteLine(String.Format(TN3Fmt, TN3Pnt1.Y, TN3Pnt1.X, TN3Pnt1.Z _
                                                          , TN3Pnt2.Y, TN3Pnt2.X, TN3Pnt2.Z _
                                                          , TN3Pnt3.Y, TN3Pnt3.X, TN3Pnt3.Z))
