@@ -367,7 +367,7 @@ Public Module GenBrowser
 
                     ' Manual calculation and screen updating off keep the cell loop from
                     ' recalculating and redrawing on each write.
-                    objApp.Calculation = -4135 : objApp.ScreenUpdating = False
+                    objApp.Calculation = xlCalculationManual : objApp.ScreenUpdating = False
 
                     ' Trim removes the non-breaking padding that came in with the pasted
                     ' cells. AutoFit then runs again because the columns narrow.
@@ -380,7 +380,7 @@ Public Module GenBrowser
                     objApp.Selection.Columns.AutoFit
                     objApp.Selection.Rows.AutoFit
 
-                    objApp.Calculation = -4105 : objApp.ScreenUpdating = True
+                    objApp.Calculation = xlCalculationAutomatic : objApp.ScreenUpdating = True
                 End If
                 ' Releasing the COM reference and collecting twice, once before and once after
                 ' finalizers run, lets Excel stop being held by this process.

@@ -344,9 +344,9 @@ Module AliCmdUtils
                     ' traced back to that alignment.
                     SupExtDatabase.RegAppAdd(SupExtDatabase.ActDbs, "DSMW_UPDATE")
                     Using RB As New ACDB.ResultBuffer
-                        RB.Add(New ACDB.TypedValue(1001, "DSMW_UPDATE"))
-                        RB.Add(New ACDB.TypedValue(1000, "SO1"))
-                        RB.Add(New ACDB.TypedValue(1005, AliInfo.HorOid.Handle))
+                        RB.Add(New ACDB.TypedValue(ACDB.DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))
+                        RB.Add(New ACDB.TypedValue(ACDB.DxfCode.ExtendedDataAsciiString, "SO1"))
+                        RB.Add(New ACDB.TypedValue(ACDB.DxfCode.ExtendedDataHandle, AliInfo.HorOid.Handle))
                         For Each BlcOid As ACDB.ObjectId In Oids
                             Dim BlcEnt As ACDB.Entity = BlcOid.GetObject(ACDB.OpenMode.ForWrite)
                             ' Assigning XData replaces only this application's data on the entity;
@@ -646,7 +646,7 @@ Module AliCmdUtils
                             Dim SelEnt As ACDB.Entity = SelOid.GetObject(ACDB.OpenMode.ForWrite)
                             ' A buffer holding only the application name removes that
                             ' application's XData and leaves other applications' data in place.
-                            SelEnt.XData = New ACDB.ResultBuffer(New ACDB.TypedValue(1001, "DSMW_CENREL"))
+                            SelEnt.XData = New ACDB.ResultBuffer(New ACDB.TypedValue(ACDB.DxfCode.ExtendedDataRegAppName, "DSMW_CENREL"))
                         Next
                         TR.Commit()
                     End Using

@@ -170,7 +170,7 @@ Friend Module Alignments
     Function GetDictionary() As Dictionary(Of String, ObjectId)
         Dim SpfDct As New SortedDictionary(Of String, ObjectId)
         Dim SrcLst As New List(Of TypedValue)
-        SrcLst.Add(New TypedValue(1001, "DSMW_CENTAG"))
+        SrcLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_CENTAG"))
         Dim SrcFlt As New SelectionFilter(SrcLst.ToArray)
         Dim PmtSsg As PromptSelectionResult = ActEdt.SelectAll(New SelectionFilter(SrcLst.ToArray))
         Dim GetDct As Dictionary(Of String, ObjectId)
@@ -311,7 +311,7 @@ Friend Module Alignments
 
         Dim NamLst As New List(Of String)
         Dim SrcLst As New List(Of TypedValue)
-        SrcLst.Add(New TypedValue(1001, "DSMW_CENTAG"))
+        SrcLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_CENTAG"))
         Dim SrcFlt As New SelectionFilter(SrcLst.ToArray)
         Dim PmtSsg As PromptSelectionResult = ActEdt.SelectAll(New SelectionFilter(SrcLst.ToArray))
 
@@ -338,7 +338,7 @@ Friend Module Alignments
 
             Dim SrcLst As New List(Of TypedValue)
             SrcLst.Add(New TypedValue(DxfCode.Start, "LWPOLYLINE"))
-            SrcLst.Add(New TypedValue(1001, "DSMW_CENTAG"))
+            SrcLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_CENTAG"))
             Dim SrcFlt As New SelectionFilter(SrcLst.ToArray)
             Dim PmtSsg As PromptSelectionResult = ActEdt.SelectAll(New SelectionFilter(SrcLst.ToArray))
 
@@ -470,7 +470,7 @@ Friend Module Alignments
 
         Dim FigLst As New Dictionary(Of String, ObjectId)(StringComparer.OrdinalIgnoreCase)
         Dim SrcLst As New List(Of TypedValue) : SrcLst.Add(New TypedValue(Autodesk.AutoCAD.DatabaseServices.DxfCode.Start, "POLYLINE,LWPOLYLINE"))
-        SrcLst.Add(New TypedValue(1001, "DSMW_CENREL")) : Dim SrcFlt As New SelectionFilter(SrcLst.ToArray)
+        SrcLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_CENREL")) : Dim SrcFlt As New SelectionFilter(SrcLst.ToArray)
         Dim SelSet As PromptSelectionResult = ActEdt.SelectAll(SrcFlt)
 
         If SelSet.Status = PromptStatus.OK Then
@@ -530,8 +530,8 @@ Friend Module Alignments
         SelectAlignments = New List(Of ObjectId)
 
         Dim srcLst As New List(Of TypedValue)
-        srcLst.Add(New TypedValue(0, "LWPOLYLINE"))
-        srcLst.Add(New TypedValue(1001, "DSMW_CENTAG"))
+        srcLst.Add(New TypedValue(DxfCode.Start, "LWPOLYLINE"))
+        srcLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_CENTAG"))
         Dim SrcFlt As New SelectionFilter(srcLst.ToArray)
         ' Only tagged lightweight polylines can be picked. A cancelled or empty selection gives an
         ' empty list.

@@ -27,7 +27,7 @@ Public Class DisOrdByLayer
                 Dim Curr As New List(Of String)(Itm.Value.Split(",", StringSplitOptions.None))
                 Using RezBuf As New ResultBuffer
                     For Each Lay As String In Curr
-                        RezBuf.Add(New TypedValue(1003, Lay))
+                        RezBuf.Add(New TypedValue(DxfCode.ExtendedDataLayerName, Lay))
                     Next
                     SupExtDatabase.XRecordSet(ActDbs, DicNam, XreKey, RezBuf)
                 End Using

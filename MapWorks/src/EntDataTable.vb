@@ -181,36 +181,36 @@ Public Class EntDataTable
 
                     Using rbf As New ResultBuffer
 
-                        rbf.Add(New TypedValue(1001, "DSMW_UPDATE"))        'Regapp
-                        rbf.Add(New TypedValue(1000, "LPT"))                'Indetifier string
-                        rbf.Add(New TypedValue(1000, "1.0"))                'Version
+                        rbf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))        'Regapp
+                        rbf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "LPT"))                'Indetifier string
+                        rbf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "1.0"))                'Version
 
-                        rbf.Add(New TypedValue(1000, DxfTyp.Text))          'DxfTyp of Table
+                        rbf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, DxfTyp.Text))          'DxfTyp of Table
 
                         ' The count must equal the number of strings added below, because loading
                         ' uses it to find the link fields that follow.
-                        rbf.Add(New TypedValue(1070, WrkGrd.RowCount))      'Number of column overrides
+                        rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger16, WrkGrd.RowCount))      'Number of column overrides
 
                         For rcnt = 0 To WrkGrd.Rows.Count - 1
                             Dim nam As String = WrkGrd.Item(0, rcnt).Value
                             Dim typ As String = WrkGrd.Item(1, rcnt).Value
                             Dim dec As String = WrkGrd.Item(2, rcnt).Value
                             Dim src As String = WrkGrd.Item(3, rcnt).Value
-                            rbf.Add(New TypedValue(1000, nam & "|" & typ & "|" & dec & "|" & src))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, nam & "|" & typ & "|" & dec & "|" & src))
                         Next
 
                         If LnkAll.Checked Then
-                            rbf.Add(New TypedValue(1071, 0))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, 0))
                             ' Every link type writes a 1071 and a 1005 value, so the record always
                             ' ends at the same offsets that loading expects.
-                            rbf.Add(New TypedValue(1005, New Handle))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataHandle, New Handle))
                         ElseIf LnkGrp.Checked Then
-                            rbf.Add(New TypedValue(1071, 1))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, 1))
                             ' Throws KeyNotFoundException if LnkNam.Text is not a key of GrpDic.
-                            rbf.Add(New TypedValue(1005, GrpDic(CType(LnkNam.Text, String)).HandleString))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataHandle, GrpDic(LnkNam.Text).HandleString))
                         ElseIf LnkLay.Checked Then
-                            rbf.Add(New TypedValue(1071, 2))
-                            rbf.Add(New TypedValue(1005, LayDic(CType(LnkNam.Text, String)).HandleString))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataInteger32, 2))
+                            rbf.Add(New TypedValue(DxfCode.ExtendedDataHandle, LayDic(LnkNam.Text).HandleString))
                         End If
 
                         tbl.XData = rbf

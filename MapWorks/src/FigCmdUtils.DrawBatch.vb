@@ -108,7 +108,7 @@ Partial Module FigCmdUtils
                             "ATTDEF," & "DIMENSION," & "INSERT," & "LEADER," & "MULTILEADER," &
                             "MTEXT," & "TEXT," & "TOLERANCE"))
                 ' Group code 410 limits the selection to the current layout tab.
-                plst1.Add(New TypedValue(410, Application.GetSystemVariable("CTAB")))
+                plst1.Add(New TypedValue(CInt(DxfCode.LayoutName), Application.GetSystemVariable("CTAB")))
                 Dim filx1 As New SelectionFilter(plst1.ToArray)
                 Dim sel1 As PromptSelectionResult = ActEdt().GetSelection(filx1)
                 If (sel1.Status = PromptStatus.OK) Then

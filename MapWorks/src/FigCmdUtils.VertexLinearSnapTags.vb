@@ -431,7 +431,7 @@ Partial Module FigCmdUtils
                   tagFilters.Add(New TypedValue(DxfCode.Start, "MTEXT"))
                   ' Group code 1001 restricts the selection to MText carrying this command's
                   ' xdata.
-                  tagFilters.Add(New TypedValue(1001, g_s_XDAPPL))
+                  tagFilters.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, g_s_XDAPPL))
                   Dim tagFilter As New SelectionFilter(tagFilters.ToArray())
 
                   tagPsr = SupExtEditor.ActEdt().GetSelection(tagFilter)
@@ -454,7 +454,7 @@ Partial Module FigCmdUtils
                   Dim tagFilters As New List(Of TypedValue)
 
                   tagFilters.Add(New TypedValue(DxfCode.Start, "MTEXT"))
-                  tagFilters.Add(New TypedValue(1001, g_s_XDAPPL))
+                  tagFilters.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, g_s_XDAPPL))
                   Dim tagFilter As New SelectionFilter(tagFilters.ToArray())
 
                   tagPsr = SupExtEditor.ActEdt().GetSelection(tagFilter)

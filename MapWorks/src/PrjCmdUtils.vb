@@ -154,10 +154,10 @@ Public Module PrjCmdUtils
                                 ' Layout: 1001 app name, then 1000 strings "AC1", system code and
                                 ' template. The Update branch writes the same four values, so keep
                                 ' both in step.
-                                ResBuf.Add(New TypedValue(1001, "DSMW_UPDATE"))
-                                ResBuf.Add(New TypedValue(1000, "AC1"))
-                                ResBuf.Add(New TypedValue(1000, PrjCod))
-                                ResBuf.Add(New TypedValue(1000, AltTpl))
+                                ResBuf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))
+                                ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "AC1"))
+                                ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, PrjCod))
+                                ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, AltTpl))
                                 ' Assigning XData replaces this application's xdata on the entity;
                                 ' xdata of other applications stays.
                                 GeoMrk.XData = ResBuf
@@ -197,10 +197,10 @@ Public Module PrjCmdUtils
                                 ' Add Attributes
                                 Dim GeoMrk As Entity = GeoTrn.GetObject(GeoId, OpenMode.ForWrite)
                                 Using ResBuf As ResultBuffer = New ResultBuffer
-                                    ResBuf.Add(New TypedValue(1001, "DSMW_UPDATE"))
-                                    ResBuf.Add(New TypedValue(1000, "AC1"))
-                                    ResBuf.Add(New TypedValue(1000, PrjCod))
-                                    ResBuf.Add(New TypedValue(1000, AltTpl))
+                                    ResBuf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))
+                                    ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "AC1"))
+                                    ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, PrjCod))
+                                    ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, AltTpl))
                                     ' Overwrites each marker's stored system and template with the
                                     ' current registry settings.
                                     GeoMrk.XData = ResBuf
@@ -335,8 +335,8 @@ Public Module PrjCmdUtils
                                 ' Only "AC2" follows the app name, unlike the marker layout with
                                 ' its system and template. The per-system values are kept in the
                                 ' point's extended dictionary instead.
-                                ResBuf.Add(New TypedValue(1001, "DSMW_UPDATE"))
-                                ResBuf.Add(New TypedValue(1000, "AC2"))
+                                ResBuf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_UPDATE"))
+                                ResBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "AC2"))
                                 For Each EntId As ObjectId In RegLst
                                     Dim GeoMrk As Entity = EntId.GetObject(OpenMode.ForWrite)
                                     ' Every updated point gets the same two xdata values.

@@ -890,7 +890,7 @@ Public Class PrjLandXmlFile
 				SrcDes.Text = SrcDet.DesStr
 
 				If GenStrings.IsValid(SrcUni.Text) Then
-					SrcDes.Text += " " & ToCase(SrcUni.Text, CType(4, CaseMethod))
+					SrcDes.Text += " " & ToCase(SrcUni.Text, CaseMethod.Title)
 				End If
 
 				If GenStrings.IsValid(SrcDet.SysRef) Then
@@ -963,7 +963,7 @@ Public Class PrjLandXmlFile
 				TarNum.Text = CStr(TarDet.EpsCod)
 				TarDes.Text = TarDet.DesStr
 				If GenStrings.IsValid(TarUni.Text) Then
-					TarDes.Text += " " & ToCase(TarUni.Text, CType(4, CaseMethod))
+					TarDes.Text += " " & ToCase(TarUni.Text, CaseMethod.Title)
 				End If
 				If GenStrings.IsValid(TarDet.SysRef) Then
 					TarDes.Text += " / " & TarDet.SysRef

@@ -48,7 +48,7 @@ Public Class SecAutoLabel
                 CenBeg.Text = Format(AliInf.BegSta, AliStaFmt)
                 If HasAppId(ActDbs, SecTag) Then
                     Dim Lst As New List(Of TypedValue)
-                    Lst.Add(New TypedValue(1001, SecTag))
+                    Lst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, SecTag))
                     Dim Fil As New SelectionFilter(Lst.ToArray)
                     Dim Res As PromptSelectionResult = ActEdt.SelectAll(Fil)
                     If Res.Value IsNot Nothing Then

@@ -1037,13 +1037,13 @@ Module SecCmdUtils
                                                     ' "1.0", alignment name, series name, station, left
                                                     ' length with a leading minus, right length.
                                                     ' Example: "-4.00" and "6.00".
-                                                    xDatBuf.Add(New TypedValue(1001, "DSMW_SECSRC"))
-                                                    xDatBuf.Add(New TypedValue(1000, "1.0"))
-                                                    xDatBuf.Add(New TypedValue(1000, AliCol.AliNam))
-                                                    xDatBuf.Add(New TypedValue(1000, PtoRes.StringResult))
-                                                    xDatBuf.Add(New TypedValue(1000, curSec.ToString(MapDefault.AliStaFmt)))
-                                                    xDatBuf.Add(New TypedValue(1000, "-" & lftDel.ToString("0.00")))
-                                                    xDatBuf.Add(New TypedValue(1000, rgtDel.ToString("0.00")))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "DSMW_SECSRC"))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "1.0"))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, AliCol.AliNam))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, PtoRes.StringResult))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, curSec.ToString(MapDefault.AliStaFmt)))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, "-" & lftDel.ToString("0.00")))
+                                                    xDatBuf.Add(New TypedValue(DxfCode.ExtendedDataAsciiString, rgtDel.ToString("0.00")))
                                                     cur3dP.XData = xDatBuf
                                                 End Using
                                                 IsLin = True

@@ -125,7 +125,7 @@ Public Module SupExtColor
       ' 256.
       Select Case ColStr.ToUpper
         Case "BYBLOCK"
-          IndCol = 0
+          IndCol = ColorByBlock
         Case "RED"
           IndCol = 1
         Case "YELLOW"

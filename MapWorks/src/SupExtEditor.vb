@@ -1827,7 +1827,7 @@ Public Module SupExtEditor
             If WrkLst Is Nothing = False Then XdataDelete.AddRange(WrkLst.ToArray)
             Dim FltTyp As New List(Of TypedValue)
             ' Group code 1001 selects every entity carrying xdata under this application name.
-            FltTyp.Add(New TypedValue(1001, AppNam))
+            FltTyp.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, AppNam))
             Dim SelFlt As New SelectionFilter(FltTyp.ToArray)
             Dim SelRes As PromptSelectionResult = ActEdt.SelectAll(SelFlt)
             If Not SelRes.Value Is Nothing Then

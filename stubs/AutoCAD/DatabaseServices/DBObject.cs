@@ -78,7 +78,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
             if (l != null)
                 foreach (var tv in l)
                 {
-                    if (tv.TypeCode == (short)DxfCode.ExtendedDataRegAppName) r.Add(new List<TypedValue> { new TypedValue(1001, Convert.ToString(tv.Value)) });
+                    if (tv.TypeCode == (short)DxfCode.ExtendedDataRegAppName) r.Add(new List<TypedValue> { new TypedValue((int)DxfCode.ExtendedDataRegAppName, Convert.ToString(tv.Value)) });
                     else if (r.Count > 0) r[r.Count - 1].Add(tv);
                 }
             return r;

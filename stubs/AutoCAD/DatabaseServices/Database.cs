@@ -182,7 +182,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
                     if (o is BlockReference br) used.Add(br.btr.obj);
                     if (o is DBText t && t.style.obj != null) used.Add(t.style.obj);
                     if (o is MText m && m.style.obj != null) used.Add(m.style.obj);
-                    if (en.xdata != null) foreach (var tv in en.xdata) if (tv.TypeCode == 1001) { var ra = ((RegAppTable)RegAppTableId.obj); if (ra.Has((string)tv.Value)) used.Add(ra[(string)tv.Value].obj); }
+                    if (en.xdata != null) foreach (var tv in en.xdata) if (tv.TypeCode == (short)DxfCode.ExtendedDataRegAppName) { var ra = ((RegAppTable)RegAppTableId.obj); if (ra.Has((string)tv.Value)) used.Add(ra[(string)tv.Value].obj); }
                 }
                 if (o is LayerTableRecord l && l.ltype.obj != null) used.Add(l.ltype.obj);
             }

@@ -71,7 +71,7 @@ namespace Autodesk.AutoCAD.DatabaseServices
                         var r0 = (ObjectId)f.GetValue(x); var tgt = r0.obj?.db == this ? Home(r0.obj.owner.obj, to) : ObjectId.Null;
                         if (!tgt.IsNull) f.SetValue(x, CloneInto(r0, tgt, map, cloning));
                     }
-                if (en.xdata != null) foreach (var tv in en.xdata.Where(v => v.TypeCode == 1001)) { var ra = (RegAppTable)to.RegAppTableId.obj; if (!ra.Has((string)tv.Value)) ra.Add(new RegAppTableRecord { Name = (string)tv.Value }); }
+                if (en.xdata != null) foreach (var tv in en.xdata.Where(v => v.TypeCode == (short)DxfCode.ExtendedDataRegAppName)) { var ra = (RegAppTable)to.RegAppTableId.obj; if (!ra.Has((string)tv.Value)) ra.Add(new RegAppTableRecord { Name = (string)tv.Value }); }
                 r = owner is BlockTableRecord ob ? ob.AppendEntity(en) : to.Register(en, ownerId);
             }
             else if (owner is DBDictionary dd && o.owner.obj is DBDictionary sd) { var key = sd.NameAt(src); r = dd.Contains(key) && cloning != DuplicateRecordCloning.Replace ? dd.GetAt(key) : dd.SetAt(key, x); }

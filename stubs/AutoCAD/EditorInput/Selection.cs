@@ -154,7 +154,7 @@ namespace Autodesk.AutoCAD.EditorInput
                 case 1001:
                     if (ent.Hyperlinks.Count > 0) yield return "PE_URL"; // the host keeps hyperlinks as xdata of PE_URL
                     var xd = ent.XData;
-                    if (xd != null) foreach (TypedValue v in xd.AsArray()) if (v.TypeCode == 1001) yield return v.Value;
+                    if (xd != null) foreach (TypedValue v in xd.AsArray()) if (v.TypeCode == (short)DxfCode.ExtendedDataRegAppName) yield return v.Value;
                     break;
                 default:
                     var rb = ent.XData;
