@@ -145,10 +145,10 @@ Public Module GenColor
     ''' </summary>
     Public Function ToEarthABGR(SysCol As Color) As String
         Dim StrAlp As String = Right("00" & Hex(SysCol.A), 2)
-        Dim StrBlu As String = Right("00" & Hex(SysCol.R), 2)
+        Dim StrRed As String = Right("00" & Hex(SysCol.R), 2)
         Dim StrGrn As String = Right("00" & Hex(SysCol.G), 2)
-        Dim StrRed As String = Right("00" & Hex(SysCol.B), 2)
-        Return "#" & StrAlp & StrRed & StrGrn & StrBlu
+        Dim StrBlu As String = Right("00" & Hex(SysCol.B), 2)
+        Return "#" & StrAlp & StrBlu & StrGrn & StrRed
     End Function
 
     <Extension()> Public Function ToHexSix(ColVal As Color) As String

@@ -115,13 +115,13 @@ Public Module GenExcelFunc
     Public Function ExcelRowCol(ByVal CelAdr As String) As GenInteger.IntegerPair
 
         CelAdr = CelAdr.ToUpper()
-        Dim DidVal As String = ""
+        Dim LtrVal As String = ""
         Dim NumVal As String = ""
 
         For FltIdx As Integer = 0 To CelAdr.Length - 1
             Dim CelChr As String = CelAdr.Substring(FltIdx, 1)
             If Asc(CelChr) >= Asc("A") AndAlso Asc(CelChr) <= Asc("Z") Then
-                DidVal &= CelChr
+                LtrVal &= CelChr
             ElseIf Asc(CelChr) >= Asc("0") AndAlso Asc(CelChr) <= Asc("9") Then
                 NumVal &= CelChr
             End If
@@ -130,11 +130,11 @@ Public Module GenExcelFunc
         ExcelRowCol = New GenInteger.IntegerPair()
         ExcelRowCol.Item1 = GenStrings.ToInteger(NumVal)
 
-        If DidVal.Length = 1 Then
-            ExcelRowCol.Item2 = Asc(DidVal) - Asc("A") + 1
-        ElseIf DidVal.Length = 2 Then
-            Dim IntOne As Int32 = Asc(DidVal.Substring(0, 1)) - Asc("A") + 1
-            Dim IntTwo As Int32 = Asc(DidVal.Substring(1, 1)) - Asc("A") + 1
+        If LtrVal.Length = 1 Then
+            ExcelRowCol.Item2 = Asc(LtrVal) - Asc("A") + 1
+        ElseIf LtrVal.Length = 2 Then
+            Dim IntOne As Int32 = Asc(LtrVal.Substring(0, 1)) - Asc("A") + 1
+            Dim IntTwo As Int32 = Asc(LtrVal.Substring(1, 1)) - Asc("A") + 1
             ExcelRowCol.Item2 = ((IntOne * 26) + IntTwo)
         End If
 

@@ -20,19 +20,19 @@ Public Module GenFormat
         Dim AngVal As Double = AngleNormalize(Math.Abs(AngDbl))
         Dim Dgs As Integer = Fix(AngVal)
         Dim Mnts As Double = (AngVal - Dgs) * 60
-        ' Scds holds whole minutes and PrtScd the remaining seconds.
-        Dim Scds As Integer = Fix(Mnts)
-        Dim PrtScd As Double = (Mnts - Scds) * 60
+        ' MntInt holds whole minutes and PrtScd the remaining seconds.
+        Dim MntInt As Integer = Fix(Mnts)
+        Dim PrtScd As Double = (Mnts - MntInt) * 60
         Dim WrkInt As Integer = Fix(PrtScd)
         ' If the split leaves whole seconds at 60, they are carried into the next minute. In the
         ' same way, 60 minutes are carried into the next degree below.
         If WrkInt = 60 Then
             WrkInt = 0
             PrtScd -= 60
-            Scds += 1
+            MntInt += 1
         End If
-        If Scds = 60 Then
-            Scds = 0
+        If MntInt = 60 Then
+            MntInt = 0
             Mnts -= 60
             Dgs += 1
         End If
@@ -41,7 +41,7 @@ Public Module GenFormat
         Dim MntStr As String = ""
         Dim ScdStr As String = ""
         If Dgs < 100 Then DgsStr = Dgs.ToString("00") Else If Dgs >= 100 Then DgsStr = Dgs.ToString("000")
-        MntStr = Scds.ToString("00")
+        MntStr = MntInt.ToString("00")
         Dim Frmt = "00"
         If UsePre > 0 Then Frmt &= "." & StrDup(UsePre, "0")
         ScdStr = PrtScd.ToString(Frmt)

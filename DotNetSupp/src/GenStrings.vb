@@ -1174,8 +1174,8 @@ Public Module GenStrings
   Public Sub Merge(ByRef WrkLst As List(Of String), AddLst As List(Of String), Optional AllDup As Boolean = False)
     If AddLst.Count > 0 Then
       If Not AllDup Then
-        For Each DnaStr As String In AddLst
-          If Not Contains(WrkLst, DnaStr, True) Then WrkLst.Add(DnaStr)
+        For Each AddStr As String In AddLst
+          If Not Contains(WrkLst, AddStr, True) Then WrkLst.Add(AddStr)
         Next
       Else
         WrkLst.AddRange(AddLst.ToArray)

@@ -151,15 +151,15 @@ Public Class GenVectFont
 #Region "Public Methods"
 	Public Sub BuildOutline(ByVal TxtStr As String)
 		If GenStrings.IsValid(TxtStr) Then
-			Dim MvrAmt As Double = 0
+			Dim FntHgt As Double = 0
 			Dim BldCol As New List(Of List(Of PointX))
 			Using TmpGrf As New GraphicsPath
 				' Measures a capital H at _FntRes to get the cap height in path units; HgtFac maps
 				' it onto Height. If H is 100 units tall and Height is 2.5, HgtFac is 0.025.
 				TmpGrf.AddString("H", _FntObj.FontFamily, CInt(_FntObj.Style), _FntRes, New Point(0, 0), StringFormat.GenericTypographic)
-				MvrAmt = TmpGrf.GetBounds.Height
+				FntHgt = TmpGrf.GetBounds.Height
 			End Using
-			Dim HgtFac As Double = _ResHgt / MvrAmt
+			Dim HgtFac As Double = _ResHgt / FntHgt
 			' The two-character sequence \P marks a paragraph break, so it becomes a real newline
 			' before layout.
 			TxtStr = TxtStr.Replace("\P", Environment.NewLine)

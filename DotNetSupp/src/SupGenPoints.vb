@@ -287,7 +287,7 @@ Public Module SupGenPoints
                         ' ** The twisting or shifting of the points is common to polygon, not polyline
                         Dim NxtPos As UInteger
                         Dim CurXAr As Double
-                        Dim TenAre As Double
+                        Dim SixAre As Double
                         Dim CenXFC, CenYFC, CenZFC As Double
 
                         For CurPos As Integer = 0 To TmpPts.Count - 1
@@ -307,7 +307,7 @@ Public Module SupGenPoints
                         Next CurPos
 
                         ' ** Do the remaining calculations on center
-                        TenAre = 6.0 * CurArea
+                        SixAre = 6.0 * CurArea
                         ' AreaX is minus half the cross-product sum, so the quotient is always the
                         ' negated shifted centroid, whatever the orientation. For a simple polygon
                         ' the shifted X is not negative, so the test below restores the sign.
@@ -315,9 +315,9 @@ Public Module SupGenPoints
                         ' origin, CurArea is -1, and CenXFC sums to 3. Then 3 / -6 = -0.5, which
                         ' is flipped to 0.5 and moved back to 10.5. A zero-area chain makes SixAre
                         ' 0, so the results become NaN or infinity.
-                        CenYFC /= TenAre
-                        CenXFC /= TenAre
-                        CenZFC /= TenAre
+                        CenYFC /= SixAre
+                        CenXFC /= SixAre
+                        CenZFC /= SixAre
 
                         ' ** The area obtained was negative meaning the points were probably oriented clockwise
                         If CenXFC < 0 Then

@@ -485,7 +485,7 @@ Partial Public Class AppCommand
     ''' </summary>
     <CommandMethod("ParDetRep")> Public Shared Sub ParDetRep()
         Const CmdNam As String = "ParDetRep"                                    '×Command name
-        Dim ParLst As Boolean                                                   '×Parcel list
+        Dim HasPar As Boolean                                                   '×Has parcels
         If Not AppSupport.VersionValid() Then Exit Sub                          '×Valid Version?
         ' The parcel count is read with a transaction open on the active drawing's database. The
         ' transaction is closed again before the dialog is shown, so the report dialog does not
@@ -493,7 +493,7 @@ Partial Public Class AppCommand
         Using Trx As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction() '×Use transaction
             ' Only whether at least one parcel exists is kept. No list or count is passed to the
             ' dialog from here.
-            ParLst = (Parcels.List.Count > 0)                                   '×Fill parcel list
+            HasPar = (Parcels.List.Count > 0)                                   '×Any parcels?
             ' Nothing is changed inside the transaction. Committing it, rather than letting Using
             ' dispose it uncommitted, is the usual AutoCAD practice, because aborting costs more
             ' than committing.
@@ -501,14 +501,14 @@ Partial Public Class AppCommand
         End Using                                                               '×End using
         ' With zero parcels a message box appears and no dialog is created. ParDetReport is only
         ' built when the active drawing has at least one parcel.
-        If ParLst Then                                                          '×→have parcels
+        If HasPar Then                                                          '×→have parcels
             Dim DlgBox As New ParDetReport                                      '×  Create dialog
             Application.ShowModalDialog(DlgBox)                                 '×  Show modal
         Else                                                                    '×Else
             ' The message box blocks until the user dismisses it. Unlike the drawing-system guard
             ' in the image commands, this message goes to a dialog, not the command line.
             MsgBox("No Parcels Defined", MsgBoxStyle.Exclamation, "MapWorks")   '×  Complain
-        End If                                                                  '×End parcel list check
+        End If                                                                  '×End parcel check
     End Sub
 
     ''' <summary>
@@ -566,23 +566,23 @@ Partial Public Class AppCommand
     ''' </summary>
     <CommandMethod("ParSumRep")> Public Shared Sub ParSumRep()
         Const CmdNam As String = "ParSumRep"                                    '×Command name
-        Dim ParLst As Boolean                                                   '×Parcel list
+        Dim HasPar As Boolean                                                   '×Has parcels
         If Not AppSupport.VersionValid() Then Exit Sub                          '×Valid Version?
         ' Same check as ParDetRep: the transaction is only open long enough to read whether any
         ' parcels exist, and it is closed before the dialog opens.
         Using Trx As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction() '×Use transaction
-            ParLst = (Parcels.List.Count > 0)                                   '×Fill parcel list
+            HasPar = (Parcels.List.Count > 0)                                   '×Any parcels?
             ' Read-only transaction, committed for the same reason as in ParDetRep.
             Trx.Commit()                                                        '×Commit
         End Using                                                               '×End using
         ' ParSumReport opens only when at least one parcel exists. Otherwise the same message box
         ' as ParDetRep appears.
-        If ParLst Then                                                          '×→have parcels
+        If HasPar Then                                                          '×→have parcels
             Dim DlgBox As New ParSumReport                                      '×  Create dialog
             Application.ShowModalDialog(DlgBox)                                 '×  Show modal
         Else                                                                    '×Else
             MsgBox("No Parcels Defined", MsgBoxStyle.Exclamation, "MapWorks")   '×  Complain
-        End If                                                                  '×End parcel list check
+        End If                                                                  '×End parcel check
     End Sub
 
     ''' <summary>

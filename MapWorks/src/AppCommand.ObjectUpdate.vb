@@ -105,22 +105,22 @@ Partial Public Class AppCommand
                 ' The label point takes the mean Z of the station and offset points.
                 Dim AvgZ As Double = (StnPnt.Z + OfsPnt.Z) / 2.0
                 Dim LabPnt As New Point3d(StnPnt.X + ColBlkOfsPntX, StnPnt.Y + ColBlkOfsPntY, AvgZ)
-                Using Geeks As New ExtCurveX(StnPnt, LabPnt, OfsPnt)
+                Using CrvAtr As New ExtCurveX(StnPnt, LabPnt, OfsPnt)
                     ' The label offset is divided by the block scale so the text is placed in
                     ' definition units. For example, LabPnt X = 5 on a block scaled 2.5 becomes 2.
                     Dim DefPnt As Point3d = New Point3d(ColBlkOfsPntX / V2OfsBlk.ScaleFactors.X,
                                                         GenStrings.ToDouble(ColBlkProps("LabPnt Y")) / V2OfsBlk.ScaleFactors.Y, V2OfsBlk.Position.Z)
-                    Dim LabRel As Point3d = New Point3d((Geeks.CenPnt.X - StnPnt.X) / V2OfsBlk.ScaleFactors.X,
-                                                        (Geeks.CenPnt.Y - StnPnt.Y) / V2OfsBlk.ScaleFactors.Y, V2OfsBlk.Position.Z)
+                    Dim LabRel As Point3d = New Point3d((CrvAtr.CenPnt.X - StnPnt.X) / V2OfsBlk.ScaleFactors.X,
+                                                        (CrvAtr.CenPnt.Y - StnPnt.Y) / V2OfsBlk.ScaleFactors.Y, V2OfsBlk.Position.Z)
                     Dim BlkDefId As ObjectId = V2OfsBlk.BlockTableRecord
                     Dim DefRec As BlockTableRecord = BlkDefId.GetObject(OpenMode.ForWrite)
                     ' Only DBText is removed from the definition. Its other geometry is kept, and
                     ' every reference to this definition shows the regenerated labels.
                     SupExtBlockRec.EmptyContents(DefRec, New List(Of String)({"DBText"}), False)
                     Dim LblCtl As New List(Of DBText)
-                    Dim LblTop As String = MapCommon.CrvTplEval(Geeks, MapDefault.LblCrvTop)
+                    Dim LblTop As String = MapCommon.CrvTplEval(CrvAtr, MapDefault.LblCrvTop)
                     LblCtl.AddRange(MapCommon.TextRadial(LblTop, LabRel, DefPnt, "", 1, 1, False).ToArray)
-                    Dim LblBot As String = MapCommon.CrvTplEval(Geeks, MapDefault.LblCrvBot)
+                    Dim LblBot As String = MapCommon.CrvTplEval(CrvAtr, MapDefault.LblCrvBot)
                     LblCtl.AddRange(MapCommon.TextRadial(LblBot, LabRel, DefPnt, "", 1, 2, False).ToArray)
                     For Each Txt As DBText In LblCtl
                         DefRec.AppendEntity(Txt)
@@ -407,9 +407,9 @@ Partial Public Class AppCommand
                     MemIdx += 3
                 Next
             Case "FL1"
-                Dim FlwFmp As Long = Integer.Parse(ObjResBuf(2).Value.ToString, Globalization.NumberStyles.HexNumber)
+                Dim FlwHnd As Long = Integer.Parse(ObjResBuf(2).Value.ToString, Globalization.NumberStyles.HexNumber)
                 ' Refreshes the object whose hex handle is stored in item 2, instead of this one.
-                ObjectUpdate(SupExtDatabase.ActDbs.GetObjectId(False, New Handle(FlwFmp), 0))
+                ObjectUpdate(SupExtDatabase.ActDbs.GetObjectId(False, New Handle(FlwHnd), 0))
             Case "FU1"
                 If TypeOf NewEnt Is BlockReference Then
                     Using BlkRef As BlockReference = NewEnt
@@ -1004,8 +1004,8 @@ Partial Public Class AppCommand
                 End If
                 If Not NewTxt Then
                     SupExtBlockRec.EmptyContents(DefRec, Nothing, False)
-                    Dim TxtMon As ObjectId = SupExtBlockRec.AddMtext(DefRec, New Point3d, 0, AttachmentPoint.TopLeft, ParDrw.DrwStr)
-                    Dim NewMtx As MText = TxtMon.GetObject(OpenMode.ForWrite)
+                    Dim TxtOid As ObjectId = SupExtBlockRec.AddMtext(DefRec, New Point3d, 0, AttachmentPoint.TopLeft, ParDrw.DrwStr)
+                    Dim NewMtx As MText = TxtOid.GetObject(OpenMode.ForWrite)
                     NewMtx.TextHeight = ParDrw.TxtHgt
                     NewMtx.TextStyleId = ParDrw.TxtSty
                     SupExtEntity.Update(BlkRfc)

@@ -69,13 +69,13 @@ Public Class AppXmlImport
             End If
 
             'Fetch the creating application
-            Dim dum As String = ""
+            Dim apd As String = ""
             Dim xml As String = ""
             ' The file must contain an Application element. Its desc is used later to pick how
             ' plan feature arcs are read.
             With nam.SelectNodes(".//lx:Application", man)(0)
                 If .Attributes.Count > 0 Then
-                    dum = SupExtXmlFile.TryFetch(.Attributes, "desc", "")
+                    apd = SupExtXmlFile.TryFetch(.Attributes, "desc", "")
                     xml = SupExtXmlFile.TryFetch(.Attributes, "version", "")
 
                 End If
@@ -386,7 +386,7 @@ Public Class AppXmlImport
             'Import Parcels
             If ParTog.Checked Then
                 Dim ups As List(Of String) = Parcels.List()
-                Dim typs As List(Of String) = GenStrings.ToUpper(ups)
+                Dim pup As List(Of String) = GenStrings.ToUpper(ups)
                 Dim plid As ObjectId = LayerAdd(ActDbs, ParLay.Text, -1)
                 Dim prs As XmlNodeList = nam.SelectNodes(".//lx:Parcels", man)
                 For Each prc As XmlNode In prs
@@ -467,7 +467,7 @@ Public Class AppXmlImport
                         Dim prn As String = pcl.Attributes.GetNamedItem("name").Value
                         ' The collection name and a space are put in front; collection "Lots" with
                         ' parcel "12" gives "Lots 12".
-                        prn = $"{sts} " & IIf(typs.Contains(prn.ToUpper), GenDateTime.DateTimeKey(Nothing), prn)
+                        prn = $"{sts} " & IIf(pup.Contains(prn.ToUpper), GenDateTime.DateTimeKey(Nothing), prn)
                         Dim dsc As String = SupExtXmlFile.TryFetch(pcl.Attributes, "desc", "")
                         Parcels.AddByName(prn, dsc)
                         Parcels.ObjectAdd(prn, py3.ObjectId)
@@ -483,7 +483,7 @@ Public Class AppXmlImport
                         ms.AppendEntity(mt2)
                         tr.AddNewlyCreatedDBObject(mt2, True)
                         Parcels.ObjectAdd(prn, mt2.ObjectId)
-                        typs.Add(prn.ToUpper)
+                        pup.Add(prn.ToUpper)
 
                     Next
 
@@ -511,7 +511,7 @@ Public Class AppXmlImport
                             If fp.Name = "Curve" Then
                                 ' For files whose Application desc is "Civil 3D", the sign comes
                                 ' from BulgeFactor itself and rot is not read.
-                                If dum = "Civil 3D" Then
+                                If apd = "Civil 3D" Then
                                     Dim cen As Point3d = Str2P3D(fp.SelectNodes(".//lx:Center", man)(0).InnerText, "NE")
                                     blg = BulgeFactor(New CircularArc3d(p1, cen, p2))
                                 Else

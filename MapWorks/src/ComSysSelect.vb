@@ -175,22 +175,22 @@ Public Class ComSysSelect
     Private Sub UniLst_SelectedIndexChanged(sender As Object, e As EventArgs) Handles UniLst.SelectedIndexChanged
         If CatLst.SelectedIndex > -1 Then
             WrkGrd.SuspendLayout()
-            Dim NewYin As Integer = -1
+            Dim FstRow As Integer = -1
             If GenStrings.IsValid(UniLst.Text) Then
                 For R1 As Integer = 0 To WrkGrd.RowCount - 1
                     ' FstRow records the first row left visible, so it can be scrolled to and
                     ' selected.
                     WrkGrd.Rows(R1).Visible = (WrkGrd.Rows(R1).Tag = UniLst.Text)
-                    If NewYin = -1 AndAlso WrkGrd.Rows(R1).Visible = True Then NewYin = R1
+                    If FstRow = -1 AndAlso WrkGrd.Rows(R1).Visible = True Then FstRow = R1
                 Next
             Else
                 For R1 As Integer = 0 To WrkGrd.RowCount - 1
                     WrkGrd.Rows(R1).Visible = True
                 Next
-                NewYin = 0
+                FstRow = 0
             End If
-            WrkGrd.FirstDisplayedScrollingRowIndex = NewYin
-            WrkGrd.Rows(NewYin).Selected = True
+            WrkGrd.FirstDisplayedScrollingRowIndex = FstRow
+            WrkGrd.Rows(FstRow).Selected = True
             WrkGrd.ResumeLayout()
         Else
             ' With no category there are no rows to filter, so the unit choice is cleared.

@@ -218,22 +218,22 @@ Public Class ComWebElev
                     ' rows step downward.
                     Dim rltHgt As Double = (rltWld.Y - rltEst.Y) / DotNetSupp.GenInteger.ToDouble(imgTil.Height)
                     Dim vatPnt As New Point3d
-                    Dim vatHgt As Double = 0.0 : Dim cldHgt As Double = 0.0
+                    Dim vatHgt As Double = 0.0 : Dim cldEas As Double = 0.0
                     Dim useRlt As Double = rltWld.Y
-                    For yMax As Integer = 0 To imgTil.Height - 1
-                        cldHgt = rltWld.X
-                        For xMax As Integer = 0 To imgTil.Width - 1
-                            Dim cldCol As Drawing.Color = imgTil.GetPixel(xMax, yMax)
+                    For yPix As Integer = 0 To imgTil.Height - 1
+                        cldEas = rltWld.X
+                        For xPix As Integer = 0 To imgTil.Width - 1
+                            Dim cldCol As Drawing.Color = imgTil.GetPixel(xPix, yPix)
                             ' Terrarium encoding is R*256 + G + B/256 - 32768. For example, R=128,
                             ' G=10, B=128 gives 10.5.
                             vatHgt = (cldCol.R * 256 + cldCol.G) + (cldCol.B / 256) - 32768
-                            vatPnt = New Point3d(cldHgt, useRlt, vatHgt)
+                            vatPnt = New Point3d(cldEas, useRlt, vatHgt)
                             ' Edge tiles reach past the requested extents, so pixels outside them
                             ' are dropped.
                             If GeoExt.Encloses(vatPnt, True) = True Then
-                                RtnLst.Add(New Point3d(cldHgt, useRlt, vatHgt))
+                                RtnLst.Add(New Point3d(cldEas, useRlt, vatHgt))
                             End If
-                            cldHgt += rltSiz
+                            cldEas += rltSiz
                         Next
                         useRlt -= rltHgt
                     Next

@@ -943,17 +943,17 @@ Module DrwCmdUtils
                                     Next
                                     'Look For Perfect Intersect With Half Way Point
                                     Dim pAnt As Point3d = Nothing
-                                    Dim bGroof As Boolean = False
+                                    Dim bFound As Boolean = False
                                     For Each oSeg As Segment In SpLs2
                                         For a As Integer = 0 To pLs.Count - 2
                                             If ExtMath.PntIntDirDir(oSeg.BegPnt, oSeg.EndPnt, pLs.Item(a), pLs.Item(a + 1), pAnt) > 0 Then
                                                 'Test Against Ending Half Way Point
                                                 If pAnt.FuzzEquals(oSeg.BegPnt.HalfWayTo(oSeg.EndPnt), True) Then
-                                                    pntV = pntI : bGroof = True : Exit For
+                                                    pntV = pntI : bFound = True : Exit For
                                                 End If
                                             End If
                                         Next
-                                        If bGroof = True Then Exit For
+                                        If bFound = True Then Exit For
                                     Next
                                     If pntV IsNot Nothing Then
                                         Exit For

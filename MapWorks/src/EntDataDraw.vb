@@ -46,11 +46,11 @@ Public Class EntDataDraw
                     EchoString(ActEdt, "DS> Removing Old Objects ... ", False)
                     DoEvents()
                     Dim SesLst As New List(Of Acdb.ObjectId)(Pmt.Value.GetObjectIds)
-                    For Each Foo As Acdb.ObjectId In SesLst
-                        Dim Ent As Acdb.Entity = Foo.GetObject(Acdb.OpenMode.ForWrite)
+                    For Each SesOid As Acdb.ObjectId In SesLst
+                        Dim Ent As Acdb.Entity = SesOid.GetObject(Acdb.OpenMode.ForWrite)
                         ' A tagged lightweight polyline keeps its geometry and loses only this
                         ' application's xdata. Every other tagged entity is erased.
-                        If Foo.ObjectClass.Name = "AcDbPolyline" Then
+                        If SesOid.ObjectClass.Name = "AcDbPolyline" Then
                             If Ent.GetXDataForApplication(AppNam) IsNot Nothing Then
                                 Using XBuf As New Acdb.ResultBuffer
                                     XBuf.Add(New Acdb.TypedValue(Acdb.DxfCode.ExtendedDataRegAppName, AppNam))

@@ -62,7 +62,7 @@ Partial Module FigCmdUtils
         Dim osplst As New List(Of ObjectId)
 
         '
-        Dim elvdft As Double = MapDefault.GenMidOrd
+        Dim arcord As Double = MapDefault.GenMidOrd
         '
         'Modify Registry
         '
@@ -96,7 +96,7 @@ Partial Module FigCmdUtils
 
                             lstfig.Add(New Vertex3d(arcsrc.StartPoint))
 
-                            For Each pntpnt As Point3d In arcsrc.Points(elvdft)
+                            For Each pntpnt As Point3d In arcsrc.Points(arcord)
 
                                 lstfig.Add(New Vertex3d(pntpnt))
 

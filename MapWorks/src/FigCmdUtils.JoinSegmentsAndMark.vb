@@ -241,12 +241,12 @@ Partial Module FigCmdUtils
                         ' point of the current run. Matching needs exact X and Y equality with no
                         ' tolerance, and Z is ignored.
                         arrPnts3dFul.Sort(AddressOf SupExtPoint3d.Point3dByXY)
-                        Dim varIdeImj As Integer = 0
+                        Dim varIdeFst As Integer = 0
                         Dim varIdeCur As Integer = 0
                         For varIdeNer As Integer = 1 To arrPnts3dFul.Count - 1
                             Dim blnMat As Boolean = False
-                            If arrPnts3dFul(varIdeNer).X = arrPnts3dFul(varIdeImj).X Then
-                                If arrPnts3dFul(varIdeNer).Y = arrPnts3dFul(varIdeImj).Y Then blnMat = True
+                            If arrPnts3dFul(varIdeNer).X = arrPnts3dFul(varIdeFst).X Then
+                                If arrPnts3dFul(varIdeNer).Y = arrPnts3dFul(varIdeFst).Y Then blnMat = True
                             End If
                             If blnMat = True Then
                                 varIdeCur += 1
@@ -254,12 +254,12 @@ Partial Module FigCmdUtils
                                 ' One marker is placed per run of coincident points, using the
                                 ' first point of the run. For example, (0,0,5), (0,0,7), (1,1,0)
                                 ' yields a single marker at (0,0,5).
-                                If varIdeCur > 0 Then arrPnts.Add(arrPnts3dFul(varIdeImj))
-                                varIdeImj = varIdeNer
+                                If varIdeCur > 0 Then arrPnts.Add(arrPnts3dFul(varIdeFst))
+                                varIdeFst = varIdeNer
                                 varIdeCur = 0
                             End If
                         Next
-                        If varIdeCur > 0 Then arrPnts.Add(arrPnts3dFul(varIdeImj))
+                        If varIdeCur > 0 Then arrPnts.Add(arrPnts3dFul(varIdeFst))
                     Case "Elevation"
                         Dim oElvOpt As New PromptDoubleOptions(vbCrLf & "DS> Elevation:")
                         Dim oElvRes As PromptDoubleResult = ActEdt.GetDouble(oElvOpt)

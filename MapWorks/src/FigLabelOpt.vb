@@ -132,9 +132,9 @@ Public Class FigLabelOpt
         Dim iniClrMax As Color = RngMax.BackColor
         ' The channel deltas are Integer because the max color may be darker than the min, which
         ' makes them negative.
-        Dim dblClrRed As Integer = CInt(iniClrMax.R) - CInt(iniClrMin.R)
-        Dim dblClrGrn As Integer = CInt(iniClrMax.G) - CInt(iniClrMin.G)
-        Dim dblClrBlu As Integer = CInt(iniClrMax.B) - CInt(iniClrMin.B)
+        Dim intClrRed As Integer = CInt(iniClrMax.R) - CInt(iniClrMin.R)
+        Dim intClrGrn As Integer = CInt(iniClrMax.G) - CInt(iniClrMin.G)
+        Dim intClrBlu As Integer = CInt(iniClrMax.B) - CInt(iniClrMin.B)
 
         Dim intRowCnt As Integer = CType((dblMax - dblMin) / dblInt + 1, Integer)
 
@@ -149,9 +149,9 @@ Public Class FigLabelOpt
             Dim dblProg As Double = If(dblMax = dblMin, 0, (dblVal - dblMin) / (dblMax - dblMin))
 
             WrkGrd.Item(0, newRow).Value = dblVal.ToString("f2")
-            WrkGrd.Item(1, newRow).Value = CType(iniClrMin.R + (dblClrRed * dblProg), Integer)
-            WrkGrd.Item(2, newRow).Value = CType(iniClrMin.G + (dblClrGrn * dblProg), Integer)
-            WrkGrd.Item(3, newRow).Value = CType(iniClrMin.B + (dblClrBlu * dblProg), Integer)
+            WrkGrd.Item(1, newRow).Value = CType(iniClrMin.R + (intClrRed * dblProg), Integer)
+            WrkGrd.Item(2, newRow).Value = CType(iniClrMin.G + (intClrGrn * dblProg), Integer)
+            WrkGrd.Item(3, newRow).Value = CType(iniClrMin.B + (intClrBlu * dblProg), Integer)
             GenerateSample(newRow)
 
         Next

@@ -137,16 +137,16 @@ Public Module GenFigures
 
                         Dim ChdLen As Double = Distance(BegPnt, EndPnt)
                         Dim SecLen As Double = Distance(HfwPnt, MidPnt)
-                        Dim Incng As Double = SecLen / (ChdLen / 2)
+                        Dim BlgVal As Double = SecLen / (ChdLen / 2)
 
                         ' The estimate is an unsigned length. When the mid point lies on the
                         ' negative side of the chord, it goes through GenDouble.Inverted so the
                         ' bend direction is kept.
                         If WhichSide(MidPnt, BegPnt, EndPnt) < 0 Then
-                            Incng = GenDouble.Inverted(Incng)
+                            BlgVal = GenDouble.Inverted(BlgVal)
                         End If
 
-                        FigLst(Idx).Bulge = Incng
+                        FigLst(Idx).Bulge = BlgVal
                     Next
                     End If
 
@@ -625,7 +625,7 @@ Public Module GenFigures
 
                 Dim ChkDst As Double = Double.MaxValue
                 Dim NewDst As Double = 0
-                Dim NewQcn As String = ""
+                Dim EndPai As String = ""
 
                 ' Of the four end pairings, the shortest within MaxGap wins, and on ties the
                 ' earlier test wins. The reversals below always bring the pair to new end joined
@@ -633,29 +633,29 @@ Public Module GenFigures
                 NewDst = Distance(CurOvr, AddCrd)
                 If NewDst < ChkDst AndAlso NewDst <= MaxGap Then
                     ChkDst = NewDst
-                    NewQcn = "EB"
+                    EndPai = "EB"
                 End If
 
                 NewDst = Distance(CurOvr, AddOvr)
                 If NewDst < ChkDst AndAlso NewDst <= MaxGap Then
                     ChkDst = NewDst
-                    NewQcn = "EE"
+                    EndPai = "EE"
                 End If
 
                 NewDst = Distance(CurCrd, AddCrd)
                 If NewDst < ChkDst AndAlso NewDst <= MaxGap Then
                     ChkDst = NewDst
-                    NewQcn = "BB"
+                    EndPai = "BB"
                 End If
 
                 NewDst = Distance(CurCrd, AddOvr)
                 If NewDst < ChkDst AndAlso NewDst <= MaxGap Then
                     ChkDst = NewDst
-                    NewQcn = "BE"
+                    EndPai = "BE"
                 End If
 
-                If GenStrings.IsValid(NewQcn) Then
-                    Select Case NewQcn
+                If GenStrings.IsValid(EndPai) Then
+                    Select Case EndPai
                         Case "EB"
                         Case "EE"
                             Vertex3dList.ReverseSegs(AddFig)

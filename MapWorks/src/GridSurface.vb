@@ -1424,12 +1424,12 @@ Public Class GridSurface
   Public Function Volume(CmpGrd As GridSurface) As Triangulation.VolResults
     Volume = New Triangulation.VolResults
     'Determine if the two surfaces may be compared
-    Dim StackTargetingPack As Extents2d = SupExtExtents3d.To2D(_ExtBox)
-    Dim ExtentsTo2D As Extents2d = SupExtExtents3d.To2D(CmpGrd.Extents)
+    Dim GrdExt As Extents2d = SupExtExtents3d.To2D(_ExtBox)
+    Dim CmpExt As Extents2d = SupExtExtents3d.To2D(CmpGrd.Extents)
     ' Only the 2D extents are compared. CmpGrd is indexed by this grid's row and column, so it
     ' must also have the same cell counts and sizes. When the extents differ, the new result is
     ' returned without ValRes being set.
-    If StackTargetingPack.Equals(ExtentsTo2D) Then
+    If GrdExt.Equals(CmpExt) Then
       'Compare the two surfaces
       'Calculate the area of each grid tesseweq
       Dim AreTri As Double = _CelWid * _CelHgt

@@ -377,10 +377,10 @@ Public Class ImgSymPlace
             ' "17" gives 18, 19 and so on below it. A non-numeric first ID leaves the grid
             ' unchanged.
             If IsNumeric(IdnCel) Then
-                Dim NumStr As Integer = Val(IdnCel) + 1
+                Dim NumVal As Integer = Val(IdnCel) + 1
                 For Cntr As Integer = 1 To (PrcGrd.RowCount - 1)
-                    PrcGrd("ImgIdn", Cntr).Value = NumStr.ToString
-                    NumStr = NumStr + 1
+                    PrcGrd("ImgIdn", Cntr).Value = NumVal.ToString
+                    NumVal = NumVal + 1
                 Next
             End If
         Else

@@ -53,10 +53,10 @@ Public Class ImgWmsBuild
         End If
         Using AcTrn As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
             Dim MdlDBTR As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
-            Dim RefDocDot As RasterImageDef = SupExtDatabase.ImageLoad(SupExtDatabase.ActDbs, DwgFil, "")
+            Dim RasDef As RasterImageDef = SupExtDatabase.ImageLoad(SupExtDatabase.ActDbs, DwgFil, "")
             ' Size is the corner difference. Corners (1000,2000) and (1500,2300) give a 500 by 300
             ' image.
-            Dim RasImg As RasterImage = SupExtBlockRec.AddImage(SupExtEditor.ActSpc, RefDocDot, SrcLlc, SrcUrc.X - SrcLlc.X, SrcUrc.Y - SrcLlc.Y)
+            Dim RasImg As RasterImage = SupExtBlockRec.AddImage(SupExtEditor.ActSpc, RasDef, SrcLlc, SrcUrc.X - SrcLlc.X, SrcUrc.Y - SrcLlc.Y)
             ' Moves the image to the bottom so drawing geometry draws over it.
             SupExtBlockRec.MoveToBottom(AcTrn.GetObject(RasImg.OwnerId, OpenMode.ForWrite), RasImg.ObjectId)
             AcTrn.Commit()

@@ -74,10 +74,10 @@ Partial Public Class MapFile
                                 Nor = GenStrings.ToDouble(DMSLin(0))
                                 Nor += DMSLin(1) / 60
                                 If DMSLin(2) = "S" Then Nor = -Nor
-                                Dim DmsKns As New List(Of String)(TokLin(4).Replace("'", " ").Split(" "))
-                                Eas = DmsKns(0)
-                                Eas += DmsKns(1) / 60
-                                If DmsKns(2) = "W" Then Eas = -Eas
+                                Dim DmsEas As New List(Of String)(TokLin(4).Replace("'", " ").Split(" "))
+                                Eas = DmsEas(0)
+                                Eas += DmsEas(1) / 60
+                                If DmsEas(2) = "W" Then Eas = -Eas
                             Else
                                 Nor = TokLin(3)
                                 Eas = TokLin(4)
@@ -782,13 +782,13 @@ Partial Public Class MapFile
             Case ".GPKG"
 
                 Dim SQLite2Xml As String = String.Concat(Path.GetTempPath(), "SQL2XML.exe")
-                Dim Seduco As String = String.Concat(Path.GetTempPath(), "Community.CsharpSqlite.dll")
+                Dim SQLLib As String = String.Concat(Path.GetTempPath(), "Community.CsharpSqlite.dll")
                 Dim SQLClnt As String = String.Concat(Path.GetTempPath(), "Community.CsharpSqlite.SQLiteClient.dll")
                 Dim SupBin As String = String.Concat(My.Application.Info.DirectoryPath, "\SupportExec.bin")
                 Dim SupFil As String = System.IO.Path.GetTempFileName.Replace(".tmp", "")
 
                 GenCompression.DecompressFile(SupBin, Path.GetFileName(SQLite2Xml), Path.GetTempPath)
-                GenCompression.DecompressFile(SupBin, Path.GetFileName(Seduco), Path.GetTempPath)
+                GenCompression.DecompressFile(SupBin, Path.GetFileName(SQLLib), Path.GetTempPath)
                 GenCompression.DecompressFile(SupBin, Path.GetFileName(SQLClnt), Path.GetTempPath)
 
                 Using SqlPro As New Diagnostics.Process
@@ -804,7 +804,7 @@ Partial Public Class MapFile
                 End Using
 
                 File.Delete(SQLite2Xml)
-                File.Delete(Seduco)
+                File.Delete(SQLLib)
                 File.Delete(SQLClnt)
 
                 Dim SchFil As String = SupFil & ".xsd"

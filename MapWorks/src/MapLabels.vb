@@ -1003,7 +1003,7 @@ Public Module MapLabels
 
     ' Midpoints of segments already handled, rounded to 2 decimals. An edge shared by two selected
     ' figures is labelled once.
-    Dim LvtGrg = New List(Of Point3d)
+    Dim DonMid = New List(Of Point3d)
     Dim AUseCrv = LastTagValue("C")
     Dim AUseLin = LastTagValue("L")
     Dim ALinAtt = MapDefault.LblTxtOri
@@ -1029,7 +1029,7 @@ Public Module MapLabels
             Dim AVtxPt2 = AVtxCol(AIdx01 + 1).Point
             If AVtxCol(AIdx01).Bulge = 0.0 Then
               Dim ALinMid As Point3d = SupExtPoint3d.HalfWayTo(AVtxPt1, AVtxPt2)
-              If Not LvtGrg.Contains(SupExtPoint3d.Rounded(ALinMid, 2)) Then
+              If Not DonMid.Contains(SupExtPoint3d.Rounded(ALinMid, 2)) Then
                 ' Straight segments at least LblLinMin long get a bearing/distance block. Shorter
                 ' ones get the next "L" tag at their midpoint.
                 If ExtMath.Distance(AVtxPt1, AVtxPt2, False) >= CDbl(MapDefault.LblLinMin) Then
@@ -1038,7 +1038,7 @@ Public Module MapLabels
                   AUseLin = AUseLin + 1 : AddTagLab(AUseScl, ALinMid,
                                                     ExtMath.AngleMath(AVtxPt1, AVtxPt2), "L" + AUseLin.ToString, "LT1", ASlcOid)
                 End If
-                LvtGrg.Add(SupExtPoint3d.Rounded(ALinMid, 2))
+                DonMid.Add(SupExtPoint3d.Rounded(ALinMid, 2))
               End If
             Else
               ' Curve values from the bulge b and chord c: delta = 4*atan|b|, R =
@@ -1056,7 +1056,7 @@ Public Module MapLabels
               ' bulge sign.
               Dim ACrvAzm As Double = CDbl(IIf(AVtxBlg > 0.0, ACrvAz1 + 90.0, ACrvAz1 + 270.0))
               Dim ACrvMpt As Point3d = ExtMath.PntPolar(ACrvMid, ACrvAzm, ACrvSgt, Double.MinValue)
-              If Not LvtGrg.Contains(SupExtPoint3d.Rounded(ACrvMpt, 2)) Then
+              If Not DonMid.Contains(SupExtPoint3d.Rounded(ACrvMpt, 2)) Then
                 ' Curves are compared with LblCrvMin by arc length, not chord length.
                 If ACrvLen >= CDbl(MapDefault.LblCrvMin) Then
                   ALstOid.Add(AddCrvSeg(SupExtDatabase.ActDbs.Textsize, AVtxPt1, AVtxPt2, ACrvMpt))
@@ -1064,7 +1064,7 @@ Public Module MapLabels
                   AUseCrv = AUseCrv + 1 : AddTagLab(AUseScl, ACrvMpt,
                                                     ExtMath.AngleMath(AVtxPt1, AVtxPt2), "C" + AUseCrv.ToString, "CT1", ASlcOid)
                 End If
-                LvtGrg.Add(SupExtPoint3d.Rounded(ACrvMpt, 2))
+                DonMid.Add(SupExtPoint3d.Rounded(ACrvMpt, 2))
               End If
             End If
           Next

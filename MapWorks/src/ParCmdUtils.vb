@@ -399,7 +399,7 @@ NotInheritable Class ParCmdUtils
                             Else
                                 Using tmpTrans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                                     Dim unitVal As Integer = SystemDetails("").UniVal
-                                    Dim stickVal As String = ""
+                                    Dim digVal As String = ""
                                     Dim crdFt As String = ""
                                     Dim inskIn As String = ""
                                     Dim fracIn As String = ""
@@ -411,10 +411,10 @@ NotInheritable Class ParCmdUtils
                                     For lpx As Integer = 1 To tmpStr.Length
                                         Dim keyVal As String = tmpStr.Substring(lpx - 1, 1)
                                         Select Case keyVal
-                                            Case "C" : crdFt = stickVal : stickVal = ""
-                                            Case "L" : inskIn = stickVal : stickVal = ""
-                                            Case "R" : fracIn = stickVal : stickVal = ""
-                                            Case Else : stickVal += keyVal
+                                            Case "C" : crdFt = digVal : digVal = ""
+                                            Case "L" : inskIn = digVal : digVal = ""
+                                            Case "R" : fracIn = digVal : digVal = ""
+                                            Case Else : digVal += keyVal
                                         End Select
                                     Next
                                     delDis = 0.0

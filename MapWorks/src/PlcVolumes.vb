@@ -442,9 +442,9 @@ Public Class PlcVolumes
                     ' divided by HorDiv, and Y is the elevation.
                     SplPntLst.Add(New Point3d(DotNetSupp.GenDouble.DivideBy(EleVol.Item2, DotNetSupp.GenStrings.ToDouble(Me.HorDiv.Text)), EleVol.Item1, 0.0))
                 Next
-                Dim LtnBld As Spline = SupExtBlockRec.AddSpline(BtrObj, SplPntLst)
-                LtnBld.LineWeight = LineWeight.LineWeight030
-                LtnBld.LayerId = SupExtDatabase.ActDbs.LayerZero
+                Dim SplBlk As Spline = SupExtBlockRec.AddSpline(BtrObj, SplPntLst)
+                SplBlk.LineWeight = LineWeight.LineWeight030
+                SplBlk.LayerId = SupExtDatabase.ActDbs.LayerZero
                 ErrBlk = SupExtBlockRec.AddMtext(BtrObj, New Point3d(DotNetSupp.GenDouble.DivideBy(DotNetSupp.GenDouble.MultiplyBy(TarDiv, 0.5), DotNetSupp.GenStrings.ToDouble(Me.HorDiv.Text)), DotNetSupp.GenDouble.Subtract(BtmElv, 1), 0.0), 0.0, AttachmentPoint.TopCenter, "Storage in Cubic " & VolUni)
                 Dim CubBlk As MText = ErrBlk.GetObject(OpenMode.ForWrite)
                 CubBlk.TextHeight = HgtFac * 1.5

@@ -522,7 +522,7 @@ Partial Public Class PntAddTraverse
 				Dim OccNam As String
 				Dim TraOp1 As String
 				Dim OccNamPt As String = ""
-				Dim NtbOpn As String = ""
+				Dim OccTyp As String = ""
 				Dim OccAzi As String = ""
 				Dim BakNamPt As String = ""
 				Dim TraHz As String = ""
@@ -533,7 +533,7 @@ Partial Public Class PntAddTraverse
 				Dim ForNam As String = ""
 				Dim PntY As String = ""
 				Dim PntX As String = ""
-				Dim Pzy As String = ""
+				Dim PntZ As String = ""
 				Dim Desc As String = ""
 
 				' Writes the observation gathered since the previous AC line.
@@ -541,19 +541,19 @@ Partial Public Class PntAddTraverse
 					If OccNty.IsValid Then
 						Select Case OccNty
 							Case "OS", "SS", "BS"
-								If NtbOpn = "SP" Then
-									AddRecord("T", "", NtbOpn, "", "", "", "", "", "", "", ForNam, PntY, _
-											  PntX, Pzy, Desc)
+								If OccTyp = "SP" Then
+									AddRecord("T", "", OccTyp, "", "", "", "", "", "", "", ForNam, PntY, _
+											  PntX, PntZ, Desc)
 								Else
-									AddRecord("T", OccNamPt, NtbOpn, OccAzi, BakNamPt, TraHz, PrmHt, _
-											  TraDs, TraHd, TraSh, ForNam, PntY, PntX, Pzy, Desc)
+									AddRecord("T", OccNamPt, OccTyp, OccAzi, BakNamPt, TraHz, PrmHt, _
+											  TraDs, TraHd, TraSh, ForNam, PntY, PntX, PntZ, Desc)
 								End If
 
 								' Coordinates and description are cleared per point.
 								' Station, angles and heights carry into the next row.
 								PntY = ""
 								PntX = ""
-								Pzy = ""
+								PntZ = ""
 								Desc = ""
 						End Select
 					End If
@@ -582,13 +582,13 @@ Partial Public Class PntAddTraverse
 							' written for it.
 							Select Case liNUM
 								Case "OS"
-									NtbOpn = "SP"
+									OccTyp = "SP"
 
 								Case "BS"
-									NtbOpn = "SP"
+									OccTyp = "SP"
 
 								Case "SS"
-									NtbOpn = "SS"
+									OccTyp = "SS"
 							End Select
 
 							OccNty = liNUM
@@ -638,10 +638,10 @@ Partial Public Class PntAddTraverse
 							PntY = TraOp1
 
 						Case "ZC" 'Comment
-							Pzy = TraOp1
+							PntZ = TraOp1
 
 						Case "ZZ" 'Comments
-							Pzy = TraOp1
+							PntZ = TraOp1
 					End Select
 				Loop Until EOF(1)
 
@@ -652,7 +652,7 @@ Partial Public Class PntAddTraverse
 				End Try
 
 			Case "RW5"
-				Dim HasIntro As Integer = 0
+				Dim RowInd As Integer = 0
 				Dim Cols As New List(Of String) From {"BK", "OC", "SP", "TR", "SS", "FD", "FR", "BD", "BR", "LS"}
 				Dim SubCols As New List(Of String) From {"OP", "PC", "AT", "BP", "HA", "VA", "SD", "HI", "HR", "PT", "NC", "EC", "EL", "DE"}
 				' Every SubCols key is seeded, so the lookups when building rows always find a
@@ -732,12 +732,12 @@ Partial Public Class PntAddTraverse
 								' Backsight and foresight checks are added unticked and greyed
 								' out.
 								Case "BD", "FD", "BR", "FR"
-									HasIntro = WrkGrd.Rows.Add(New Object() {False, Vals("OP"), Flds(0), Vals("AT"), Vals("BP"), Vals("HA"), Vals("VA"),
+									RowInd = WrkGrd.Rows.Add(New Object() {False, Vals("OP"), Flds(0), Vals("AT"), Vals("BP"), Vals("HA"), Vals("VA"),
 												  Vals("SD"), Vals("HI"), Vals("HR"), Vals("PT"), "", "", "", "", "", "", Vals("DE")})
 
 									' Column 0 holds the checkbox and is left uncoloured.
 									For I = 1 To WrkGrd.ColumnCount - 1
-										WrkGrd.Item(I, HasIntro).Style.ForeColor = Color.FromArgb(255, 192, 192, 192)
+										WrkGrd.Item(I, RowInd).Style.ForeColor = Color.FromArgb(255, 192, 192, 192)
 									Next
 								Case "--"
 									Dim IsStn As Boolean = False
@@ -750,16 +750,16 @@ Partial Public Class PntAddTraverse
 									End If
 
 									If IsStn Then
-										HasIntro = WrkGrd.Rows.Add(New Object() {True, Vals("OP"), Flds(0).Replace("--", ""), Vals("AT"), Vals("BP"), Vals("HA"), Vals("VA"),
+										RowInd = WrkGrd.Rows.Add(New Object() {True, Vals("OP"), Flds(0).Replace("--", ""), Vals("AT"), Vals("BP"), Vals("HA"), Vals("VA"),
 												  Vals("SD"), Vals("HI"), Vals("HR"), Vals("PT"), "", "", "", "", "", "", Vals("DE")})
 
 										For I = 1 To WrkGrd.ColumnCount - 1
-											WrkGrd.Item(I, HasIntro).Style.ForeColor = Color.FromArgb(255, 255, 0, 0)
+											WrkGrd.Item(I, RowInd).Style.ForeColor = Color.FromArgb(255, 255, 0, 0)
 										Next
 									Else
-										HasIntro = WrkGrd.Rows.Add(New Object() {False, "", "--", "", "", "", "", "",
+										RowInd = WrkGrd.Rows.Add(New Object() {False, "", "--", "", "", "", "", "",
 													 "", "", "", "", "", "", "", "", "", FilNam1.Replace("--", "")})
-										WrkGrd.Rows(HasIntro).Visible = ShoCom.Checked
+										WrkGrd.Rows(RowInd).Visible = ShoCom.Checked
 									End If
 							End Select
 
@@ -780,10 +780,10 @@ Partial Public Class PntAddTraverse
 				Dim SDR = New List(Of String)
 
 
-				Using super1 As System.IO.StreamReader = New StreamReader(FilNam, System.Text.Encoding.Default)
+				Using SdrRdr As System.IO.StreamReader = New StreamReader(FilNam, System.Text.Encoding.Default)
 					Dim Lin1 As String
 					Dim SDRversion As String
-					Lin1 = super1.ReadLine.Trim
+					Lin1 = SdrRdr.ReadLine.Trim
 					' Columns 4 to 8 of the header hold the version. Only SDR22 and SDR33 are
 					' read, and each uses its own fixed column positions.
 					If Lin1.StartsWith("00NMSDR") Then
@@ -793,8 +793,8 @@ Partial Public Class PntAddTraverse
 							Dim HGT As Double
 							Dim MRH As Double
 
-							Do While super1.Peek >= 0
-								Dim Lin2 = super1.ReadLine.Trim
+							Do While SdrRdr.Peek >= 0
+								Dim Lin2 = SdrRdr.ReadLine.Trim
 								' Lines must reach each fixed column read below, or Substring
 								' throws.
 								Dim Lin3 = Lin2.Substring(0, 2)
@@ -843,8 +843,8 @@ Partial Public Class PntAddTraverse
 							Dim HGT As Double
 							Dim MRH As Double
 
-							Do While super1.Peek >= 0
-								Dim Lin2 = super1.ReadLine.Trim
+							Do While SdrRdr.Peek >= 0
+								Dim Lin2 = SdrRdr.ReadLine.Trim
 								Dim Lin3 = Lin2.Substring(0, 2)
 								Select Case Lin3
 									Case "02"
@@ -887,7 +887,7 @@ Partial Public Class PntAddTraverse
 						End If
 					End If
 
-					super1.Close()
+					SdrRdr.Close()
 				End Using
 
 

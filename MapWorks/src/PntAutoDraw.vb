@@ -503,7 +503,7 @@ Public Class PntAutoDraw
                         Dim PntTmp As String = ""
                         Dim TmpCls As String = ""
                         Dim PntEnd As String = ""
-                        Dim JyoPnt As String = ""
+                        Dim TmpPts As String = ""
                         For R As Integer = 0 To WrkGrd.Rows.Count - 2
                             If WrkGrd("ColTog", R).Value = True Then
                                 Dim Code As String = WrkGrd("ColCod", R).Value.ToString.ToUpper
@@ -518,16 +518,16 @@ Public Class PntAutoDraw
                                                 ' holds that string's key.
                                                 If blnChk And Cds.Contains("S") AndAlso Cds.IndexOf("S") = Cds.IndexOf(Code) + 1 Then
                                                     blnChk = False
-                                                    If blnPol And Not JyoPnt.EndsWith("}") Then
-                                                        JyoPnt += "}"
+                                                    If blnPol And Not TmpPts.EndsWith("}") Then
+                                                        TmpPts += "}"
                                                     End If
-                                                    If GenStrings.IsValid(JyoPnt) Then
-                                                        EntLst.Add(PntEnd, R.ToString + "¦" + TmpCls.Substring(0, 1) + "¦" + JyoPnt)
+                                                    If GenStrings.IsValid(TmpPts) Then
+                                                        EntLst.Add(PntEnd, R.ToString + "¦" + TmpCls.Substring(0, 1) + "¦" + TmpPts)
                                                     End If
                                                 End If
                                                 If Not blnChk AndAlso Cds.Contains("S") Then
                                                     PntEnd = Cnt.ToString("00000") + "¦" + Code
-                                                    JyoPnt = ""
+                                                    TmpPts = ""
                                                     blnPol = False
                                                     blnChk = True
                                                     Cnt += 1
@@ -535,47 +535,47 @@ Public Class PntAutoDraw
                                                 If blnChk Then
                                                     PntTmp = Pnt.Point
                                                     If Cds.Contains("JTP") Then
-                                                        JyoPnt = Cds(Cds.IndexOf("JTP") + 1)
+                                                        TmpPts = Cds(Cds.IndexOf("JTP") + 1)
                                                     End If
                                                     If Cds.Contains("SC") AndAlso Cds.IndexOf("SC") - Cds.IndexOf(Code) <= 2 Then
                                                         ' When a curve is already open or this point also
                                                         ' carries FC, the point first closes the previous
                                                         ' curve, so back-to-back curves share it.
                                                         If blnPol Or Cds.Contains("FC") Then
-                                                            JyoPnt += "," + PntTmp + "}"
+                                                            TmpPts += "," + PntTmp + "}"
                                                         End If
-                                                        If GenStrings.IsValid(JyoPnt) Then
-                                                            JyoPnt += IIf(GenStrings.IsValid(JyoPnt), ",", "")
+                                                        If GenStrings.IsValid(TmpPts) Then
+                                                            TmpPts += IIf(GenStrings.IsValid(TmpPts), ",", "")
                                                         End If
-                                                        JyoPnt += "{"
+                                                        TmpPts += "{"
                                                         blnPol = True
                                                     End If
-                                                    If Not JyoPnt.EndsWith("¦") AndAlso Not JyoPnt.EndsWith(",") AndAlso Not JyoPnt.EndsWith("{") Then
-                                                        JyoPnt += IIf(GenStrings.IsValid(JyoPnt), ",", "")
+                                                    If Not TmpPts.EndsWith("¦") AndAlso Not TmpPts.EndsWith(",") AndAlso Not TmpPts.EndsWith("{") Then
+                                                        TmpPts += IIf(GenStrings.IsValid(TmpPts), ",", "")
                                                     End If
-                                                    JyoPnt += PntTmp
+                                                    TmpPts += PntTmp
                                                     If Cds.Contains("FC") Then
-                                                        JyoPnt += "}"
+                                                        TmpPts += "}"
                                                         blnPol = False
                                                     End If
                                                     If Cds.Contains("C") Then
-                                                        If GenStrings.IsValid(JyoPnt) Then
-                                                            EntLst.Add(PntEnd, R.ToString + "¦" + "C" + "¦" + JyoPnt)
+                                                        If GenStrings.IsValid(TmpPts) Then
+                                                            EntLst.Add(PntEnd, R.ToString + "¦" + "C" + "¦" + TmpPts)
                                                         End If
                                                         blnChk = False
                                                     End If
                                                     If Cds.Contains("CR") Then
-                                                        If GenStrings.IsValid(JyoPnt) Then
-                                                            EntLst.Add(PntEnd, R.ToString + "¦" + "B" + "¦" + JyoPnt)
+                                                        If GenStrings.IsValid(TmpPts) Then
+                                                            EntLst.Add(PntEnd, R.ToString + "¦" + "B" + "¦" + TmpPts)
                                                         End If
                                                         blnChk = False
                                                     End If
                                                     If Cds.Contains("F") AndAlso Cds.IndexOf("F") = Cds.IndexOf(Code) + 1 Then
-                                                        If blnPol And Not JyoPnt.EndsWith("}") Then
-                                                            JyoPnt += "}"
+                                                        If blnPol And Not TmpPts.EndsWith("}") Then
+                                                            TmpPts += "}"
                                                         End If
-                                                        If GenStrings.IsValid(JyoPnt) Then
-                                                            EntLst.Add(PntEnd, R.ToString + "¦" + TmpCls.Substring(0, 1) + "¦" + JyoPnt)
+                                                        If GenStrings.IsValid(TmpPts) Then
+                                                            EntLst.Add(PntEnd, R.ToString + "¦" + TmpCls.Substring(0, 1) + "¦" + TmpPts)
                                                         End If
                                                         blnChk = False
                                                     End If
@@ -588,11 +588,11 @@ Public Class PntAutoDraw
                                 ' the row's close setting; blnChk is then cleared so it does not
                                 ' run into the next row.
                                 If blnChk Then
-                                    If blnPol And Not JyoPnt.EndsWith("}") Then
-                                        JyoPnt += "}"
+                                    If blnPol And Not TmpPts.EndsWith("}") Then
+                                        TmpPts += "}"
                                     End If
-                                    If GenStrings.IsValid(JyoPnt) Then
-                                        EntLst.Add(PntEnd, R.ToString + "¦" + TmpCls.Substring(0, 1) + "¦" + JyoPnt)
+                                    If GenStrings.IsValid(TmpPts) Then
+                                        EntLst.Add(PntEnd, R.ToString + "¦" + TmpCls.Substring(0, 1) + "¦" + TmpPts)
                                     End If
                                 End If
                                 blnChk = False

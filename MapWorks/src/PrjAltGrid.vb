@@ -621,8 +621,8 @@ Public Class PrjAltGrid
                     ' runs TxtSiz west and the text anchors at 2 × TxtSiz, leaving a gap of one
                     ' TxtSiz. Example: TxtSiz 2.5 gives a leader to 2.5 and text anchored 5.0 west
                     ' of the line end.
-                    Dim LsoOid = SupExtBlockRec.AddLine(BlkDef, PthNorNor(0), SupExtPoint3d.West(PthNorNor(0), AltSet.TxtSiz))
-                    Dim LinEnt As Line = LsoOid.GetObject(OpenMode.ForWrite)
+                    Dim LinOid = SupExtBlockRec.AddLine(BlkDef, PthNorNor(0), SupExtPoint3d.West(PthNorNor(0), AltSet.TxtSiz))
+                    Dim LinEnt As Line = LinOid.GetObject(OpenMode.ForWrite)
                     LinEnt.ColorIndex = AltSet.DrwCol
                     Dim TxtOid = SupExtBlockRec.AddMtext(BlkDef, SupExtPoint3d.West(PthNorNor(0), AltSet.TxtSiz * 2.0), 0.0, AttachmentPoint.MiddleRight, TmpStr)
                     Dim TxtEnt As MText = TxtOid.GetObject(OpenMode.ForWrite)
@@ -630,8 +630,8 @@ Public Class PrjAltGrid
                     TxtEnt.TextHeight = AltSet.TxtSiz
                 End If
                 If AltSet.CrdRgt = True Then
-                    Dim LsoOid = SupExtBlockRec.AddLine(BlkDef, PthNorNor(PthNorNor.Count - 1), SupExtPoint3d.East(PthNorNor(PthNorNor.Count - 1), AltSet.TxtSiz))
-                    Dim LinEnt As Line = LsoOid.GetObject(OpenMode.ForWrite)
+                    Dim LinOid = SupExtBlockRec.AddLine(BlkDef, PthNorNor(PthNorNor.Count - 1), SupExtPoint3d.East(PthNorNor(PthNorNor.Count - 1), AltSet.TxtSiz))
+                    Dim LinEnt As Line = LinOid.GetObject(OpenMode.ForWrite)
                     LinEnt.ColorIndex = AltSet.DrwCol
                     Dim TxtOid = SupExtBlockRec.AddMtext(BlkDef, SupExtPoint3d.East(PthNorNor(PthNorNor.Count - 1), AltSet.TxtSiz * 2.0), 0.0, AttachmentPoint.MiddleLeft, TmpStr)
                     Dim TxtEnt As MText = TxtOid.GetObject(OpenMode.ForWrite)
@@ -695,8 +695,8 @@ Public Class PrjAltGrid
 
                 '-Set line text
                 If AltSet.CrdBot = True Then
-                    Dim LsoOid = SupExtBlockRec.AddLine(BlkDef, PthEasEas(0), SupExtPoint3d.South(PthEasEas(0), AltSet.TxtSiz))
-                    Dim LinEnt As Line = LsoOid.GetObject(OpenMode.ForWrite)
+                    Dim LinOid = SupExtBlockRec.AddLine(BlkDef, PthEasEas(0), SupExtPoint3d.South(PthEasEas(0), AltSet.TxtSiz))
+                    Dim LinEnt As Line = LinOid.GetObject(OpenMode.ForWrite)
                     LinEnt.ColorIndex = AltSet.DrwCol
                     Dim TxtEnt As MText = Nothing
                     If AltSet.CrdRot = False Then
@@ -713,8 +713,8 @@ Public Class PrjAltGrid
                     TxtEnt.TextHeight = AltSet.TxtSiz
                 End If
                 If AltSet.CrdTop = True Then
-                    Dim LsoOid = SupExtBlockRec.AddLine(BlkDef, PthEasEas(PthEasEas.Count - 1), SupExtPoint3d.North(PthEasEas(PthEasEas.Count - 1), AltSet.TxtSiz))
-                    Dim LinEnt As Line = LsoOid.GetObject(OpenMode.ForWrite)
+                    Dim LinOid = SupExtBlockRec.AddLine(BlkDef, PthEasEas(PthEasEas.Count - 1), SupExtPoint3d.North(PthEasEas(PthEasEas.Count - 1), AltSet.TxtSiz))
+                    Dim LinEnt As Line = LinOid.GetObject(OpenMode.ForWrite)
                     LinEnt.ColorIndex = AltSet.DrwCol
                     Dim TxtEnt As MText = Nothing
                     If AltSet.CrdRot = False Then

@@ -913,10 +913,10 @@ Public Module PrjCmdUtils
 
                 ' Calculate spherical approaximation of distance
                 Dim YDifRD As Double = GenDouble.ToRadians(PosLat.Y - NegLat.Y)
-                Dim AxbVal As Double = GenDouble.ToRadians(PosLat.X - NegLat.X)
+                Dim XDifRD As Double = GenDouble.ToRadians(PosLat.X - NegLat.X)
                 ' Haversine term a = sin²(Δlat/2) + cos(lat1)·cos(lat2)·sin²(Δlon/2). It stays
                 ' within 0 to 1, which keeps both square roots below real.
-                Dim SqrVal As Double = Math.Sin(YDifRD / 2) * Math.Sin(YDifRD / 2) + Math.Cos(NegYRD) * Math.Cos(PosYRD) * Math.Sin(AxbVal / 2) * Math.Sin(AxbVal / 2)
+                Dim SqrVal As Double = Math.Sin(YDifRD / 2) * Math.Sin(YDifRD / 2) + Math.Cos(NegYRD) * Math.Cos(PosYRD) * Math.Sin(XDifRD / 2) * Math.Sin(XDifRD / 2)
                 ' Mean earth radius in kilometres. ArcVal multiplies by 1000, so the distance is
                 ' in metres.
                 Const MeanRE As Double = 6371

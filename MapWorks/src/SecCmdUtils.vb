@@ -669,8 +669,8 @@ Module SecCmdUtils
                                     'Per Station ...
                                     '
                                     For j As Integer = 0 To lstStaCol.Count - 1
-                                        Dim dblCurSta As String = lstStaCol(j)
-                                        Dim insPnt = SupExtCurve.PointAtPerc(pllBnk, GenStrings.ToDouble(dblCurSta), True)
+                                        Dim strCurSta As String = lstStaCol(j)
+                                        Dim insPnt = SupExtCurve.PointAtPerc(pllBnk, GenStrings.ToDouble(strCurSta), True)
                                         ' The polyline was built from the cut line before any bank
                                         ' point is inserted, so every listed position is measured
                                         ' on the original cut line. BANK POSITIONS must follow CUT
@@ -961,7 +961,7 @@ Module SecCmdUtils
 
                     'Process Selection ...
                     '
-                    Dim objAwa As New List(Of ObjectId)
+                    Dim objRej As New List(Of ObjectId)
                     Using dbTrans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
 
                         'Get Line and Check for Intersection ...
@@ -994,11 +994,11 @@ Module SecCmdUtils
                                         'Locate Position Along Line ...
                                         '
                                         Dim searchPt2d As Point3d = NewPnts.Item(0)
-                                        Dim curEvnInd As Integer = SupExtPoint3d.IndexOf(warPnts, SupExtPoint3d.To2D(searchPt2d))
+                                        Dim curIntInd As Integer = SupExtPoint3d.IndexOf(warPnts, SupExtPoint3d.To2D(searchPt2d))
                                         ' The crossing must coincide with one of the vertices. A
                                         ' crossing inside a segment leaves the polyline
                                         ' unprocessed.
-                                        If curEvnInd > -1 Then
+                                        If curIntInd > -1 Then
 
                                             'Get Section Stations and Offset ...
                                             '
@@ -1013,7 +1013,7 @@ Module SecCmdUtils
 
                                                 'Determine Left Side ...
                                                 '
-                                                For j As Integer = curEvnInd To 1 Step -1
+                                                For j As Integer = curIntInd To 1 Step -1
                                                     ' Lengths are summed vertex by vertex outward from
                                                     ' the crossing. Example: vertices at chainage 0, 4
                                                     ' and 10 with the crossing at index 1 give 4 on the
@@ -1023,7 +1023,7 @@ Module SecCmdUtils
 
                                                 'Determine Right Side ...
                                                 '
-                                                For j As Integer = curEvnInd To warPnts.Count - 2
+                                                For j As Integer = curIntInd To warPnts.Count - 2
                                                     rgtDel = rgtDel + ExtMath.Distance(warPnts(j), warPnts(j + 1), False)
                                                 Next
 
@@ -1058,7 +1058,7 @@ Module SecCmdUtils
                             If IsLin = False Then
                                 ' Rejected polylines are reselected after the command so they can
                                 ' be inspected.
-                                objAwa.Add(PolObj)
+                                objRej.Add(PolObj)
                             End If
 
                         Next
@@ -1068,9 +1068,9 @@ Module SecCmdUtils
 
                     'Notification and Removal from Active Selection ...
                     '
-                    If objAwa.Count > 0 Then
-                        SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> (" & objAwa.Count & ") Selected Polylines Not Processed !!!", True)
-                        SupExtEditor.SetSelection(SupExtEditor.ActEdt, objAwa)
+                    If objRej.Count > 0 Then
+                        SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> (" & objRej.Count & ") Selected Polylines Not Processed !!!", True)
+                        SupExtEditor.SetSelection(SupExtEditor.ActEdt, objRej)
                     End If
                 End If
             End If
@@ -1377,15 +1377,15 @@ Module SecCmdUtils
                                     ' Example: alignment "Main" and series "S1" give layer
                                     ' "Main-S1".
                                     Dim objInfNam As String = AliCol.AliNam & "-" & strSerNam
-                                    Using bxfForm As New DataGridView
-                                        bxfForm.AllowUserToAddRows = False
-                                        bxfForm.RowHeadersVisible = False
-                                        bxfForm.Columns.Add("Station", "Station")
-                                        bxfForm.Columns.Add("Offset", "Offset")
-                                        bxfForm.Columns.Add("Northing", "Northing")
-                                        bxfForm.Columns.Add("Easting", "Easting")
-                                        bxfForm.Columns.Add("Elevation", "Elevation")
-                                        bxfForm.Tag = "Section Sample Report"
+                                    Using datGrd As New DataGridView
+                                        datGrd.AllowUserToAddRows = False
+                                        datGrd.RowHeadersVisible = False
+                                        datGrd.Columns.Add("Station", "Station")
+                                        datGrd.Columns.Add("Offset", "Offset")
+                                        datGrd.Columns.Add("Northing", "Northing")
+                                        datGrd.Columns.Add("Easting", "Easting")
+                                        datGrd.Columns.Add("Elevation", "Elevation")
+                                        datGrd.Tag = "Section Sample Report"
 
                                         'Per Sample Location ...
                                         '
@@ -1393,8 +1393,8 @@ Module SecCmdUtils
                                             ' Each sample gets a row holding only its station,
                                             ' followed by one row per point with offset and
                                             ' coordinates.
-                                            Dim intRowIdx As Integer = bxfForm.Rows.Add()
-                                            bxfForm(0, intRowIdx).Value = Sample.Key
+                                            Dim intRowIdx As Integer = datGrd.Rows.Add()
+                                            datGrd(0, intRowIdx).Value = Sample.Key
                                             ' Keyed by offset, so points come out sorted from left
                                             ' to right. Two points at the same offset make Add
                                             ' throw.
@@ -1474,8 +1474,8 @@ Module SecCmdUtils
 
                                                         'Derive Elevation ...
                                                         '
-                                                        Dim blnElvDer As Double = Surfaces.ElevAtPoint(insPnt, TinCol.SurNam)
-                                                        secPntLst.Add(CogOff, New Point3d(insPnt.X, insPnt.Y, blnElvDer))
+                                                        Dim dblElvDer As Double = Surfaces.ElevAtPoint(insPnt, TinCol.SurNam)
+                                                        secPntLst.Add(CogOff, New Point3d(insPnt.X, insPnt.Y, dblElvDer))
 
                                                     Next
                                                     pllLft.Dispose()
@@ -1487,23 +1487,23 @@ Module SecCmdUtils
                                             'Add to Collection ...
                                             '
                                             For Each curLin As KeyValuePair(Of Double, Point3d) In secPntLst
-                                                Dim octSvy As New SurveyPoint
-                                                octSvy.Point = "<Auto>"
-                                                octSvy.Northing = curLin.Value.Y
-                                                octSvy.Easting = curLin.Value.X
-                                                octSvy.Elevation = curLin.Value.Z
+                                                Dim newSvy As New SurveyPoint
+                                                newSvy.Point = "<Auto>"
+                                                newSvy.Northing = curLin.Value.Y
+                                                newSvy.Easting = curLin.Value.X
+                                                newSvy.Elevation = curLin.Value.Z
                                                 ' Example: "S:100.000 O:-10.000".
-                                                octSvy.RawDescription = "S:" & Sample.Key.ToString("F3") & " O:" & curLin.Key.ToString("F3")
-                                                octSvy.Layer = objInfNam
-                                                svyLst.Add(octSvy)
+                                                newSvy.RawDescription = "S:" & Sample.Key.ToString("F3") & " O:" & curLin.Key.ToString("F3")
+                                                newSvy.Layer = objInfNam
+                                                svyLst.Add(newSvy)
 
                                                 'Add Row to Data Grid View ...
                                                 '
-                                                Dim intRowIdx2 As Integer = bxfForm.Rows.Add()
-                                                bxfForm(1, intRowIdx2).Value = curLin.Key.ToString("F3")
-                                                bxfForm(2, intRowIdx2).Value = curLin.Value.Y.ToString("F3")
-                                                bxfForm(3, intRowIdx2).Value = curLin.Value.X.ToString("F3")
-                                                bxfForm(4, intRowIdx2).Value = curLin.Value.Z.ToString("F3")
+                                                Dim intRowIdx2 As Integer = datGrd.Rows.Add()
+                                                datGrd(1, intRowIdx2).Value = curLin.Key.ToString("F3")
+                                                datGrd(2, intRowIdx2).Value = curLin.Value.Y.ToString("F3")
+                                                datGrd(3, intRowIdx2).Value = curLin.Value.X.ToString("F3")
+                                                datGrd(4, intRowIdx2).Value = curLin.Value.Z.ToString("F3")
                                             Next
                                         Next
 
@@ -1514,7 +1514,7 @@ Module SecCmdUtils
                                                 SupExtEditor.DrawDot(SupExtEditor.ActEdt(), curPnt.Location, 5)
                                             Next
                                         End If
-                                        SupExtDataGrid.PromptOutput(bxfForm)
+                                        SupExtDataGrid.PromptOutput(datGrd)
                                     End Using
 
                                     'Generate Points ...

@@ -170,8 +170,8 @@ Partial Public Class SecInsert
     End Sub
     Private Sub MaxPik_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MaxPik.Click
         FormHide(ActEdt, Me, False)
-        Dim yenpnttu As New PromptDistanceOptions(vbCrLf & "DS> Maximum Distance:")
-        Dim inpPntTop As PromptDoubleResult = ActEdt.GetDistance(yenpnttu)
+        Dim themax As New PromptDistanceOptions(vbCrLf & "DS> Maximum Distance:")
+        Dim inpPntTop As PromptDoubleResult = ActEdt.GetDistance(themax)
         If (inpPntTop.Status = PromptStatus.OK) Then MaxDis.Text = inpPntTop.Value.ToString("0.000")
         FormShow(ActEdt, Me, False)
     End Sub

@@ -410,7 +410,7 @@ Public Class SecSampleLidar
     ''' </summary>
     Function SortByChain(ByVal OfsLst As List(Of OffsetPoint)) As List(Of Point3d)
         Dim SrtLst As New List(Of Point3d)
-        Dim bwdLst As New List(Of Integer)
+        Dim usdLst As New List(Of Integer)
         Dim ChkLst As New List(Of Point2d)
         Dim MinInd As Integer = -1
         Dim MinFst As Double = Double.MaxValue
@@ -424,14 +424,14 @@ Public Class SecSampleLidar
         Next
         Dim CurPnt As Point3d = MinPnt
         SrtLst.Add(CurPnt)
-        bwdLst.Add(MinInd)
+        usdLst.Add(MinInd)
         Dim NxtDis As Double = 0
-        While bwdLst.Count < OfsLst.Count
+        While usdLst.Count < OfsLst.Count
             Dim MinDis As Double = Double.MaxValue
             For i As Integer = 0 To OfsLst.Count - 1
                 Dim ChkPnt As Point3d = OfsLst.Item(i).PntLoc
                 Dim Pnt2d As Point2d = SupExtPoint3d.To2D(SupExtPoint3d.Rounded(ChkPnt, 2))
-                If bwdLst.Contains(i) = False AndAlso ChkLst.Contains(Pnt2d) = False Then
+                If usdLst.Contains(i) = False AndAlso ChkLst.Contains(Pnt2d) = False Then
                     NxtDis = Distance(CurPnt, ChkPnt, True)
                     If NxtDis < MinDis Then
                         MinInd = i
@@ -441,7 +441,7 @@ Public Class SecSampleLidar
             Next
             CurPnt = OfsLst.Item(MinInd).PntLoc
             ChkLst.Add(SupExtPoint3d.To2D(SupExtPoint3d.Rounded(CurPnt, 2)))
-            bwdLst.Add(MinInd)
+            usdLst.Add(MinInd)
             SrtLst.Add(OfsLst.Item(MinInd).PntLoc)
         End While
         Return SrtLst

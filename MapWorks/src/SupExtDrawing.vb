@@ -111,9 +111,9 @@ Public Module SupExtDrawing
 								' header and a 256-entry palette of 4 bytes each.
 								BmpDat(10) = 54 'Default value = 54; defines the start of image data
 								BmpDat(11) = 4 'Extra byte as default MSPAINT files show this too. (unused)
-								Dim BmpSpy As Byte() 'Copy image data to array
-								BmpSpy = BinRdr.ReadBytes(BmpLen)
-								BmpSpy.CopyTo(BmpDat, 14)
+								Dim BmpByt As Byte() 'Copy image data to array
+								BmpByt = BinRdr.ReadBytes(BmpLen)
+								BmpByt.CopyTo(BmpDat, 14)
 								Using MemStr As New MemoryStream(BmpDat)
 									Try
 										Using TmpImg As Image = Image.FromStream(MemStr)
@@ -155,25 +155,25 @@ Public Module SupExtDrawing
 							' characters and trailing nulls, which are trimmed.
 							For StrInd As Integer = 0 To 7
 								Dim SueLen As Integer = BinRdr.ReadInt16
-								Dim CobStr As String = New String(BinRdr.ReadChars(SueLen))
-								CobStr = CobStr.TrimEnd(Chr(0))
+								Dim SumStr As String = New String(BinRdr.ReadChars(SueLen))
+								SumStr = SumStr.TrimEnd(Chr(0))
 								Select Case StrInd
 									Case 0
-										DwgAllDataVal.SumInf.Title = CobStr
+										DwgAllDataVal.SumInf.Title = SumStr
 									Case 1
-										DwgAllDataVal.SumInf.Subject = CobStr
+										DwgAllDataVal.SumInf.Subject = SumStr
 									Case 2
-										DwgAllDataVal.SumInf.Author = CobStr
+										DwgAllDataVal.SumInf.Author = SumStr
 									Case 3
-										DwgAllDataVal.SumInf.Keywords = CobStr
+										DwgAllDataVal.SumInf.Keywords = SumStr
 									Case 4
-										DwgAllDataVal.SumInf.Comments = CobStr
+										DwgAllDataVal.SumInf.Comments = SumStr
 									Case 5
-										DwgAllDataVal.SumInf.LastSavedBy = CobStr
+										DwgAllDataVal.SumInf.LastSavedBy = SumStr
 									Case 6
-										DwgAllDataVal.SumInf.RevisionNumber = CobStr
+										DwgAllDataVal.SumInf.RevisionNumber = SumStr
 									Case 7
-										DwgAllDataVal.SumInf.HyperlinkBase = CobStr
+										DwgAllDataVal.SumInf.HyperlinkBase = SumStr
 								End Select
 							Next
 							' TimeSpan.FromDays throws OverflowException for very large day

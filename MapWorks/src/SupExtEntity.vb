@@ -899,9 +899,9 @@ Public Module SupExtEntity
     <System.Runtime.CompilerServices.Extension()>
     Public Function GetExtended(PrcEnt As Entity, Optional AppNam As String = "DSMW_XDATA") As Dictionary(Of String, String)
         Dim XdatDic As New System.Collections.Generic.Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Dim DbuNss = PrcEnt.GetXDataForApplication(AppNam)
-        If (DbuNss IsNot Nothing) Then
-            Dim ResTmp As System.Array = DbuNss.AsArray()
+        Dim XdatBuf = PrcEnt.GetXDataForApplication(AppNam)
+        If (XdatBuf IsNot Nothing) Then
+            Dim ResTmp As System.Array = XdatBuf.AsArray()
             If (ResTmp.Length > 0) Then
                 For Each ActTyv As Autodesk.AutoCAD.DatabaseServices.TypedValue In ResTmp
                     If (ActTyv.TypeCode = 1000) Then

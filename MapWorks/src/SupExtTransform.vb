@@ -347,11 +347,11 @@ Public Module SupExtTransform
                 End Using
                 ScleFlg = True
             Case "AcDbPdfReference"
-                Using OrfI As PdfReference = ChkOid.GetObject(OpenMode.ForWrite)
+                Using PdfRef As PdfReference = ChkOid.GetObject(OpenMode.ForWrite)
                     ' Same order as MText: scale about the current position, then place the
                     ' reference at PntLst(0).
-                    OrfI.TransformBy(Matrix3d.Scaling(AvgScl, OrfI.Position))
-                    OrfI.Position = PntLst(0)
+                    PdfRef.TransformBy(Matrix3d.Scaling(AvgScl, PdfRef.Position))
+                    PdfRef.Position = PntLst(0)
                 End Using
                 ScleFlg = True
             Case "AcDbPoint"

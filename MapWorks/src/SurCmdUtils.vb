@@ -1339,7 +1339,7 @@ Public Module SurCmdUtils
                 If ResFact.Status <> PromptStatus.OK Then GoTo EndSub
                 Using Tr As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction()
                     Dim BlkRec As BlockTableRecord = SupExtDatabase.ModelSpace(SupExtDatabase.ActDbs, OpenMode.ForWrite)
-                    Dim YrnOid As List(Of ObjectId) = New List(Of ObjectId)
+                    Dim PrfOid As List(Of ObjectId) = New List(Of ObjectId)
                     Dim LayOid As Dictionary(Of String, ObjectId) = New Dictionary(Of String, ObjectId)
                     Dim TxtPnt As Dictionary(Of Point2d, String) = New Dictionary(Of Point2d, String)
                     Dim TagPnt As Dictionary(Of Point3d, Point2d) = New Dictionary(Of Point3d, Point2d)
@@ -1371,11 +1371,11 @@ Public Module SurCmdUtils
                             TagPnt.Add(TarTxt.Location, New Point2d(SttFtn, EndFtn))
                         Else
                             ' Anything else that passed the filter is an LWPOLYLINE profile.
-                            YrnOid.Add(ObjOid)
+                            PrfOid.Add(ObjOid)
                         End If
                     Next
                     If TagPnt.Count > 0 Then
-                        For Each ObjOid As ObjectId In YrnOid
+                        For Each ObjOid As ObjectId In PrfOid
                             Dim PrfPly As Polyline = CType(ObjOid.GetObject(OpenMode.ForRead), Polyline)
                             ' Each profile takes its station, elevation and origin from the tag
                             ' nearest the centre of its extents.
@@ -1528,7 +1528,7 @@ EndSub:
         ' cleared first.
         SupExtEditor.DrawClear(SupExtEditor.ActEdt) 'Remove Any Current Drawings From Editor
         SupExtEditor.SetCommandHelp(SupExtEditor.ActEdt, "")
-        Dim CaqFlg As Boolean = False
+        Dim EndFlg As Boolean = False
         Dim PrfStr As String = "SurPndSpl"
         Dim NewCnt As String = DotNetSupp.GenDateTime.DateTimeKey(Nothing)
         Dim ConInt As Double = CDbl(RegGetValue("MapWorks", PrfStr, "ConInt", 0.5)) '0.5
@@ -1537,7 +1537,7 @@ EndSub:
         Dim ShowRep As Boolean = CBool(RegGetValue("MapWorks", PrfStr, "ShoRep", False))
         ' A keyword changes a setting and prompts again. Cancel ends the command. A pick of the
         ' first corner ends the loop after one attempt, whether or not the second corner is given.
-        Do Until CaqFlg = True
+        Do Until EndFlg = True
             SupExtEditor.EchoString(SupExtEditor.ActEdt, String.Format("DS> Interval:{0}, Project:{1}, Densify:{2}, Report:{3}", ConInt.ToString("0.0"), ProDis.ToString("0.0"), DenVal.ToString("0.0"), ShowRep), True)
             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Define Rectangle Enclosing Potential Low Point ...", True)
             Dim Pt1Opt As PromptPointOptions = New PromptPointOptions(vbCrLf & "DS> First Corner:")
@@ -1697,7 +1697,7 @@ EndSub:
                         Tr.Commit()
                     End Using
                 End If
-                CaqFlg = True
+                EndFlg = True
             ElseIf Pt1Res.Status = PromptStatus.Keyword Then
                 Select Case Pt1Res.StringResult
                     Case "Densify"
@@ -1732,7 +1732,7 @@ EndSub:
                         RegPutValue("MapWorks", PrfStr, "ShoRep", ShowRep)
                 End Select
             ElseIf Pt1Res.Status = PromptStatus.Cancel Then
-                CaqFlg = True
+                EndFlg = True
             End If
         Loop
         SupExtEditor.ActEdt.Regen()

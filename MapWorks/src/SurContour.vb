@@ -81,10 +81,10 @@ Partial Public Class SurContour
         Dim MaxVal As Double = RoundBy(MaxPnt.Z, +ConInc)
 
         'Loop the bottom number up to the top number by increments and add to ConLst
-        For Nuu = MinVal To MaxVal Step ConInc
+        For ConLev = MinVal To MaxVal Step ConInc
             ' With a bottom of 10, a top of 50 and an interval of 5, ConLst holds the nine levels
             ' 10, 15 … 50.
-            ConLst.Add(Nuu)
+            ConLst.Add(ConLev)
         Next
 
         'Declare List of lists of points for contouring

@@ -1786,7 +1786,7 @@ Public Module SurLidarUtils
             Dim ClsDic As New Dictionary(Of Integer, Integer)
             Dim RgbDic As New Dictionary(Of Integer, Color)
 
-            Dim CodTyl As String = Project.DwgCodeGet
+            Dim CodTar As String = Project.DwgCodeGet
 
             EchoString(ActEdt, "DS> Collecting Qualifying Points ... ", False)
             DoEvents()
@@ -1798,8 +1798,8 @@ Public Module SurLidarUtils
               Dim CnvXfm As ProjectX = Nothing
               ' A transform is made only when both codes are valid and differ, ignoring case.
               ' Otherwise the coordinates are used as stored.
-              If CodSrc.IsValid AndAlso CodTyl.IsValid AndAlso CodSrc.ToUpper.Equals(CodTyl.ToUpper) = False Then
-                CnvXfm = New ProjectX(CodSrc, CodTyl)
+              If CodSrc.IsValid AndAlso CodTar.IsValid AndAlso CodSrc.ToUpper.Equals(CodTar.ToUpper) = False Then
+                CnvXfm = New ProjectX(CodSrc, CodTar)
               End If
 
               Dim FilRde As New LasZip.Net.LasZip

@@ -290,7 +290,7 @@ Partial Public Class SurMassPoints
         End Using
 
         'Verify if any of the filenames have a cloud file extension
-        Dim SigLst As Boolean = False
+        Dim CldFnd As Boolean = False
         ' All rows are scanned, including ones added earlier or restored from groups, and the scan
         ' also runs when the dialog was cancelled. The classification grid is enabled if any row
         ' is a cloud file.
@@ -298,14 +298,14 @@ Partial Public Class SurMassPoints
             'Get feature class extension from file
             Dim FcxTok As String = Path.GetExtension(PrcGrd("FilNam", Cnt).Value.ToString.ToUpper)
             If GenSystem.ExtContains(CldSupport.CldImportFilters(), FcxTok) Then
-                SigLst = True
+                CldFnd = True
                 Exit For
             End If
         Next
         'Toggle classification grid
         PrcGrd.CurrentCell = Nothing
-        Me.ClaGrd.Enabled = SigLst
-        Me.ClaBar.Enabled = SigLst
+        Me.ClaGrd.Enabled = CldFnd
+        Me.ClaBar.Enabled = CldFnd
 
     End Sub
 

@@ -46,11 +46,11 @@ Public Class SurMultiProc
 					Dim GrdTop As Double = RoundBy(UpperLeft(CelExt, False).Y, GrdSpc)
 					Dim GrdLft As Double = RoundBy(UpperLeft(CelExt, False).X, -GrdSpc)
 					Dim GrdBot As Double = RoundBy(LowerRight(CelExt, False).Y, -GrdSpc)
-					Dim GrdRhy As Double = RoundBy(LowerRight(CelExt, False).X, GrdSpc)
+					Dim GrdRgt As Double = RoundBy(LowerRight(CelExt, False).X, GrdSpc)
 					' Counts grid nodes, both ends included: top 100, bottom 80 and spacing 5 give
 					' (100-80)/5+1 = 5 rows.
 					Dim NumRow As Integer = CInt(Fix((GrdTop - GrdBot) / GrdSpc) + 1)
-					Dim NumCol As Integer = CInt(Fix((GrdRhy - GrdLft) / GrdSpc) + 1)
+					Dim NumCol As Integer = CInt(Fix((GrdRgt - GrdLft) / GrdSpc) + 1)
 					Dim GrdDic As Dictionary(Of Point2d, List(Of Double)) = New Dictionary(Of Point2d, List(Of Double))
 					' Every selected surface is sampled at every node, so a node's list holds one
 					' elevation per surface that returned a valid value there.

@@ -488,7 +488,7 @@ Public Class SurVolumes
         '
         'Build the filter string for the supported formats
         '
-        Dim Psa As String = "All Supported Formats|" & ExtString(FilFrs) & "|"
+        Dim FltStr As String = "All Supported Formats|" & ExtString(FilFrs) & "|"
         '
         For Idx As Integer = 0 To FilFrs.Count - 1
             ' Each filter entry must contain its extension in parentheses, as in "Grid (*.grd)",
@@ -496,13 +496,13 @@ Public Class SurVolumes
             Dim Pos0 As Integer = FilFrs(Idx).IndexOf("(")
             Dim Pos1 As Integer = FilFrs(Idx).IndexOf(")")
             Dim Ext As String = FilFrs(Idx).Substring(Pos0 + 1, Pos1 - Pos0 - 1)
-            Psa &= FilFrs(Idx) & "|" & Ext
+            FltStr &= FilFrs(Idx) & "|" & Ext
             ' A bar separates each description/pattern pair, with none after the last pair.
-            Psa &= IIf(Idx < FilFrs.Count - 1, "|", "")
+            FltStr &= IIf(Idx < FilFrs.Count - 1, "|", "")
         Next
         '
         Dim Ofd As New OpenFileDialog
-        Ofd.Filter = Psa
+        Ofd.Filter = FltStr
         Ofd.Title = "Select Data Source"
         If GenStrings.IsValid(CurFil) Then
             Ofd.FileName = CurFil

@@ -992,12 +992,12 @@ Public Module Surfaces
 
         ' ObjectId.ToString wraps the id in parentheses, but the field's _ObjId needs the bare
         ' number.
-        Dim ObjAbc As String = CurMtx.ObjectId.ToString.Replace("(", "").Replace(")", "")
+        Dim OidNum As String = CurMtx.ObjectId.ToString.Replace("(", "").Replace(")", "")
         Dim LftFld As String = "%<\AcObjProp.16.2 Object(%<\_ObjId "
         ' These are AutoCAD field format codes: %lu2 for decimal units, %pt4 for the Z value, and
         ' %pr for the number of decimals worked out above.
         Dim RgtFld As String = ">%).InsertionPoint \f " & DotNetSupp.GenStrings.InQuotes("%lu2%pt4%pr" & PrcNdx.ToString, """")
-        Dim FulFld As String = LftFld & ObjAbc & RgtFld & ">%"
+        Dim FulFld As String = LftFld & OidNum & RgtFld & ">%"
         SupExtText.SetTextAsField(CurMtx, FulFld)
         Return CurMtx.ObjectId
     End Function

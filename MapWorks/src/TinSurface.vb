@@ -1166,15 +1166,15 @@ Public Class TinSurface
             SurDic = SupExtDatabase.ActDbs.NamedObjectsDictionaryId.GetObject(OpenMode.ForRead)
 
             If SurDic.Contains("MapWorks") Then
-                Dim M3ache As DBDictionary
-                M3ache = SurDic.GetAt("MapWorks").GetObject(OpenMode.ForRead)
+                Dim MwkDic As DBDictionary
+                MwkDic = SurDic.GetAt("MapWorks").GetObject(OpenMode.ForRead)
                 Dim XreKeyTyp As String
                 XreKeyTyp = Right(KeyNam, 3)
                 If XreKeyTyp = "EMB" Then
                     Dim LoadStrTim As Date
                     LoadStrTim = Now
                     If _PmtStr = True Then SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Reading TIN from Drawing ... ", False)
-                    Using SurBuf As Xrecord = M3ache.GetAt(KeyNam).GetObject(OpenMode.ForRead)
+                    Using SurBuf As Xrecord = MwkDic.GetAt(KeyNam).GetObject(OpenMode.ForRead)
                         Dim XreBuf As Array
                         XreBuf = SurBuf.Data.AsArray
                         Dim ValIdx As Int64
@@ -1261,7 +1261,7 @@ Public Class TinSurface
                     LoadTin = True
                 ElseIf XreKeyTyp = "LNK" Then
                     Dim LnkPth As String = ""
-                    Using LnkBuf As Xrecord = M3ache.GetAt(KeyNam).GetObject(OpenMode.ForRead)
+                    Using LnkBuf As Xrecord = MwkDic.GetAt(KeyNam).GetObject(OpenMode.ForRead)
                         Dim LnkRbf As ResultBuffer = LnkBuf.Data
                         LnkPth = LnkRbf.AsArray(1).Value.ToString : LnkRbf.Dispose()
                     End Using
