@@ -88,8 +88,8 @@ Public Module GenBrowser
                     strBul.Append("<tr>")
                     ' Replacing "<td>" in the prefix adds cell attributes while keeping the
                     ' font tag and padding.
-                    strBul.Append(lnkStt.Replace("<td>", "<td align='right'>") & tmpPair.Key & lnkStp)
-                    strBul.Append(lnkStt & "<b>" & tmpPair.Value & "</b>" & lnkStp)
+                    strBul.Append(lnkStt.Replace("<td>", "<td align='right'>") & HtmText(tmpPair.Key) & lnkStp)
+                    strBul.Append(lnkStt & "<b>" & HtmText(tmpPair.Value) & "</b>" & lnkStp)
                     strBul.Append("</tr>")
                 Next
                 strBul.Append("</table>")
@@ -102,13 +102,13 @@ Public Module GenBrowser
             strBul.Append("<tr>")
             For intCtr As Integer = 0 To WrkDat.Columns.Count - 1
                 ' Spaces become &nbsp; so column headings do not wrap.
-                WrkCol = WrkDat.Columns(intCtr).ColumnName.Replace(" ", "&nbsp;")
+                WrkCol = HtmText(WrkDat.Columns(intCtr).ColumnName).Replace(" ", "&nbsp;")
                 strBul.Append(tocStt & WrkCol & tocStp)
             Next
             strBul.Append("</tr>")
 
-            ' A non-null value gets a cell only for Double, Integer or String columns, so any
-            ' other type needs its own branch to keep rows aligned.
+            ' Double, Integer and String columns have their own branches; a non-null value of any
+            ' other type gets a plain text cell, so every row keeps one cell per column.
             For intRow As Integer = 0 To WrkDat.Rows.Count - 1
                 strBul.Append("<tr>")
                 For intCol As Integer = 0 To WrkDat.Columns.Count - 1
@@ -126,7 +126,7 @@ Public Module GenBrowser
 
                     ElseIf WrkDat.Columns(intCol).DataType Is GetType(String) Then
                         ' Only CRLF pairs become <br>; a lone CR or LF stays as it is.
-                        Dim WrkStr As String = WrkDat.Rows(intRow)(intCol).ToString.Replace(vbCrLf, "<br>")
+                        Dim WrkStr As String = HtmText(WrkDat.Rows(intRow)(intCol).ToString).Replace(vbCrLf, "<br>")
 
                         If WrkStr.Contains("<br>") Then
                             ' Multi-line text drops the &nbsp; padding, so the first line does
@@ -136,6 +136,9 @@ Public Module GenBrowser
                         Else
                             strBul.Append(lnkStt.Replace("<td>", "<td valign='top'>") & WrkStr & lnkStp)
                         End If
+
+                    Else
+                        strBul.Append(lnkStt.Replace("<td>", "<td valign='top'>") & HtmText(WrkDat.Rows(intRow)(intCol).ToString) & lnkStp)
                     End If
 
                 Next
@@ -148,8 +151,8 @@ Public Module GenBrowser
                 strBul.Append("<table style='border-collapse: collapse' border='" & CStr(Math.Abs(CInt(RepBdr))) & "' bordercolor='#CCCCCC' cellpadding='" & RepPad.ToString & "'>")
                 For Each tmpPair As KeyValuePair(Of String, String) In WrkFtr
                     strBul.Append("<tr>")
-                    strBul.Append(lnkStt.Replace("<td>", "<td align='right'>") & tmpPair.Key & lnkStp)
-                    strBul.Append(lnkStt & tmpPair.Value & lnkStp)
+                    strBul.Append(lnkStt.Replace("<td>", "<td align='right'>") & HtmText(tmpPair.Key) & lnkStp)
+                    strBul.Append(lnkStt & HtmText(tmpPair.Value) & lnkStp)
                     strBul.Append("</tr>")
                 Next
                 strBul.Append("</table>")
@@ -173,6 +176,14 @@ Public Module GenBrowser
             DoEvents()
         End If
     End Sub
+
+    ''' <summary>
+    ''' Writes the characters HTML reads as markup (&amp;, &lt;, &gt;) as entities, so text shows as
+    ''' it is. Nothing gives an empty string.
+    ''' </summary>
+    Private Function HtmText(ByVal WrkStr As String) As String
+        Return If(WrkStr, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;")
+    End Function
 
     ''' <summary>
     ''' Converts the loaded HTML to RTF. Only &lt;p&gt;, &lt;b&gt;, &lt;i&gt; and &lt;br&gt;
@@ -428,7 +439,7 @@ Public Module GenBrowser
     Public Function WebHeader(ByVal TitTxt As String, Optional ByVal FntNam As String = "Arial", Optional ByVal FntSiz As Integer = 10) As String
         Dim WrkStr As String = "<html>"
         If TitTxt.Length > 0 Then
-            WrkStr = WrkStr & "<head><title>" & TitTxt & "</title></head>"
+            WrkStr = WrkStr & "<head><title>" & HtmText(TitTxt) & "</title></head>"
         End If
 
         WrkStr = WrkStr & "<body 'align='center' style='font-family: " & FntNam & "; font-size: " & FntSiz.ToString & "pt;'>"

@@ -371,11 +371,11 @@ Public Class PrjDwgHarvest
                                 RepTbl.Columns.Add("Properties", GetType(String))
                                 For Each DatRcd As DataRecord In DatLst
                                     Dim DtaRow As DataRow = RepTbl.Rows.Add
-                                    ' Text is HTML-encoded before it enters the table because the
-                                    ' report is HTML. At 712 each piece is encoded before the
-                                    ' "<br>" tags are added, so the tags survive.
-                                    DtaRow(0) = System.Net.WebUtility.HtmlEncode(DatRcd.DwgNam)
-                                    DtaRow(1) = System.Net.WebUtility.HtmlEncode(DatRcd.CrdSys)
+                                    ' Text enters the table as it is: the report writes it as text, and
+                                    ' each property's line ends with a CRLF, which the report makes a
+                                    ' line break.
+                                    DtaRow(0) = DatRcd.DwgNam
+                                    DtaRow(1) = DatRcd.CrdSys
                                     DtaRow(2) = DatRcd.MinPnt.Y
                                     DtaRow(3) = DatRcd.MinPnt.X
                                     DtaRow(4) = DatRcd.MinPnt.Z
@@ -385,7 +385,7 @@ Public Class PrjDwgHarvest
                                     Dim StrPrp As String = ""
                                     If DatRcd.PrpDat IsNot Nothing Then
                                         For Each RcdPrp As KeyValuePair(Of String, String) In DatRcd.PrpDat
-                                            StrPrp &= System.Net.WebUtility.HtmlEncode(RcdPrp.Key) & " " & System.Net.WebUtility.HtmlEncode(RcdPrp.Value) & "<br>"
+                                            StrPrp &= RcdPrp.Key & " " & RcdPrp.Value & vbCrLf
                                         Next
                                     End If
                                     DtaRow(8) = StrPrp

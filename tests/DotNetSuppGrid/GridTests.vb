@@ -105,6 +105,23 @@ Namespace DotNetSuppGridTests
             Assert.Contains("<td>Pt &lt;1&gt;</td><td>10.5</td>", HtmTxt)
         End Sub
 
+        <Fact>
+        Public Sub ReportPageShowsMarkupAsTextAndGivesEveryValueItsCell()
+            ' As the report forms fill their table and header: a description holding markup characters, a date column.
+            Dim RepTbl As New DataTable("Points")
+            RepTbl.Columns.Add("Point", GetType(String))
+            RepTbl.Columns.Add("Surveyed", GetType(Date))
+            RepTbl.Columns.Add("Description", GetType(String))
+            RepTbl.Rows.Add("101", New Date(2024, 5, 1), "PIPE <6in> & VALVE")
+            Dim RepHdr As New Dictionary(Of String, String) From {{"Alignment:", "<none>"}}
+            Using WebWin As New WebBrowser
+                GenBrowser.ReportGenerate(WebWin, "Point Report", RepHdr, RepTbl, Nothing)
+            End Using
+            Dim HtmTxt As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), "tempfile.htm"))
+            Assert.Contains("<b>&lt;none&gt;</b>", HtmTxt)
+            Assert.Matches("101&nbsp;<.*" & Text.RegularExpressions.Regex.Escape(New Date(2024, 5, 1).ToString) & "&nbsp;<.*PIPE &lt;6in&gt; &amp; VALVE&nbsp;<", HtmTxt)
+        End Sub
+
     End Class
 
 End Namespace
