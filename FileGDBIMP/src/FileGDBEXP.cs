@@ -38,8 +38,7 @@ class FileGDBEXP
                 string TblNam = PRJRow["TblNam"].ToString();
                 DataTable InTable = dataSet.Tables[TblNam];
                 string filClo = PRJRow["ShpTyp"].ToString();
-                // Points and polylines keep their Z; polygons are written in 2D, the one polygon
-                // type FileGDBIMP reads.
+                // Points and polylines keep their Z; polygons are written in 2D.
                 string ShpTyp = "";
                 switch (filClo)
                 {

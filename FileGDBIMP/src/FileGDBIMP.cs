@@ -327,6 +327,7 @@ class FileGDBIMP
                                                 break;
 
                                             case 10: // PolylineZ
+                                            case 19: // PolygonZ
                                                 MultiPartShapeBuffer PolyShapeBuffer3d = (MultiPartShapeBuffer)row.GetGeometry();
 
                                                 List<Point> PolyPointsList3d = new List<Point>(PolyShapeBuffer3d.Points);
@@ -357,11 +358,13 @@ class FileGDBIMP
                                                 }
                                                 break;
 
+                                            case 8: // Multipoint
                                             case 20: // MultipointZ
                                                 MultiPointShapeBuffer MultiPointShapeBuff = (MultiPointShapeBuffer)row.GetGeometry();
                                                 int NMPTS = MultiPointShapeBuff.NumPoints;
                                                 Point[] PTSMPT = MultiPointShapeBuff.Points;
-                                                double[] ZMPTS = MultiPointShapeBuff.Zs;
+                                                // A 2D multipoint stores Z as 0.
+                                                double[] ZMPTS = GeoTyp == 20 ? MultiPointShapeBuff.Zs : new double[NMPTS];
                                                 // Each multipoint point becomes a separate data row
                                                 // with a one-vertex range. This makes amx equal the
                                                 // point count, so Shape_Part is kept.

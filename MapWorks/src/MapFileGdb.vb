@@ -204,7 +204,7 @@ Public Class MapFileGdb
                                 RowPrj("ElvMax") = GeoExt.MaxPoint.Z
                                 RowPrj("RowCnt") = OidLst.Count
 
-                                If TblTyp = "CI" Then
+                                If TblTyp = "BI" OrElse TblTyp = "CI" Then
 
                                     RowPrj("ShpTyp") = "Point"
 
@@ -1082,7 +1082,7 @@ Public Class MapFileGdb
 
         Select Case LayTyp
 
-            Case "CI"
+            Case "BI", "CI"
 
                 FilNam = "Point"
 

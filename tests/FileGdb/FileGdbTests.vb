@@ -96,6 +96,34 @@ Namespace FileGdb
         End Sub
 
         <Fact>
+        Public Sub ImportReadsPolygonZAndMultipointRows()
+            Dim work As String = Run.TempDir()
+            Dim gdb As String = MakeGdb(work)
+            Directory.CreateDirectory(Path.Combine(gdb, "Survey", "Lots"))
+            Directory.CreateDirectory(Path.Combine(gdb, "Survey", "Trees"))
+            Dim def As String = "<DataElement><Name>{0}</Name><DatasetType>esriDTFeatureClass</DatasetType><Fields><FieldArray>" &
+                "<Field><Name>OBJECTID</Name><Type>esriFieldTypeOID</Type></Field><Field><Name>SHAPE</Name><Type>esriFieldTypeGeometry</Type></Field>" &
+                "</FieldArray></Fields><ShapeType>{1}</ShapeType><SpatialReference><WKID>2193</WKID></SpatialReference></DataElement>"
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Lots", "definition.xml"), String.Format(def, "Lots", "esriGeometryPolygon"))
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Lots", "rows.xml"), "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>19: 0 0 5, 0 10 5, 10 10 6, 0 0 5</SHAPE></Row></Rows>")
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Trees", "definition.xml"), String.Format(def, "Trees", "esriGeometryMultipoint"))
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Trees", "rows.xml"), "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>8: 1 2, 3 4</SHAPE></Row></Rows>")
+            Dim outBase As String = Path.Combine(work, "tempfile")
+
+            Assert.Equal(0, Run.Program("FileGDBIMP.exe", """" & gdb & """ """ & outBase & """", work).ExitCode)
+
+            ' A polygon with Z keeps its Z; a 2D multipoint gives a data row per point, at Z 0.
+            Dim ds As DataSet = ReadDataSet(outBase)
+            Dim lots As DataTable = ds.Tables("Survey_Lots")
+            Assert.Equal(1, lots.Rows.Count)
+            Assert.Equal({"0 0 5", "0 10 5", "10 10 6", "0 0 5"}, Vertices(ds, lots.Rows(0)).ToArray())
+            Dim trees As DataTable = ds.Tables("Survey_Trees")
+            Assert.Equal({"1 of 2", "2 of 2"}, trees.Rows.Cast(Of DataRow).Select(Function(r) r("Shape_Part").ToString()).ToArray())
+            Assert.Equal({"1 2 0"}, Vertices(ds, trees.Rows(0)).ToArray())
+            Assert.Equal({"3 4 0"}, Vertices(ds, trees.Rows(1)).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub ExportWritesAGeodatabaseImportReadsBack()
             Dim work As String = Run.TempDir()
             ' The data set MapFileGdb's export writes: layer tables named LAYER_PT/_PL/_PG.
@@ -140,6 +168,23 @@ Namespace FileGdb
             Assert.Equal({"0 0 1", "10 0 2"}, Vertices(rd, rd.Tables("ROAD_PL").Rows(0)).ToArray())
             ' The ring comes back closed and clockwise, in 2D.
             Assert.Equal({"0 0 0", "0 10 0", "10 10 0", "10 0 0", "0 0 0"}, Vertices(rd, rd.Tables("LOT_PG").Rows(0)).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub MapFilGdbExportsABlockReferenceAsAPoint()
+            Dim work As String = Run.TempDir()
+            Dim tree As String = Path.Combine(work, "tree.dwg")
+            Dim gdb As String = Path.Combine(work, "site.gdb")
+            Dim res = Run.Acad(Run.Lines("CIRCLE", "0,0", "1", "SAVEAS", tree, "ERASE", "ALL", "INSERT", tree, "100,50", "1", "0",
+                "MapFilGdb", ">pick TabCon Export", ">click ExpSel", "ALL", ">click FilSel", ">file " & gdb, ">click Accept"), work)
+            Assert.Equal(0, res.ExitCode)
+            ' The insert goes to the feature class of its layer's block references, at its insertion point.
+            Assert.True(Directory.Exists(Path.Combine(gdb, "0_BI")))
+            Dim back As String = Path.Combine(work, "back")
+            Assert.Equal(0, Run.Program("FileGDBIMP.exe", """" & gdb & """ """ & back & """", work).ExitCode)
+            Dim ds As DataSet = ReadDataSet(back)
+            Assert.Equal("0_BI|Point", String.Join("|", ds.Tables("_ALLPRJ_").Rows(0)("TblNam"), ds.Tables("_ALLPRJ_").Rows(0)("ShpTyp")))
+            Assert.Equal({"100 50 0"}, Vertices(ds, ds.Tables("0_BI").Rows(0)).ToArray())
         End Sub
 
         <Fact>
