@@ -279,7 +279,7 @@ Public Class AliPntImport
               Else
                 ' Pads the line to 99 characters so a column range past the end of a short line
                 ' still yields a string.
-                Dim StrTxt As String = RawTxd & StrDup(99 - Len(RawTxd), " ")
+                Dim StrTxt As String = RawTxd & StrDup(Math.Max(99 - Len(RawTxd), 0), " ")
                 If IsNumeric(PntFld.Text) = True Then PntNum = Trim(Mid(StrTxt, PntBeg.Text, PntWid.Text))
                 ' In fixed-column mode, station and offset are always read. Point, elevation and
                 ' description are read only when their Field box holds a number, so those boxes

@@ -387,9 +387,9 @@ Friend Module Alignments
                     Using NewArc As CircularArc3d = CircularArcBy.ChordBulge(IniPnt.To3D, AliPnt.To3D, BluGra, ArcDirFromBulge(BluGra))
                         Dim DirAng As Double = Azimuth(NewArc.Center, ArcMidPoint(NewArc))
                         ' There is one point per arc segment, on the ray from the centre through
-                        ' the arc midpoint, at radius plus MiddleOrdinate. Straight segments add
+                        ' the arc midpoint, at radius plus ExternalDistance. Straight segments add
                         ' nothing.
-                        Dim PviPnt As Point3d = PntPolar(NewArc.Center, DirAng, NewArc.Radius + MiddleOrdinate(NewArc), Double.MinValue)
+                        Dim PviPnt As Point3d = PntPolar(NewArc.Center, DirAng, NewArc.Radius + ExternalDistance(NewArc), Double.MinValue)
 
                         RetPts.Add(PviPnt)
                     End Using

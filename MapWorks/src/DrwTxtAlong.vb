@@ -44,7 +44,7 @@ Public NotInheritable Class DrwTxtAlong
                         ObjFrm.SpcFac.Value = CType(XdaArr(4), TypedValue).Value
                         ObjFrm.TxtHgt.Value = CType(XdaArr(5), TypedValue).Value
                         Dim TxtSid As ObjectId = SupExtObjectId.ObjMix2Oid(CType(XdaArr(6), TypedValue).Value.ToString)
-                        Dim Styl As TextStyleTableRecord = ActDbs.Textstyle.GetObject(OpenMode.ForRead)
+                        Dim Styl As TextStyleTableRecord = TxtSid.GetObject(OpenMode.ForRead)
                         ObjFrm.TxtSty.Text = Styl.Name
                         ObjFrm.TxtRev.Checked = CType(XdaArr(7), TypedValue).Value
                         ObjFrm.VerOfs.Value = CType(XdaArr(8), TypedValue).Value
@@ -161,6 +161,11 @@ Public NotInheritable Class DrwTxtAlong
                     ' Below uses top alignment, which places the text by AlignmentPoint rather
                     ' than Position.
                     ObjTxt.AlignmentPoint = NewPnt.PointPolar(TxtRot + 90, TxtPrm.VerOfs)
+                ElseIf TxtPrm.LinPos = 0 Then
+                    ObjTxt.HorizontalMode = TextHorizontalMode.TextLeft
+                    ObjTxt.VerticalMode = TextVerticalMode.TextVerticalMid
+                    ' On line centres the text on the curve, with no offset.
+                    ObjTxt.AlignmentPoint = NewPnt
                 End If
                 ObjTxt.Rotation = GenMath.Azimuth2Math(TxtRot)
                 ObjTxt.TextString = DrwChr

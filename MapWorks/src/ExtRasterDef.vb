@@ -87,13 +87,13 @@ Public Module ExtRasterDef
 
                         Next
 
-                        'Unload the image from the editor
-                        ImgDef.Unload(False)
-
-                        'Erase the raster image definition object
-                        ImgDef.Erase()
-
                     End If
+
+                    'Unload the image from the editor
+                    ImgDef.Unload(False)
+
+                    'Erase the raster image definition object
+                    ImgDef.Erase()
 
                 End With
 

@@ -212,6 +212,18 @@ Namespace Align
         End Sub
 
         <Fact>
+        Public Sub AliPntImpReadsFixedColumnsOfALongLine()
+            Dim Dir As String = Run.TempDir()
+            ' Station in columns 1-10, offset 20-29, elevation 30-39, then a remark running past column 99.
+            File.WriteAllLines(Path.Combine(Dir, "pts.txt"), {"1050".PadRight(19) & "5".PadRight(10) & "101.5".PadRight(10) &
+                                                              "edge of seal beside the kerb on the north side, levelled from the bench mark at the gate"})
+            Dim Res As Run.Result = Acad(AlignCommandTests.Road, {"AliPntImp", ">click FilLod", ">file " & Dir & "/pts.txt", ">set FldDel", ">set PntFld",
+                                         ">set StaFld 1", ">set StaBeg 1", ">set StaWid 10", ">set OfsFld 2", ">set OfsBeg 20", ">set OfsWid 10",
+                                         ">set ElvFld 3", ">set ElvBeg 30", ">set ElvWid 10", ">set DesFld", ">click TbrCal", ">click Accept", "LIST"})
+            Assert.Contains("pos = (50,-5,101.5)", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub AliLabEdgLabelsTheGroupsPointsBesideTheAlignment()
             Dim Res As Run.Result = Acad(AlignCommandTests.Road, {"AliPntAdd", ">set StaInc 50", ">set OfsTxt 10", ">click OfsAdd", ">set PntDes EP", ">set PntGrp EDGE", ">click Accept",
                                          "AliLabEdg", ">pick GrpLst EDGE", ">set OfsLft 15", ">set OfsRgt 15", ">click Accept", "LIST"})
