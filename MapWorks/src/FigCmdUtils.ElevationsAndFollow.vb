@@ -64,8 +64,8 @@ Partial Module FigCmdUtils
                      flatRes.Status = cadEd.PromptStatus.Keyword Then
                      DotNetSupp.GenRegistry.RegPutValue("MapWorks", "FigElvOpt", "FltOpt", flatRes.StringResult)
 
-                     ' If the Value prompt ends without a number, for example on Enter or cancel,
-                     ' the figures are flattened to 0.0.
+                     ' Enter at the Value prompt flattens the figures to 0.0. Cancel leaves them
+                     ' unchanged.
                      Dim dblValue As Double = 0.0
                      If flatRes.StringResult = "Value" Then
                         Dim dblOpt As New cadEd.PromptDoubleOptions(vbCrLf & "DS> Value:")
@@ -76,7 +76,7 @@ Partial Module FigCmdUtils
 
                         Dim dblRes As cadEd.PromptDoubleResult = SupExtEditor.ActEdt.GetDouble(dblOpt)
 
-                        If dblRes.Status = cadEd.PromptStatus.OK Then dblValue = dblRes.Value
+                        If dblRes.Status = cadEd.PromptStatus.OK Then dblValue = dblRes.Value Else Exit Sub
                      End If
 
                      Using curTrans As DatabaseServices.Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction

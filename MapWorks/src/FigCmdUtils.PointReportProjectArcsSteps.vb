@@ -63,7 +63,9 @@ Partial Module FigCmdUtils
             ' A row with the figure's name comes before that figure's points.
             ActGrd.Rows.Add(New String() {NamDesc, "", "", "", "", "", "", "", "", ""})
 
-            Dim ActCrv As Autodesk.AutoCAD.DatabaseServices.Curve = ActEnt
+            ' A multiline is not a curve and has no closest point, so it gets no point rows.
+            Dim ActCrv As Autodesk.AutoCAD.DatabaseServices.Curve = TryCast(ActEnt, Autodesk.AutoCAD.DatabaseServices.Curve)
+            If ActCrv Is Nothing Then Continue For
 
             For Each ActPnt As SurveyPoint In PntList
 
@@ -125,7 +127,7 @@ Partial Module FigCmdUtils
       Dim SurInf As Surfaces.SurfaceInfo = Surfaces.EditorSelect
       If SurInf.ValRes = True Then
 
-        Dim EntOpt As New Autodesk.AutoCAD.EditorInput.PromptEntityOptions($"{vbLf}DS> Base Object: ") : EntOpt.SetRejectMessage($"{vbLf}DS> Selection Error !")
+        Dim EntOpt As New Autodesk.AutoCAD.EditorInput.PromptEntityOptions($"{vbLf}DS> Base Object: ") : EntOpt.SetRejectMessage($"{vbLf}DS> Selection Error !") : EntOpt.AddAllowedClass(GetType(Autodesk.AutoCAD.DatabaseServices.Curve), False)
         Dim EntRes As Autodesk.AutoCAD.EditorInput.PromptEntityResult = ActEdt.GetEntity(EntOpt)
         If EntRes.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
 

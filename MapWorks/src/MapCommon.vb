@@ -38,7 +38,7 @@ Module MapCommon
             RtnStr = RtnStr.Replace("[SB," & eqtIdc & "]", DotNetSupp.GenFormat.FmtBearing(CrvInf.BegAzi, eqtIdx, 0))
             RtnStr = RtnStr.Replace("[SN," & eqtIdc & "]", DotNetSupp.GenFormat.FmtDmsAng(CrvInf.BegAzi, eqtIdx))
             RtnStr = RtnStr.Replace("[SP," & eqtIdc & "]", CrvInf.BegPnt.ToStringXY(fmtStr))
-            RtnStr = RtnStr.Replace("[TL," & eqtIdc & "]", CrvInf.ArcCot.ToString(fmtStr))
+            RtnStr = RtnStr.Replace("[TL," & eqtIdc & "]", CrvInf.TanLen.ToString(fmtStr))
         Next
         Return RtnStr
     End Function

@@ -117,6 +117,12 @@ Namespace Figures
         End Sub
 
         <Fact>
+        Public Sub FigElvOptKeepsTheElevationsWhenTheValueIsCancelled()
+            Dim Res As Run.Result = Run.Acad(Lines("3DPOLY", "0,0,10", "10,0,12", "", "FigElvOpt", "L", "Flatten", "Value", "*CANCEL*", "LIST"))
+            Assert.Contains("verts = [(0,0,10); (10,0,12)]", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub FigChgOrgStartsAClosedFigureAtThePickedVertex()
             ' A point that is no vertex leaves the figure as it is.
             Dim Res As Run.Result = Run.Acad(Lines(TwoFigs) & vbLf & Lines("FigChgOrg", "300,0", "250,50", "FigChgOrg", "300,0", "300,100", "LIST"))
@@ -204,6 +210,20 @@ Namespace Figures
             Dim Dir As String = Run.TempDir()
             Dim Res As Run.Result = Run.Acad(TwoPoints(Dir) & vbLf & Lines("FigPntRep", "L", "ALL", "0", "10", "No", "List"), Dir)
             Assert.Matches("\n\s+1\s+0.005\s+0.000\s+10.00\s+0.000\s+0.005\s+0.000\s+0.000\s+EP", Res.Output.Replace(vbCr, ""))
+            Assert.Matches("\n\s+2\s+0.000\s+20.000\s+11.00\s+20.000\s+0.000\s+0.000\s+20.000\s+EP", Res.Output.Replace(vbCr, ""))
+        End Sub
+
+        <Fact>
+        Public Sub FigPntRepGoesOnPastAMultilineInTheSelection()
+            ' A multiline has no closest point: it gets its name row, and the 3D polyline its points.
+            Dim Dir As String = Run.TempDir()
+            Dim Dwg As String = Path.Combine(Dir, "m.dwg")
+            Run.Acad(TwoPoints(Dir) & vbLf & Lines("LINE", "0,5", "20,5", "", "SAVEAS", Dwg), Dir)
+            ' The saved line becomes a multiline through the same two points.
+            File.WriteAllText(Dwg, Text.RegularExpressions.Regex.Replace(File.ReadAllText(Dwg), "(\nobj \d+ DatabaseServices\.)Line\n",
+                              "$1Mline" & vbLf & "  pts=[{Geometry.Point3d x=d0 y=d5 z=d0} {Geometry.Point3d x=d20 y=d5 z=d0} ]" & vbLf & "  scale=d1" & vbLf))
+            Dim Res As Run.Result = Run.Acad(Lines("OPEN", Dwg, "FigPntRep", "ALL", "ALL", "0", "10", "No", "List"), Dir)
+            Assert.Equal(0, Res.ExitCode)
             Assert.Matches("\n\s+2\s+0.000\s+20.000\s+11.00\s+20.000\s+0.000\s+0.000\s+20.000\s+EP", Res.Output.Replace(vbCr, ""))
         End Sub
 
@@ -429,7 +449,9 @@ Namespace Figures
             ' falls east to meet the west face (z = 100 + x) at x = 10/11.
             Dim Res As Run.Result = Run.Acad(Lines("POINT", "0,0,100", "POINT", "10,0,100", "POINT", "10,10,100", "POINT", "0,10,100", "POINT", "5,5,105",
                                                    "SurTinMak", ">click SrcSel", "ALL", ">check IgnZer on", ">check StoEmb on", ">set EmbNam EG", ">click Accept",
-                                                   "LINE", "-20,5,103", "-20,-20,103", "", "FigPrjSur", "-20,0", "10", "~5,5", "5,5", "", "LIST"))
+                                                   "LINE", "-20,5,103", "-20,-20,103", "", "FigPrjSur", "0,0", "-20,0", "10", "~5,5", "5,5", "", "LIST"))
+            ' A pick on a point is no base object: it is refused and asked again.
+            Assert.Contains("DS> Selection Error !", Res.Output)
             Assert.Contains("verts = [(-20,5,103); (0.9090909090909", Res.Output)
             Assert.Contains(",5,100.909090909091)]", Res.Output)
         End Sub

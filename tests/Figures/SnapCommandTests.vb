@@ -96,6 +96,23 @@ Namespace Figures
             Assert.Equal("L=157.08D=90°00'00.00\""R=100.00C=141.42", CurveLabel(Dwg))
         End Sub
 
+        <Fact>
+        Public Sub LabCrvOneWritesTheTangentLengthOfTheTemplate()
+            ' A quarter circle of radius 100 has a tangent length of 100 (its arc cotangent is 1).
+            Run.ResetSettings("AppLabSet")
+            Try
+                Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AlreMex\MapWorks\AppLabSet")
+                    Key.SetValue("CrvBot", "R=[RL,2] T=[TL,2]")
+                    Key.Flush()
+                End Using
+                Dim Dwg As String = IO.Path.Combine(Run.TempDir(), "crv.dwg")
+                Run.Acad(Lines("ARC", "100,0", "70.71067812,70.71067812", "0,100", "LabCrvOne", "50,86.60254", "*CANCEL*", "SAVEAS", Dwg))
+                Assert.EndsWith("R=100.00T=100.00", CurveLabel(Dwg))
+            Finally
+                Run.ResetSettings("AppLabSet")
+            End Try
+        End Sub
+
         ''' <summary>The characters of the texts a saved drawing holds, in order (the curve label's, one a character).</summary>
         Private Shared Function CurveLabel(Dwg As String) As String
             Return String.Concat(Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(Dwg), "DBText\n(?:  .*\n)*?  text=s""(.*)""").
