@@ -106,7 +106,7 @@ Public Class GenSymMan
 
         If IO.Directory.Exists(SymFol) Then
             If MsgBox("Download Sample Symbol Library?" & vbNewLine & vbNewLine & "The drawing files will be extracted to the target" & vbNewLine & "folders, replacing existing files of the same name!", vbOKCancel, "MapWorks Symbols") = vbOK Then
-                Dim WebUrl As String = GenRegistry.RegGetValue("MapWorks", ObjKey, "WebUrl", "http://www.vendor.example/patches/symbols.zip")
+                Dim WebUrl As String = GenRegistry.RegGetValue("MapWorks", ObjKey, "WebUrl", "https://www.vendor.example/patches/symbols.zip")
                 Dim TmpFil As String = IO.Path.GetTempPath & "symbols.zip"
                 IO.File.Delete(TmpFil)
                 Dim DatTim As Date = Now

@@ -211,7 +211,8 @@ Public Class ImgWmsBuild
         Dim MapRec As DataRow = MapArr(0)
         WmsUrl.Text = MapRec("GetCap")
         ' Each Passwords row whose Server text appears in the capabilities URL sets the
-        ' credentials. A later match overrides an earlier one.
+        ' credentials. A later match overrides an earlier one; with no match none are sent.
+        UsrNam = "" : PasWrd = ""
         For Each CapRec As DataRow In DatSet.Tables("Passwords").Rows
             Dim SrvStr As String = CapRec("Server")
             If WmsUrl.Text.Contains(SrvStr) Then
@@ -427,7 +428,7 @@ Public Class ImgWmsBuild
             Try
                 SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Requesting Capabilities File ... ", False)
                 Dim CapTmp As String = Path.GetTempPath & "tempfile.xml"
-                GenSystem.WebDownload(CapPrm, CapTmp, "", "", "")
+                GenSystem.WebDownload(CapPrm, CapTmp, UsrNam, PasWrd, "")
                 XmlDoc.Load(CapTmp)
                 ' Saved only when no cached copy exists. A stale cache stays in use until its file
                 ' is removed.
@@ -441,13 +442,12 @@ Public Class ImgWmsBuild
         Return XmlDoc
     End Function
     ''' <summary>
-    ''' Returns True only when the download raised no exception.
+    ''' Returns True only when the download succeeded.
     ''' </summary>
     Private Function WmsGetMap(ByVal MapPrm As String, ByVal FilNam As String) As Boolean
         Dim RetBol As Boolean = False
         Try
-            GenSystem.WebDownload(MapPrm, FilNam, "", "", "")
-            RetBol = True
+            RetBol = GenSystem.WebDownload(MapPrm, FilNam, UsrNam, PasWrd, "")
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.ApplicationModal)
         End Try

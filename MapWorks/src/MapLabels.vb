@@ -753,19 +753,22 @@ Public Module MapLabels
             Dim AEntOpt As New PromptEntityOptions(vbLf + "DS> Select Tag:") : AEntOpt.SetRejectMessage(vbLf + "DS> Selection Error !") : AEntOpt.AddAllowedClass(GetType(BlockReference), True)
             Dim AEntRes As PromptEntityResult = SupExtEditor.ActEdt.GetEntity(AEntOpt)
             If AEntRes.Status = PromptStatus.OK Then
-              Dim AOidAtt As ObjectId = AEntRes.ObjectId
-              Dim ABltRef As BlockReference = AOidAtt.GetObject(OpenMode.ForRead)
-              Dim ALstAtt = SupExtBlockRef.GetAttributes(ABltRef)
-              If ALstAtt.ContainsKey(AttTag) Then
-                Dim ATagVal As String = ALstAtt.Item(AttTag)
-                Dim ATagNew As String = InputBox("Enter the desired tag value:", "MapWorks", ATagVal)
-                ' The attribute is rewritten only when the new value passes IsValid and differs
-                ' from the old one.
-                If DotNetSupp.GenStrings.IsValid(ATagNew) And ATagVal <> ATagNew Then
-                  ALstAtt.Item(AttTag) = ATagNew
-                  SupExtBlockRef.SetAttributes(ABltRef, ALstAtt)
+              Using ATrans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+                Dim AOidAtt As ObjectId = AEntRes.ObjectId
+                Dim ABltRef As BlockReference = AOidAtt.GetObject(OpenMode.ForRead)
+                Dim ALstAtt = SupExtBlockRef.GetAttributes(ABltRef)
+                If ALstAtt.ContainsKey(AttTag) Then
+                  Dim ATagVal As String = ALstAtt.Item(AttTag)
+                  Dim ATagNew As String = InputBox("Enter the desired tag value:", "MapWorks", ATagVal)
+                  ' The attribute is rewritten only when the new value passes IsValid and differs
+                  ' from the old one.
+                  If DotNetSupp.GenStrings.IsValid(ATagNew) And ATagVal <> ATagNew Then
+                    ALstAtt.Item(AttTag) = ATagNew
+                    SupExtBlockRef.SetAttributes(ABltRef, ALstAtt)
+                  End If
                 End If
-              End If
+                ATrans.Commit()
+              End Using
             End If
             Exit Select
           Case "Find"
@@ -799,7 +802,7 @@ Public Module MapLabels
             End If
             Exit Select
           Case "Next"
-            ANumVal = LastTagValue(TblTyp)
+            ANumVal = LastTagValue(TblTyp) + 1
             SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Next Tag: " + ANumVal.ToString, True)
             Exit Select
           Case "Pack"
@@ -830,6 +833,7 @@ Public Module MapLabels
                       End If
                     End If
                   Next
+                  ATrans.Commit()
                 End Using
               End If
               ' Refreshes the running number after renumbering.
