@@ -64,6 +64,18 @@ Namespace Figures
         End Sub
 
         <Fact>
+        Public Sub LabLinTblPackRenumbersTheTagsFromTheStartingNumber()
+            ' The tags L1, L2 packed from 5 become L5, L6; Next gives the number Add would give.
+            Dim Res As Run.Result = Run.Acad(Lines("PLINE", "0,0", "10,0", "10,20", "100,20", "", "LabLinObj", "ALL",
+                                                   "LabLinTbl", "Next", "LabLinTbl", "Pack", "ALL", "5", "LabLinTbl", "Next", "LIST"))
+            Assert.Contains("DS> Next Tag: 3", Res.Output)
+            Assert.Contains("atts = [ATTRIB  layer 0  text ""L5""]", Res.Output)
+            Assert.Contains("atts = [ATTRIB  layer 0  text ""L6""]", Res.Output)
+            Assert.DoesNotContain("text ""L1""", Res.Output)
+            Assert.Contains("DS> Next Tag: 7", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub LabCrvTblTabulatesTheTaggedCurves()
             Dim Res As Run.Result = Run.Acad(Lines("ARC", "0,0", "5,2", "10,0", "LabLinObj", "ALL", "LabCrvTbl", "Table", "200,200", "LIST"))
             Assert.Contains("atts = [ATTRIB  layer 0  text ""C1""]", Res.Output)

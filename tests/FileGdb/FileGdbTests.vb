@@ -10,6 +10,11 @@ Namespace FileGdb
     ''' <summary>FileGDBIMP.exe and FileGDBEXP.exe, run as MapFileGdb runs them, and SupportExec.bin.</summary>
     Public Class FileGdbTests
 
+        ''' <summary>The definition of a feature class in the stand-in's plain form: name, further fields, shape type.</summary>
+        Private Const ClassDefinition As String = "<DataElement><Name>{0}</Name><DatasetType>esriDTFeatureClass</DatasetType><Fields><FieldArray>" &
+            "<Field><Name>OBJECTID</Name><Type>esriFieldTypeOID</Type></Field><Field><Name>SHAPE</Name><Type>esriFieldTypeGeometry</Type></Field>{1}" &
+            "</FieldArray></Fields><ShapeType>{2}</ShapeType><SpatialReference><WKID>2193</WKID></SpatialReference></DataElement>"
+
         ''' <summary>
         ''' A geodatabase in the stand-in's plain form: feature dataset Survey with a PointZ class Pegs
         ''' (text, date, real and blob fields) and a Polyline class Roads whose second row has two parts.
@@ -21,17 +26,14 @@ Namespace FileGdb
             File.WriteAllText(Path.Combine(gdb, "gdb"), "")
             File.WriteAllText(Path.Combine(gdb, "Survey", "definition.xml"),
                 "<DataElement><Name>Survey</Name><DatasetType>esriDTFeatureDataset</DatasetType></DataElement>")
-            Dim def As String = "<DataElement><Name>{0}</Name><DatasetType>esriDTFeatureClass</DatasetType><Fields><FieldArray>" &
-                "<Field><Name>OBJECTID</Name><Type>esriFieldTypeOID</Type></Field><Field><Name>SHAPE</Name><Type>esriFieldTypeGeometry</Type></Field>{1}" &
-                "</FieldArray></Fields><ShapeType>{2}</ShapeType><SpatialReference><WKID>2193</WKID></SpatialReference></DataElement>"
             Dim fld As String = "<Field><Name>{0}</Name><Type>esriFieldType{1}</Type><Length>20</Length></Field>"
-            File.WriteAllText(Path.Combine(gdb, "Survey", "Pegs", "definition.xml"), String.Format(def, "Pegs",
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Pegs", "definition.xml"), String.Format(ClassDefinition, "Pegs",
                 String.Format(fld, "PegName", "String") & String.Format(fld, "Surveyed", "Date") & String.Format(fld, "Height", "Double") & String.Format(fld, "Photo", "Blob"), "esriGeometryPoint"))
             File.WriteAllText(Path.Combine(gdb, "Survey", "Pegs", "rows.xml"),
                 "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>9: 100.5 200 5</SHAPE><PegName>P1</PegName><Surveyed>2020-03-04T00:00:00</Surveyed><Height>1.25</Height><Photo>" &
                 Convert.ToBase64String({1, 2, 3}) & "</Photo></Row>" &
                 "<Row><OBJECTID>2</OBJECTID><SHAPE>9: 110 210 6</SHAPE><PegName>P2</PegName></Row></Rows>")
-            File.WriteAllText(Path.Combine(gdb, "Survey", "Roads", "definition.xml"), String.Format(def, "Roads",
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Roads", "definition.xml"), String.Format(ClassDefinition, "Roads",
                 String.Format(fld, "RoadName", "String") & String.Format(fld, "Lanes", "Integer"), "esriGeometryPolyline"))
             File.WriteAllText(Path.Combine(gdb, "Survey", "Roads", "rows.xml"),
                 "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>3: 0 0, 10 0, 10 10</SHAPE><RoadName>Main</RoadName><Lanes>2</Lanes></Row>" &
@@ -101,12 +103,9 @@ Namespace FileGdb
             Dim gdb As String = MakeGdb(work)
             Directory.CreateDirectory(Path.Combine(gdb, "Survey", "Lots"))
             Directory.CreateDirectory(Path.Combine(gdb, "Survey", "Trees"))
-            Dim def As String = "<DataElement><Name>{0}</Name><DatasetType>esriDTFeatureClass</DatasetType><Fields><FieldArray>" &
-                "<Field><Name>OBJECTID</Name><Type>esriFieldTypeOID</Type></Field><Field><Name>SHAPE</Name><Type>esriFieldTypeGeometry</Type></Field>" &
-                "</FieldArray></Fields><ShapeType>{1}</ShapeType><SpatialReference><WKID>2193</WKID></SpatialReference></DataElement>"
-            File.WriteAllText(Path.Combine(gdb, "Survey", "Lots", "definition.xml"), String.Format(def, "Lots", "esriGeometryPolygon"))
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Lots", "definition.xml"), String.Format(ClassDefinition, "Lots", "", "esriGeometryPolygon"))
             File.WriteAllText(Path.Combine(gdb, "Survey", "Lots", "rows.xml"), "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>19: 0 0 5, 0 10 5, 10 10 6, 0 0 5</SHAPE></Row></Rows>")
-            File.WriteAllText(Path.Combine(gdb, "Survey", "Trees", "definition.xml"), String.Format(def, "Trees", "esriGeometryMultipoint"))
+            File.WriteAllText(Path.Combine(gdb, "Survey", "Trees", "definition.xml"), String.Format(ClassDefinition, "Trees", "", "esriGeometryMultipoint"))
             File.WriteAllText(Path.Combine(gdb, "Survey", "Trees", "rows.xml"), "<Rows><Row><OBJECTID>1</OBJECTID><SHAPE>8: 1 2, 3 4</SHAPE></Row></Rows>")
             Dim outBase As String = Path.Combine(work, "tempfile")
 

@@ -296,29 +296,9 @@ Namespace General
 
         <Fact>
         Public Sub ImgWmsGetListsTheServersLayersAndInsertsTheMapOfTheView()
-            Dim Dir As String = Run.TempDir()
             Using Srv As New TileServer
-                Srv.Capabilities = "<?xml version=""1.0""?><WMT_MS_Capabilities version=""1.1.1""><Capability><Layer><Title>All</Title>" &
-                    "<Layer><Name>roads</Name><Title>Roads</Title><LatLonBoundingBox minx=""-124"" miny=""40"" maxx=""-122"" maxy=""44""/></Layer>" &
-                    "<Layer><Name>water</Name><Title>Water</Title><LatLonBoundingBox minx=""-125"" miny=""41"" maxx=""-121"" maxy=""43""/></Layer>" &
-                    "</Layer></Capability></WMT_MS_Capabilities>"
-                ' The server list is the data file; a copy in a folder of its own names the local server.
-                File.Copy(Path.Combine(Run.BinDir(), "Data", "WebImgDat.xsd"), Path.Combine(Dir, "WebImgDat.xsd"))
-                File.WriteAllText(Path.Combine(Dir, "WebImgDat.xml"), "<WebImgDat><WmsServers><Key>Local</Key><Desc>Local</Desc>" &
-                    "<GetCap>" & Srv.Address & "/wms?SERVICE=WMS&amp;REQUEST=GetCapabilities</GetCap>" &
-                    "<GetMap>" & Srv.Address & "/wms?REQUEST=GetMap&amp;LAYERS=[LayStr]&amp;BBOX=[x1],[y1],[x2],[y2]&amp;WIDTH=[ImgWid]&amp;HEIGHT=[ImgHgt]&amp;FORMAT=image/png</GetMap>" &
-                    "<Enabled>true</Enabled><Cache>false</Cache></WmsServers></WebImgDat>")
-                Dim Res As Run.Result
-                Using GenKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AlreMex\MapWorks\AppGenSet")
-                    GenKey.SetValue("DatFol", Dir)
-                    GenKey.Flush()
-                    Try
-                        Res = Run.Acad(Script("PrjDwgSys", ">set SysNam UTM84-10N", ">click Accept",
-                                              "ImgWmsGet", ">pick WmsSrv Local", ">click WmsCap", ">click WmsImg", ">click OK", ">click WmsAll", ">click WmsImg", ">click ImgIns", "LIST"))
-                    Finally
-                        GenKey.DeleteValue("DatFol", False)
-                    End Try
-                End Using
+                Srv.Capabilities = WmsCapabilities
+                Dim Res As Run.Result = WmsGet(Srv, "", ">click WmsCap", ">click WmsImg", ">click OK", ">click WmsAll", ">click WmsImg", ">click ImgIns", "LIST")
                 Assert.Contains("No Layers Selected", Res.Output)
                 Assert.Equal(2, Srv.Requests.Count)
                 ' Layers go in title order; the window is the view's, in LL84.
@@ -326,6 +306,59 @@ Namespace General
                 Assert.Equal(1, Res.Output.Split({"IMAGE  handle"}, StringSplitOptions.None).Length - 1)
             End Using
         End Sub
+
+        <Fact>
+        Public Sub ImgWmsGetSignsInWithTheServersPasswordEntry()
+            Using Srv As New TileServer
+                Srv.Capabilities = WmsCapabilities
+                Srv.SignIn = "surveyor:secret"
+                Dim Res As Run.Result = WmsGet(Srv, "<Passwords><Server>127.0.0.1</Server><Username>surveyor</Username><Password>secret</Password></Passwords>",
+                                               ">click WmsCap", ">click WmsAll", ">click WmsImg", ">click ImgIns", "LIST")
+                Assert.Equal(2, Srv.Signed.Count)
+                Assert.Contains("LAYERS=roads", Srv.Signed(1))
+                Assert.Equal(1, Res.Output.Split({"IMAGE  handle"}, StringSplitOptions.None).Length - 1)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ImgWmsGetReadsNoImageWhenTheServerRefusesTheMap()
+            Using Srv As New TileServer
+                Srv.Capabilities = WmsCapabilities
+                Srv.RefuseMaps = True
+                Dim Res As Run.Result = WmsGet(Srv, "", ">click WmsCap", ">click WmsAll", ">click WmsImg", ">close", "LIST")
+                Assert.Equal(2, Srv.Requests.Count)
+                ' No image is read from a file the failed request did not write.
+                Assert.DoesNotContain("[dialog] error", Res.Output)
+            End Using
+        End Sub
+
+        Private Const WmsCapabilities As String = "<?xml version=""1.0""?><WMT_MS_Capabilities version=""1.1.1""><Capability><Layer><Title>All</Title>" &
+            "<Layer><Name>roads</Name><Title>Roads</Title><LatLonBoundingBox minx=""-124"" miny=""40"" maxx=""-122"" maxy=""44""/></Layer>" &
+            "<Layer><Name>water</Name><Title>Water</Title><LatLonBoundingBox minx=""-125"" miny=""41"" maxx=""-121"" maxy=""43""/></Layer>" &
+            "</Layer></Capability></WMT_MS_Capabilities>"
+
+        ''' <summary>
+        ''' Runs ImgWmsGet on the server Local in a drawing set to UTM84-10N, then the given steps of its window. The server
+        ''' list is the data file; a copy in a folder of its own names the local server, and holds Passwords (its password
+        ''' entries, or "").
+        ''' </summary>
+        Private Shared Function WmsGet(Srv As TileServer, Passwords As String, ParamArray Steps As String()) As Run.Result
+            Dim Dir As String = Run.TempDir()
+            File.Copy(Path.Combine(Run.BinDir(), "Data", "WebImgDat.xsd"), Path.Combine(Dir, "WebImgDat.xsd"))
+            File.WriteAllText(Path.Combine(Dir, "WebImgDat.xml"), "<WebImgDat><WmsServers><Key>Local</Key><Desc>Local</Desc>" &
+                "<GetCap>" & Srv.Address & "/wms?SERVICE=WMS&amp;REQUEST=GetCapabilities</GetCap>" &
+                "<GetMap>" & Srv.Address & "/wms?REQUEST=GetMap&amp;LAYERS=[LayStr]&amp;BBOX=[x1],[y1],[x2],[y2]&amp;WIDTH=[ImgWid]&amp;HEIGHT=[ImgHgt]&amp;FORMAT=image/png</GetMap>" &
+                "<Enabled>true</Enabled><Cache>false</Cache></WmsServers>" & Passwords & "</WebImgDat>")
+            Using GenKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AlreMex\MapWorks\AppGenSet")
+                GenKey.SetValue("DatFol", Dir)
+                GenKey.Flush()
+                Try
+                    Return Run.Acad(Script({"PrjDwgSys", ">set SysNam UTM84-10N", ">click Accept", "ImgWmsGet", ">pick WmsSrv Local"}.Concat(Steps).ToArray))
+                Finally
+                    GenKey.DeleteValue("DatFol", False)
+                End Try
+            End Using
+        End Function
 
         <Fact>
         Public Sub EpaSwmSurTakesNodeElevationsFromTheReportForTheSurfaceAndPoints()
@@ -474,6 +507,12 @@ Namespace General
             Private ReadOnly Png As Byte()
             ''' <summary>The answer to a WMS GetCapabilities request, when set.</summary>
             Public Capabilities As String
+            ''' <summary>When set (user:password), a request that does not sign in so is answered 401.</summary>
+            Public SignIn As String
+            ''' <summary>The queries of the requests that signed in.</summary>
+            Public ReadOnly Signed As New List(Of String)
+            ''' <summary>True answers every request but GetCapabilities 404.</summary>
+            Public RefuseMaps As Boolean
 
             Public Sub New(Optional Body As Byte() = Nothing)
                 Png = Body
@@ -483,11 +522,23 @@ Namespace General
                         Png = Mem.ToArray
                     End Using
                 End If
-                Http = New LocalHttp(Function(Req, Rsp) If(Capabilities IsNot Nothing AndAlso Req.Url.Query.Contains("GetCapabilities"),
-                                                           Text.Encoding.UTF8.GetBytes(Capabilities), Png))
+                Http = New LocalHttp(AddressOf Answer)
                 Address = Http.Address
                 Requests = Http.Requests
             End Sub
+
+            Private Function Answer(Req As Net.HttpListenerRequest, Rsp As Net.HttpListenerResponse) As Byte()
+                If SignIn IsNot Nothing Then
+                    If Req.Headers("Authorization") <> "Basic " & Convert.ToBase64String(Text.Encoding.ASCII.GetBytes(SignIn)) Then
+                        Rsp.StatusCode = 401
+                        Rsp.AddHeader("WWW-Authenticate", "Basic realm=""wms""")
+                        Return New Byte() {}
+                    End If
+                    SyncLock Signed : Signed.Add(Req.Url.Query) : End SyncLock
+                End If
+                If Capabilities IsNot Nothing AndAlso Req.Url.Query.Contains("GetCapabilities") Then Return Text.Encoding.UTF8.GetBytes(Capabilities)
+                Return If(RefuseMaps, Nothing, Png)
+            End Function
 
             Public Sub Dispose() Implements IDisposable.Dispose
                 Http.Dispose()
