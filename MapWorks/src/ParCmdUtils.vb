@@ -284,7 +284,7 @@ NotInheritable Class ParCmdUtils
                                         crvArc = CircularArcBy.DeltaRadius(bgnPnt, endPnt, crvFor, crvLas, ExtCircularArc.TurnFromString(turStr))
                                     Case "DT"
                                         crvFor = GenConvert.Dms2DD(crvFor.ToString)
-                                        crvArc = CircularArcBy.DeltaLength(bgnPnt, endPnt, crvFor, crvLas, ExtCircularArc.TurnFromString(turStr))
+                                        crvArc = CircularArcBy.DeltaTangent(bgnPnt, endPnt, crvFor, crvLas, ExtCircularArc.TurnFromString(turStr))
                                     Case "LR"
                                         crvArc = CircularArcBy.LengthRadius(bgnPnt, endPnt, crvFor, crvLas, ExtCircularArc.TurnFromString(turStr))
                                     Case "RT"

@@ -25,6 +25,10 @@ Public Class PntAddRadial
         ' --- Check Hub Point
         If HubPnt.ValPik Then
             If GenStrings.IsValid(HorDis.Text) Then
+                If ToDouble(IncAng.Text) = 0 Then
+                    MsgBox("No Angle Increment Specified", MsgBoxStyle.Exclamation, Text)
+                    Exit Sub
+                End If
                 Using apptrs As Transaction = ActDbs.TransactionManager.StartTransaction
                     Dim RadDis As Double = ToDouble(HorDis.Text)
                     Dim AziBeg As Double = ToDouble(BegAzi.Text)

@@ -208,13 +208,13 @@ Public Class PntInqReport
 
                                 Case "PntLat:"
 
-                                    ' CnvPts is read by output row position (RowCount), which
-                                    ' follows the sorted MyPnts order rather than Indx.Value.
-                                    If CnvPts.Count > 0 Then DatRow(FldGrd.Item(2, Count).Value) = FmtLatitude(CnvPts(RowCount).Y, 2)
+                                    ' CnvPts follows PntLst order, so it is read by Indx.Value
+                                    ' like the point itself, not by output row position.
+                                    If CnvPts.Count > 0 Then DatRow(FldGrd.Item(2, Count).Value) = FmtLatitude(CnvPts(Indx.Value).Y, 2)
 
                                 Case "PntLon:"
 
-                                    If CnvPts.Count > 0 Then DatRow(FldGrd.Item(2, Count).Value) = FmtLongitude(CnvPts(RowCount).X, 2)
+                                    If CnvPts.Count > 0 Then DatRow(FldGrd.Item(2, Count).Value) = FmtLongitude(CnvPts(Indx.Value).X, 2)
 
                                 Case "PntLay:"
 
@@ -304,7 +304,7 @@ Public Class PntInqReport
                 ' Convert List to Lat/Lon
                 If Project.SystemAssigned Then
 
-                    CnvPts = Project.ToLatLon(PointList.Locations(PntLst), False)
+                    CnvPts = Project.ToLatLon(PntLst.Select(Function(Pnt) Pnt.Location).ToList, False)
 
                 End If
 

@@ -30,6 +30,7 @@ Public Module PointList
                             ' Values that IsValid rejects say nothing about the type and are
                             ' skipped.
                             If GenStrings.IsValid(ExtVal) Then
+                                ValCnt += 1
                                 If IsNumeric(ExtVal) Then
                                     If ExtVal.Contains(".") Then MakRel = True
                                 Else

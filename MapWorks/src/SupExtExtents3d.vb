@@ -322,9 +322,9 @@ Public Module SupExtExtents3d
         If SecExt.MaxPoint.Y < PriExt.MinPoint.Y Then NotOvr = True
         If SecExt.MinPoint.Y > PriExt.MaxPoint.Y Then NotOvr = True
 
-        ' Once the boxes are not apart, at least one of the eight XY corners must lie inside the
-        ' other box. Boxes that cross like a plus sign, with no corner inside the other, therefore
-        ' return False.
+        ' Once the boxes are not apart, they overlap when one of the eight XY corners lies inside the
+        ' other box, or when they cross like a plus sign, one spanning the other in X and spanned
+        ' by it in Y.
         If NotOvr Then
             RtnVal = False
         ElseIf CShort(0 + IIf(Encloses(PriExt, LowerLeft(SecExt, False), True), 1, 0) +
@@ -334,7 +334,9 @@ Public Module SupExtExtents3d
                   IIf(Encloses(SecExt, LowerLeft(PriExt, False), True), 1, 0) +
                   IIf(Encloses(SecExt, UpperLeft(PriExt, False), True), 1, 0) +
                   IIf(Encloses(SecExt, UpperRight(PriExt, False), True), 1, 0) +
-                  IIf(Encloses(SecExt, LowerRight(PriExt, False), True), 1, 0)) = 0 Then
+                  IIf(Encloses(SecExt, LowerRight(PriExt, False), True), 1, 0) +
+                  IIf(SecExt.MinPoint.X <= PriExt.MinPoint.X AndAlso SecExt.MaxPoint.X >= PriExt.MaxPoint.X AndAlso PriExt.MinPoint.Y <= SecExt.MinPoint.Y AndAlso PriExt.MaxPoint.Y >= SecExt.MaxPoint.Y, 1, 0) +
+                  IIf(PriExt.MinPoint.X <= SecExt.MinPoint.X AndAlso PriExt.MaxPoint.X >= SecExt.MaxPoint.X AndAlso SecExt.MinPoint.Y <= PriExt.MinPoint.Y AndAlso SecExt.MaxPoint.Y >= PriExt.MaxPoint.Y, 1, 0)) = 0 Then
 
             RtnVal = False
         End If

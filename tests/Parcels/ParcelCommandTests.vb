@@ -162,6 +162,21 @@ Namespace Parcels
         End Sub
 
         <Fact>
+        Public Sub ParShpRedTakesTheLotsThatItsLimitWindowCrosses()
+            ' The window (east 40-60, north -50 to 150) crosses LOT1 like a plus sign, with no corner inside the other,
+            ' and lies apart from LOT2.
+            Dim Dir As String = Run.TempDir()
+            ShapeData.Write(Path.Combine(Dir, "lots"), 5, {New Double() {0, 0, 0, 100, 100, 100, 100, 0, 0, 0}, New Double() {100, 0, 100, 100, 200, 100, 200, 0, 100, 0}},
+                            {("NAME", "C"c, 10)}, {New String() {"LOT1"}, New String() {"LOT2"}})
+            Dim Dwg As String = Path.Combine(Dir, "lots.dwg")
+            Run.Acad(Lines("ParShpRed", ">click ShpSel", ">file " & Path.Combine(Dir, "lots.shp"), ">set NamLst NAME", ">set EasMin 40",
+                           ">set NorMin -50", ">set EasMax 60", ">set NorMax 150", ">click Accept", "SAVEAS", Dwg), Dir)
+            Dim Saved As String = File.ReadAllText(Dwg)
+            Assert.Contains("DSPS_LOT1", Saved)
+            Assert.DoesNotContain("DSPS_LOT2", Saved)
+        End Sub
+
+        <Fact>
         Public Sub ParRedTxtReadsTheCoursesOfADescriptionAndDrawsThem()
             ' Draw with no courses read yet draws nothing.
             Dim Dir As String = Run.TempDir()
@@ -318,6 +333,15 @@ Namespace Parcels
             Assert.Contains("ep = (100,50,0)", Res.Output)
             Dim Scr As String() = File.ReadAllLines(Path.Combine(Dir, "LOT8.scr"))
             Assert.Equal({"190", "100", "100", "50", "E"}, Scr.Skip(3).Take(5).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub ParDedInpDrawsADeltaTangentCurveFromItsTangentLength()
+            ' Delta 90 with tangent 50 is a radius 50 arc; east along the first course, turning left, it ends at (150,50).
+            Dim Res As Run.Result = Run.Acad(Lines("ParDedInp", "LOT9", "0,0", "190", "100", "Curve", "Left", "DT", "90", "50",
+                                                   "End", "LIST"), Run.TempDir())
+            Assert.Contains("radius = 50" & vbLf, Res.Output)
+            Assert.Contains("CloDis: 158.1139", Res.Output)
         End Sub
 
         <Fact>

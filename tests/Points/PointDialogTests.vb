@@ -138,8 +138,10 @@ Namespace Points
         Public Sub PntAddRadAddsPointsRoundAHub()
             Dim Res As Run.Result = Run.Acad(Lines(PointCommandTests.Base) & vbLf &
                 Lines("PntAddRad", ">click Accept", ">click OK", ">click HubPik", "1", ">set HorDis 10", ">set BegAzi 0",
-                      ">set EndAzi 90", ">set IncAng 45", ">set PntElv 2", ">set PntDes RAD", ">click Accept", "LIST"))
+                      ">set EndAzi 90", ">set IncAng 0", ">click Accept", ">click OK", ">set IncAng 45", ">set PntElv 2", ">set PntDes RAD",
+                      ">click Accept", "LIST"))
             Assert.Contains("[message] MapWorks Add Radial Points: Hub Point Not Defined", Res.Output)
+            Assert.Contains("[message] MapWorks Add Radial Points: No Angle Increment Specified", Res.Output)
             Assert.Contains("pos = (10,30,2) atts = [""5""; ""2.000000""; ""RAD""]", PointList(Res.Output))
             Assert.Contains("pos = (20,20,2) atts = [""7""; ""2.000000""; ""RAD""]", PointList(Res.Output))
         End Sub
@@ -501,6 +503,33 @@ Namespace Points
                 Lines("PntInqRep", ">click OK", ">pick GrpLst pts", ">click GenRep", ">click TbrExp", ">file " & OutFil, ">close"), Dir)
             Assert.Contains("[message] MapWorks Point Report: Group Contain No Points", Res.Output)
             Assert.Equal({"Point,Northing,Easting,Elevation,Description", "101,1000,2000,50,IP", "102,1010,2010,51,CP"}, File.ReadAllLines(OutFil))
+        End Sub
+
+        <Fact>
+        Public Sub PntInqRepGivesEachRowTheLatitudeAndLongitudeOfItsPoint()
+            ' Point 10 sorts before point 9, and 11 stands on 9; the saved options put Latitude and Longitude first.
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "pts.csv")
+            File.WriteAllText(Csv, "9,4649776.2248,500000,1,A" & vbLf & "10,4178195.2567,544047.4126,2,B" & vbLf &
+                                   "11,4649776.2248,500000,1,C" & vbLf)
+            Dim OutFil As String = Path.Combine(Dir, "rep.csv")
+            Run.ResetSettings("PntInqRep")
+            Try
+                Using Key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\AlreMex\MapWorks\PntInqRep")
+                    Key.SetValue("FldCnt", "2")
+                    Key.SetValue("Fld000", "PntLat¦1¦Latitude")
+                    Key.SetValue("Fld001", "PntLon¦1¦Longitude")
+                    Key.Flush()
+                End Using
+                Run.Acad(Projections.ProjectionCommandTests.Utm10 & vbLf & Lines(Import(Csv)) & vbLf &
+                    Lines("PntInqRep", ">click OK", ">pick GrpLst pts", ">click TbrExp", ">file " & OutFil, ">close"), Dir)
+                Dim Rows As String() = File.ReadAllLines(OutFil)
+                Assert.StartsWith("""37°45'00.00"""" N"",""122°30'00.00"""" W"",10,", Rows(1))
+                Assert.StartsWith("""42°00'00.00"""" N"",""123°00'00.00"""" W"",11,", Rows(2))
+                Assert.StartsWith("""42°00'00.00"""" N"",""123°00'00.00"""" W"",9,", Rows(3))
+            Finally
+                Run.ResetSettings("PntInqRep")
+            End Try
         End Sub
 
         <Fact>
