@@ -139,10 +139,9 @@ Partial Public Class MapShapeMan
                                                 End If
                                             End If
                                             If XRfDic.ContainsKey("Description") Then
-                                                ' The Description mapping is used as the key as
-                                                ' written, and Data.Item throws if that key is
-                                                ' absent.
-                                                Dim RawDsc = Data.Item(XRfDic.Item("Description"))
+                                                ' The Description mapping is written as "[FIELD]",
+                                                ' and each bracketed field takes the record's value.
+                                                Dim RawDsc = FieldParse(XRfDic.Item("Description"), Data)
                                                 NewPnt.RawDescription = RawDsc
                                             End If
                                             O.AddRange(Points.Add(New List(Of SurveyPoint) From {NewPnt}, False, ShpNam))

@@ -48,9 +48,8 @@ Partial Public Class MapShapeMan
             For GrdRow As Integer = 0 To ImpGrd.RowCount - 1
                 If ImpGrd(Me.FilCol.Index, GrdRow).Value.Equals(TmpDat("Fil")) Then
                     If DrwCol.Items.Contains(TmpDat(1)) = True Then
-                        ImpGrd(FilCol.Index, GrdRow).Value = TmpDat("Fil")
+                        ImpGrd(DrwCol.Index, GrdRow).Value = TmpDat("Drw")
                     End If
-                    ImpGrd(DrwCol.Index, GrdRow).Value = TmpDat("Drw")
                     ImpGrd(PrpCol.Index, GrdRow).Value = TmpDat("Prp")
                     ' Column 0 is skipped, so only cells from column 1 on are changed.
                     For GrdCol As Integer = 1 To ImpGrd.ColumnCount - 1

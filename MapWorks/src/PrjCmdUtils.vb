@@ -584,6 +584,11 @@ Public Module PrjCmdUtils
 
                             Catch ex As Autodesk.AutoCAD.Runtime.Exception
 
+                                ' Reset Working Database and echo the error data
+                                HostApplicationServices.WorkingDatabase = OrgDbs
+                                SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Processing File [" & Path.GetFileName(DwgObj) & "] ... Failed: " & ex.Message, True)
+                                Continue For
+
                             End Try
 
                             ' Echo The Performance Information

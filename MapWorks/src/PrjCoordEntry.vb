@@ -233,15 +233,21 @@ Public Class PrjCoordEntry
 
         If PtRes.Status = PromptStatus.OK Then
 
-            ' Y is the northing and X the easting. They fill the boxes in the same slots that
-            ' ProcessRow reads for the current method.
+            ' Y is the northing and X the easting. They fill the boxes in the same slots, and for
+            ' methods 5 and 6 in the DMS text, that ProcessRow reads for the current method.
             Select Case UseEnt
-                Case 1, 3, 5
+                Case 1, 3
                     EntOne.Text = PtRes.Value.Y.ToString ' nor
                     EntTwo.Text = PtRes.Value.X.ToString ' eas
                 Case 2, 4
                     EntOne.Text = PtRes.Value.X.ToString ' eas
                     EntTwo.Text = PtRes.Value.Y.ToString ' nor
+                Case 5
+                    EntOne.Text = DotNetSupp.GenConvert.Dd2Dms(PtRes.Value.Y, 4) ' nor
+                    EntTwo.Text = DotNetSupp.GenConvert.Dd2Dms(PtRes.Value.X, 4) ' eas
+                Case 6
+                    EntOne.Text = DotNetSupp.GenConvert.Dd2Dms(PtRes.Value.X, 4) ' eas
+                    EntTwo.Text = DotNetSupp.GenConvert.Dd2Dms(PtRes.Value.Y, 4) ' nor
             End Select
 
             WasPik = True

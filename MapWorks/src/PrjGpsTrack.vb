@@ -172,10 +172,11 @@ Public Class PrjGpsTrack
                     If GenStrings.IsValid(Str) AndAlso Str.Contains(",") Then
                         Dim SntLst As List(Of String) = New List(Of String)(Str.Split(","))
 
-                        ' Only GGA sentences with exactly 15 fields and a latitude or longitude
-                        ' present are used. Field 2 is latitude, 3 its hemisphere, 4 longitude, 5
-                        ' its hemisphere, 7 satellites and 9 altitude.
-                        If SntLst(0) = "GPGGA" And SntLst.Count = 15 AndAlso SntLst(2).Length + SntLst(4).Length > 0 Then
+                        ' Only GGA sentences with exactly 15 fields and both a latitude and a
+                        ' longitude, each with degrees and minutes before its decimal point, are
+                        ' used. Field 2 is latitude, 3 its hemisphere, 4 longitude, 5 its
+                        ' hemisphere, 7 satellites and 9 altitude.
+                        If SntLst(0) = "GPGGA" And SntLst.Count = 15 AndAlso SntLst(2).IndexOf(".") >= 2 AndAlso SntLst(4).IndexOf(".") >= 2 Then
                             Dim LatPos As Integer = SntLst(2).IndexOf(".")
                             ' Degrees are every digit before the two that precede the decimal
                             ' point. For example "4807.038" gives 48 + 7.038/60 = 48.1173, and

@@ -254,6 +254,16 @@ Namespace Maps
         End Sub
 
         <Fact>
+        Public Sub MapShpManDescribesSurveyPointsFromABracketedField()
+            Dim Dir As String = Run.TempDir()
+            Dim Res As Run.Result = Run.Acad(Script("POINT", "10,10,5",
+                "MapFilExp", ">check OptShp on", ">set ShpPth " & Dir, ">set ShpBas pts", ">click ObjSel", "ALL", ">click Accept", "ERASE", "ALL",
+                "MapShpMan", ">set ImpFol " & Dir, ">click ImpFil", ">cell ImpGrd 0 DrwCol CogoPoint", ">cell ImpGrd 0 PrpCol Description:[FID]", ">click ImpPrc", "LIST"), Dir)
+            ' The description mapping is written like the number mapping; FID 0 becomes the description.
+            Assert.Contains("text ""0""]", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub MapShpManSavesAndLoadsItsImportSettings()
             Dim Dir As String = Run.TempDir()
             Dim Smi As String = Path.Combine(Dir, "set.smi")
@@ -264,6 +274,22 @@ Namespace Maps
             ' The first file's drawing type, saved and loaded back, makes its shapes 3D polylines.
             Assert.Contains(vbLf & "POLYLINE  handle", Res.Output)
             Assert.Contains(vbLf & "LWPOLYLINE  handle", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub MapShpManKeepsTheDrawingTypeWhenASettingsFileNamesNoneOfItsTypes()
+            Dim Dir As String = Run.TempDir()
+            Dim Smi As String = Path.Combine(Dir, "old.smi")
+            Dim Tbl As New System.Data.DataTable("SET-SMI")
+            Tbl.Columns.Add("Fil") : Tbl.Columns.Add("Drw") : Tbl.Columns.Add("Prp")
+            Tbl.Rows.Add("SITE_P2", "Polyline", "")
+            Using Fil As New FileStream(Smi, FileMode.Create), Zip As New Compression.GZipStream(Fil, Compression.CompressionMode.Compress)
+                Tbl.WriteXml(Zip, System.Data.XmlWriteMode.WriteSchema)
+            End Using
+            Dim Res As Run.Result = Run.Acad(Script(Drawing().Concat({"MapFilExp", ">check OptShp on", ">set ShpPth " & Dir, ">set ShpBas site", ">click ObjSel", "ALL", ">click Accept",
+                "ERASE", "ALL", "MapShpMan", ">set ImpFol " & Dir, ">click ImpFil", ">click ImpImp", ">file " & Smi, ">click ImpPrc", "LIST"}).ToArray), Dir)
+            ' "Polyline" is none of the drawing types, so the polygon file keeps its own and is drawn.
+            Assert.Contains("closed = True", Res.Output)
         End Sub
 
         <Fact>

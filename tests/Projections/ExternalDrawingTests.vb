@@ -17,6 +17,14 @@ Namespace Projections
             Assert.Contains("""UTM84-11N"",5000000,500000,", File.ReadAllText(Csv))
         End Sub
 
+        <Fact>
+        Public Sub PrjExtOptReportsADrawingItCannotRead()
+            Dim Dir As String = Run.TempDir()
+            File.WriteAllText(Path.Combine(Dir, "notes.dwg"), "not a drawing")
+            Dim Res As Run.Result = Run.Acad(Run.Lines("PrjExtOpt", "Set", ">file " & Path.Combine(Dir, "notes.dwg"), "UTM84-11N"), Dir)
+            Assert.Contains("DS> Processing File [notes.dwg] ... Failed", Res.Output)
+        End Sub
+
     End Class
 
 End Namespace

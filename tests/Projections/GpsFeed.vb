@@ -55,11 +55,12 @@ Namespace Projections
             Feeder.Start()
         End Sub
 
-        ''' <summary>An NMEA GGA sentence (fix quality 1, 8 satellites) with its checksum.</summary>
+        ''' <summary>An NMEA GGA sentence (fix quality 1, 8 satellites) with its checksum; a NaN latitude leaves its two fields empty.</summary>
         Private Shared Function Sentence(Lat As Double, Lon As Double, Alt As Double) As Byte()
             Dim Body As String = String.Format(Globalization.CultureInfo.InvariantCulture, "GPGGA,120000.00,{0:00}{1:00.0000},{2},{3:000}{4:00.0000},{5},1,08,0.9,{6:0.0},M,0.0,M,,",
                                                Math.Floor(Math.Abs(Lat)), (Math.Abs(Lat) Mod 1) * 60, If(Lat < 0, "S", "N"),
                                                Math.Floor(Math.Abs(Lon)), (Math.Abs(Lon) Mod 1) * 60, If(Lon < 0, "W", "E"), Alt)
+            If Double.IsNaN(Lat) Then Body = Body.Replace(",NaNNaN,N,", ",,,")
             Dim Sum As Integer = 0
             For Each Ch As Char In Body : Sum = Sum Xor AscW(Ch) : Next
             Return Encoding.ASCII.GetBytes("$" & Body & "*" & Sum.ToString("X2") & vbCrLf)

@@ -230,6 +230,17 @@ Namespace Projections
         End Sub
 
         <Fact>
+        Public Sub PrjCrdEntConvertsAPickedPointInBothDegreesMinutesSecondsMethods()
+            Dim Dir As String = Run.TempDir()
+            Dim Csv As String = Path.Combine(Dir, "picked.csv")
+            Dim Res As Run.Result = Run.Acad(Lines("PrjCrdEnt", ">set SrcTxt LL84", ">set TarTxt UTM84-10N", ">click Entry5", ">click PikPnt", "-123,42",
+                                                   ">click Entry6", ">click PikPnt", "-122.5,37.75", ">click TbrSav", ">file " & Csv, ">click Cancel"), Dir)
+            Dim Rows As String() = File.ReadAllLines(Csv)
+            Assert.Equal("LL84,42.0000,-123.0000,UTM84-10N,4649776.2248,500000.0000", Rows(1))
+            Assert.Equal("LL84,37.7500,-122.5000,UTM84-10N,4178195.2567,544047.4126", Rows(2))
+        End Sub
+
+        <Fact>
         Public Sub PrjCurTrkAddsASystemToTheTrackerAndShowsItsDefinition()
             Using Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\AlreMex\TaltaZa\PrjCurTrk", True)
                 If Key IsNot Nothing Then Key.DeleteValue("CrdAdd", False) : Key.Flush()
@@ -258,6 +269,24 @@ Namespace Projections
         <Fact>
         Public Sub PrjGpsTrkFollowsTheReceiverAndLgpHandsItsFixToAPointPrompt()
             ' The receiver moves between lat 42 and 42.001 at lon -123, 100 m up: (500000, 4649776.2248 or about 111 m north, 100) on UTM84-10N.
+            Dim Res As Run.Result = GpsRun({New Double() {42, -123, 100}, New Double() {42.001, -123, 100}},
+                                           "POINT", "'LGP", "1,1", "PrjGpsTrk", ">pick ComLst PORT", ">pick BauRat 4800",
+                                           ">click MrkTog", ">click TrkTog", ">click GpsAct", ">click TrkBeg", "DELAY", "2500",
+                                           ">set MrkNam 7", ">set MrkDes GPS SHOT", ">click MrkPos", ">set TrkNam ROUTE", ">click TrkEnd",
+                                           "POINT", "'LGP", "LIST")
+            ' Before the receiver is read there is no fix: 'LGP sends nothing and the prompt takes the next line.
+            Assert.Contains("pos = (1,1,0)", Res.Output)
+            Assert.DoesNotContain("[message] /dev/ttyUSB", Res.Output)
+            Assert.Matches("POINT  handle \w+  layer 0\s+pos = \(500000,4649[78]\d\d\.\d+,100\)", Res.Output)
+            Assert.Matches("POSITIONMARKER  handle \w+  layer 0\s+pos = \(500000,4649[78]\d\d\.\d+,100\)", Res.Output)
+            Assert.Contains("text = 7", Res.Output)
+            Assert.Contains("notes = GPS SHOT", Res.Output)
+            Assert.Contains("(1000,NAME¦ROUTE)", Res.Output)
+        End Sub
+
+        ''' <summary>Runs Utm10, then the lines, with the tracker's toggles off and a receiver sending the fixes (lat, lon, alt) in
+        ''' turn; PORT in a line stands for the receiver's port.</summary>
+        Private Shared Function GpsRun(Fixes As Double()(), ParamArray Items As String()) As Run.Result
             Dim Shim As String = Path.Combine(Run.BinDir(), "libserialpty.so")
             Assert.True(File.Exists(Shim), "bin/libserialpty.so (stubs/GpsPort) is not built")
             For Each Tog As String In {"MrkTog", "TrkTog", "GuiTog", "AliTog", "SurTog", "SpkTog"}
@@ -265,25 +294,23 @@ Namespace Projections
                     Key.SetValue(Tog, "False") : Key.Flush()
                 End Using
             Next
-            Using Gps As New GpsFeed({42, -123, 100}, {42.001, -123, 100})
+            Using Gps As New GpsFeed(Fixes)
                 Environment.SetEnvironmentVariable("LD_PRELOAD", Shim)
                 Try
-                    Dim Res As Run.Result = Run.Acad(Lines(Utm10, "POINT", "'LGP", "1,1", "PrjGpsTrk", ">pick ComLst " & Gps.PortName, ">pick BauRat 4800",
-                                                           ">click MrkTog", ">click TrkTog", ">click GpsAct", ">click TrkBeg", "DELAY", "2500",
-                                                           ">set MrkNam 7", ">set MrkDes GPS SHOT", ">click MrkPos", ">set TrkNam ROUTE", ">click TrkEnd",
-                                                           "POINT", "'LGP", "LIST"))
-                    ' Before the receiver is read there is no fix: 'LGP sends nothing and the prompt takes the next line.
-                    Assert.Contains("pos = (1,1,0)", Res.Output)
-                    Assert.DoesNotContain("[message] " & Gps.PortName, Res.Output)
-                    Assert.Matches("POINT  handle \w+  layer 0\s+pos = \(500000,4649[78]\d\d\.\d+,100\)", Res.Output)
-                    Assert.Matches("POSITIONMARKER  handle \w+  layer 0\s+pos = \(500000,4649[78]\d\d\.\d+,100\)", Res.Output)
-                    Assert.Contains("text = 7", Res.Output)
-                    Assert.Contains("notes = GPS SHOT", Res.Output)
-                    Assert.Contains("(1000,NAME¦ROUTE)", Res.Output)
+                    Return Run.Acad(Lines(Utm10, Lines(Items).Replace("PORT", Gps.PortName)))
                 Finally
                     Environment.SetEnvironmentVariable("LD_PRELOAD", Nothing)
                 End Try
             End Using
+        End Function
+
+        <Fact>
+        Public Sub PrjGpsTrkPassesOverASentenceWithNoLatitude()
+            ' Every other sentence has an empty latitude; the fix at lat 42, lon -123 still reaches 'LGP.
+            Dim Res As Run.Result = GpsRun({New Double() {Double.NaN, -123, 100}, New Double() {42, -123, 100}},
+                                           "PrjGpsTrk", ">pick ComLst PORT", ">pick BauRat 4800", ">click GpsAct", "DELAY", "2500", "POINT", "'LGP", "LIST")
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Matches("POINT  handle \w+  layer 0\s+pos = \(500000,4649776\.\d+,100\)", Res.Output)
         End Sub
 
         <Fact>
