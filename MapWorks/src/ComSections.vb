@@ -327,23 +327,18 @@ Friend Module ComSections
     Dim PsrSetRes As Autodesk.AutoCAD.EditorInput.PromptSelectionResult
     PsrSetRes = SupExtEditor.ActEdt.SelectAll(New Autodesk.AutoCAD.EditorInput.SelectionFilter(FilLst.ToArray))
     If PsrSetRes.Value IsNot Nothing Then
+      Dim AliOid As Acdb.ObjectId = Alignments.GetObjectId(CenNam)
       For Each SmpOid As Acdb.ObjectId In PsrSetRes.Value.GetObjectIds
         Dim SmpEnt As Acdb.Entity = SmpOid.GetObject(Acdb.OpenMode.ForRead)
         Dim SmpXdr As Array = SmpEnt.GetXDataForApplication("DSMW_SECSRC").AsArray
-        ' [0] - AppNam
-        ' [1] - Vrs
-        ' [2] - AliNam
-        ' [3] - SerNam
-        ' [4] - StaStr
-        ' [5] - OfsStr
-        ' [6] - ElvStr
+        ' GetSectionInfo reads both XData layouts ("1.0" by name or handle, "2.0" by handle) and
+        ' derives the station from the section geometry.
         If SmpXdr.Length > 0 Then
+          Dim SecInf As SectionInfo = GetSectionInfo(SmpEnt)
           ' The alignment name and series name are compared case-insensitively.
-          If CenNam.ToUpper = CType(SmpXdr(2), Acdb.TypedValue).Value.ToString.ToUpper Then
-            If SerNam.ToUpper = CType(SmpXdr(3), Acdb.TypedValue).Value.ToString.ToUpper Then
-              ' The station is stored as text with a plus sign. For example, "12+345.60" becomes
-              ' "12345.60" and then 12345.6.
-              DotNetSupp.GenDouble.CheckAdd(SerLst, DotNetSupp.GenStrings.ToDouble(CType(SmpXdr(4), Acdb.TypedValue).Value.ToString.Replace("+", "")))
+          If AliOid.IsValid AndAlso SecInf.AliOid = AliOid Then
+            If SerNam.ToUpper = SecInf.SerNam.ToUpper Then
+              DotNetSupp.GenDouble.CheckAdd(SerLst, SecInf.StaVal)
             End If
           End If
         End If

@@ -419,7 +419,7 @@ Partial Public Class SurMassPoints
                             '---------------------------------------------------------------------
                             XdnVal = XadVal - XupVal
                             YdnVal = YadVal - YupVal
-                            If Math.Sqrt(YdnVal * YdnVal + XdnVal * XdnVal) >= DisVal Then
+                            If WadVal = 0 OrElse Math.Sqrt(YdnVal * YdnVal + XdnVal * XdnVal) >= DisVal Then
                                 XupVal = XadVal
                                 YupVal = YadVal
                                 WriteByte(WriFil, ClaVal1, 1)

@@ -26,6 +26,7 @@ Public Module Surfaces
             Dim KeyNam As String = KeyName(SurNam)
             If SurNamDic(SurNam) = "GRID" Then
                 CurGrd.LoadGrid(KeyNam)
+                CurTin = New TinSurface
             ElseIf SurNamDic(SurNam) = "TIN" Then
                 CurTin.LoadTin(KeyNam, False)
             End If
@@ -250,6 +251,7 @@ Public Module Surfaces
                 Dim KeyNam As String = KeyName(SurNam)
                 If SurNamDic(SurNam) = "GRID" Then
                     CurGrd.LoadGrid(KeyNam)
+                    CurTin = New TinSurface
                 ElseIf SurNamDic(SurNam) = "TIN" Then
                     CurTin.LoadTin(KeyNam, False)
                 End If
@@ -275,6 +277,7 @@ Public Module Surfaces
                 Dim KeyNam As String = KeyName(SurNam)
                 If SurNamDic(SurNam) = "GRID" Then
                     CurGrd.LoadGrid(KeyNam)
+                    CurTin = New TinSurface
                 ElseIf SurNamDic(SurNam) = "TIN" Then
                     CurTin.LoadTin(KeyNam, False)
                 End If
@@ -622,6 +625,7 @@ Public Module Surfaces
                 Dim KeyNam As String = KeyName(SurNam)
                 If SurNamDic(SurNam) = "GRID" Then
                     CurGrd.LoadGrid(KeyNam)
+                    CurTin = New TinSurface
                 ElseIf SurNamDic(SurNam) = "TIN" Then
                     CurTin.LoadTin(KeyNam, False)
                 End If
@@ -630,9 +634,9 @@ Public Module Surfaces
 
         End If
 
-        If CurTin IsNot Nothing Then
+        If CurTin.IsValid Then
             Return CurTin.Intersection(PriPnt, SecPnt)
-        ElseIf CurGrd IsNot Nothing Then
+        ElseIf CurGrd.IsValid Then
             Return CurGrd.Intersection(PriPnt, SecPnt)
         End If
     End Function
@@ -938,6 +942,7 @@ Public Module Surfaces
                 Dim KeyNam As String = KeyName(SurNam)
                 If SurNamDic(SurNam) = "GRID" Then
                     CurGrd.LoadGrid(KeyNam)
+                    CurTin = New TinSurface
                 ElseIf SurNamDic(SurNam) = "TIN" Then
                     CurTin.LoadTin(KeyNam, False)
                 End If

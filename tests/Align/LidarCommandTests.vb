@@ -199,7 +199,7 @@ Namespace Align
             Assert.Equal(109.0, Scl.Max(Function(P) P.Z))
             Dim Rot As List(Of LasPoint) = ReadLas(Path.Combine(Dir, "small (Rotated).laz"))
             ' Clockwise 90: (1040,2030) goes to (1030,1960).
-            Assert.Contains(Rot, Function(P) P.X = 1030 AndAlso P.Y = 1960)
+            Assert.Contains(Rot, Function(P) P.X = 1030 AndAlso P.Y = 1960 AndAlso P.Z = 102)
         End Sub
 
         <Fact>

@@ -299,6 +299,19 @@ Namespace Surfaces
         End Sub
 
         <Fact>
+        Public Sub SurDrpObjDrapesOnTheGridAfterTheTin()
+            ' The grid GD (values 7 8 9 over 1 2 3, cells 5 wide) is draped on after the TIN EG.
+            Dim Dir As String = Run.TempDir()
+            File.WriteAllLines(Path.Combine(Dir, "gd.asc"), {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 5", "nodata_value -9999", "7 8 9", "1 2 3"})
+            Dim Res As Run.Result = Run.Acad(Script("SurFilImp", ">file " & Path.Combine(Dir, "gd.asc"),
+                                                    "LINE", "5,2", "5,8", "", "SurDrpObj", ">pick SurNam EG", ">check IntVtx on", ">check VerNon on", ">click SelObj", "L", ">click Accept",
+                                                    "LINE", "5,4", "9,4", "", "SurDrpObj", ">pick SurNam GD", ">check IntVtx on", ">check VerNon on", ">click SelObj", "L", ">click Accept", "LIST"), Dir)
+            Assert.Contains("sp = (5,2,102)", Res.Output)
+            Assert.Contains("sp = (5,4,3.3", Res.Output)
+            Assert.Contains("ep = (9,4,4.1", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub SurFilExpWritesTheTinThatSurFilImpReadsBack()
             Dim Dir As String = Run.TempDir()
             Dim Res As Run.Result = Run.Acad(Script("SurFilExp", ">set FolNam " & Dir, ">pick TinFmt MapWorks Surface Tin (*.mst)", ">pick TinLst EG", ">click Accept",
@@ -699,6 +712,23 @@ Namespace Surfaces
                 ">click DisBds", "ALL", ">check OutTin on", ">set TinNam MT", ">click PrcTog", ">close"}), Dir)
             Assert.Contains("DS> Filtering [25] Points", Res.Output)
             Assert.Contains("DS> Creating TinSurface (12) Points", Res.Output)
+        End Sub
+
+        <Fact>
+        Public Sub SurMasPtsThinsPointsFromTheLastKeptPoint()
+            ' The same 5 x 5 grid, distance 1.5 from the last point kept: each row keeps x = 0, 2
+            ' and 4, the first point too, though it lies at the origin.
+            Run.ResetSettings("SurMasPts")
+            Try
+                Dim Dir As String = Run.TempDir()
+                Dim Asc As String = Path.Combine(Dir, "g5.asc")
+                File.WriteAllLines(Asc, {"ncols 5", "nrows 5", "xllcorner -0.5", "yllcorner -0.5", "cellsize 1", "nodata_value -9999"}.Concat(Enumerable.Repeat("100 100 100 100 100", 5)))
+                Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurMasPts", ">click TbrOpn", ">file " & Asc, ">check DisApp on", ">set DisTol 1.5", ">pick DisMod 2D",
+                    ">pick DisRel Last", ">check OutTin on", ">set TinNam MT", ">click PrcTog", ">close"}), Dir)
+                Assert.Contains("DS> Creating TinSurface (15) Points", Res.Output)
+            Finally
+                Run.ResetSettings("SurMasPts")
+            End Try
         End Sub
 
         <Fact>
