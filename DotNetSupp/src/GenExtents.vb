@@ -208,9 +208,10 @@ Public Module GenExtents
             Overlap = False
 
         Else
-            ' Reached when the boxes are not separated on either axis. The result stays True only
-            ' if at least one plan corner of either box lies inside the other, with edges counting
-            ' as inside.
+            ' Reached when the boxes are not separated on either axis. The result stays True if at
+            ' least one plan corner of either box lies inside the other, with edges counting as
+            ' inside, or if the boxes cross like a plus sign, one spanning the other in X and
+            ' spanned by it in Y.
             Dim OverLapCnt As Short = 0
             OverLapCnt += IIf(Encloses(PriExt, LowerLeft(SecExt), True), 1, 0)
             OverLapCnt += IIf(Encloses(PriExt, UpperLeft(SecExt), True), 1, 0)
@@ -221,6 +222,9 @@ Public Module GenExtents
             OverLapCnt += IIf(Encloses(SecExt, UpperLeft(PriExt), True), 1, 0)
             OverLapCnt += IIf(Encloses(SecExt, UpperRight(PriExt), True), 1, 0)
             OverLapCnt += IIf(Encloses(SecExt, LowerRight(PriExt), True), 1, 0)
+
+            OverLapCnt += IIf(SecExt.MinPoint.X <= PriExt.MinPoint.X AndAlso SecExt.MaxPoint.X >= PriExt.MaxPoint.X AndAlso PriExt.MinPoint.Y <= SecExt.MinPoint.Y AndAlso PriExt.MaxPoint.Y >= SecExt.MaxPoint.Y, 1, 0)
+            OverLapCnt += IIf(PriExt.MinPoint.X <= SecExt.MinPoint.X AndAlso PriExt.MaxPoint.X >= SecExt.MaxPoint.X AndAlso SecExt.MinPoint.Y <= PriExt.MinPoint.Y AndAlso SecExt.MaxPoint.Y >= PriExt.MaxPoint.Y, 1, 0)
             If OverLapCnt = 0 Then Overlap = False
         End If
         Return Overlap

@@ -265,7 +265,7 @@ Public Module ExtCircularArc
 
         Dim MidOrd As Double = CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
 
-        Return PntPolar(CirArc.Center, MidDir, CirArc.Radius + MidOrd, Double.MinValue)
+        Return PntPolar(CirArc.Center, MidDir, CirArc.Radius + ExternalDistance(CirArc), Double.MinValue)
 
     End Function
     <Extension()>

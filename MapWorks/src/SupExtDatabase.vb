@@ -140,8 +140,8 @@ Public Module SupExtDatabase
     Public Function BlockList(ByRef DatBas As Database, ByVal IncXrf As Boolean, Optional ByVal AttReq As Boolean = False) As List(Of String)
         BlockList = New List(Of String)
         Try
-            ' The list comes from the active drawing's block table, not necessarily from DatBas.
-            Dim ActBlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
+            ' The list comes from DatBas's block table.
+            Dim ActBlkLst As List(Of ObjectId) = ValidBlocks(DatBas, IncXrf, AttReq)
             For Each ActOid As ObjectId In ActBlkLst
                 Using ActBlkRec As BlockTableRecord = ActOid.GetObject(OpenMode.ForRead)
                     BlockList.Add(ActBlkRec.Name)
@@ -167,7 +167,7 @@ Public Module SupExtDatabase
         ' Names are collected in sorted order first. Block names are unique, so Add does not
         ' collide.
         Dim SubTmp As New SortedDictionary(Of String, String)
-        Dim CurBlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
+        Dim CurBlkLst As List(Of ObjectId) = ValidBlocks(DatBas, IncXrf, AttReq)
         For Each ActBlkOid In CurBlkLst
             Dim ActBlkRec As BlockTableRecord = ActBlkOid.GetObject(OpenMode.ForRead)
             SubTmp.Add(ActBlkRec.Name, ActBlkRec.Comments)
@@ -192,7 +192,7 @@ Public Module SupExtDatabase
     <Runtime.CompilerServices.Extension>
     Public Function BlockDictionary(ByRef DatBas As Database, ByVal IncXrf As Boolean, Optional ByVal AttReq As Boolean = False) As Dictionary(Of String, ObjectId)
         Dim SubTmp As New SortedDictionary(Of String, ObjectId)
-        Dim CurBlkLst As List(Of ObjectId) = ValidBlocks(IncXrf, AttReq)
+        Dim CurBlkLst As List(Of ObjectId) = ValidBlocks(DatBas, IncXrf, AttReq)
         For Each ActBlkOid In CurBlkLst
             Dim ActBlkRec As BlockTableRecord = ActBlkOid.GetObject(OpenMode.ForRead)
             SubTmp.Add(ActBlkRec.Name, ActBlkOid)
@@ -1388,19 +1388,19 @@ Public Module SupExtDatabase
         Next
     End Function
     ''' <summary>
-    ''' Obtains a valid list of blocks within the working drawing based on the specified filters.
+    ''' Obtains a valid list of blocks within the given database based on the specified filters.
     ''' </summary>
+    ''' <param name="DatBas">The database whose block table is read.</param>
     ''' <param name="IncXrf">Flag indicating whether or not to include xRefs.</param>
     ''' <param name="AttReq">Flag indicating whether or not to require attributes (Defaults to False).</param>
     ''' <returns>A List of validated ObjectId values for each Block.</returns>
-    ''' <remarks>Excludes layout blocks by default. <br/>This function iterates over the block table in the active database and checks each block <br/>
+    ''' <remarks>Excludes layout blocks by default. <br/>This function iterates over the block table in DatBas and checks each block <br/>
     ''' against a set of validation criteria. Blocks that meet the criteria are added to the result list.</remarks>
-    Private Function ValidBlocks(ByVal IncXrf As Boolean, Optional ByVal AttReq As Boolean = False) As List(Of ObjectId)
+    Private Function ValidBlocks(ByVal DatBas As Database, ByVal IncXrf As Boolean, Optional ByVal AttReq As Boolean = False) As List(Of ObjectId)
         'Valid Blocks based on IncXrf parameter (Deal with Xrefs)
         ValidBlocks = New List(Of ObjectId)
-        ' The block list always comes from the active drawing, whatever database the public
-        ' callers were given.
-        Dim CurObj As ObjectId = ActDbs.BlockTableId
+        ' The block list comes from the database the public callers were given.
+        Dim CurObj As ObjectId = DatBas.BlockTableId
         Dim CurBlk As BlockTable = CurObj.GetObject(OpenMode.ForRead)
         For Each CurObj In CurBlk
             Dim TmpRec As BlockTableRecord = CurObj.GetObject(OpenMode.ForRead)

@@ -248,6 +248,7 @@ Namespace Global.MapWorks
 
     Public Function Subtract(ByRef WrkPnt As Point3d, SubPnt As Point3d) As Point3d
       WrkPnt = New Point3d(WrkPnt.X - SubPnt.X, WrkPnt.Y - SubPnt.Y, WrkPnt.Z - SubPnt.Z)
+      Return WrkPnt
     End Function
 
     Public Function West(PriPnt As Point3d, OfsDis As Double) As Point3d

@@ -466,11 +466,12 @@ Public Module SupExtTransform
                 End Using
                 ScleFlg = True
             Case "AcDbSpline"
-                ' Only fit points are written here. A spline with no fit points is left unchanged
-                ' but still returns True.
+                ' Control points are written back, the points GetPoints reads from any spline
+                ' that has them. A spline with no control points is left unchanged but still
+                ' returns True.
                 Using ent As Spline = ChkOid.GetObject(OpenMode.ForWrite)
-                    For idx As Int32 = 0 To ent.NumFitPoints - 1
-                        ent.SetFitPointAt(idx, PntLst(idx))
+                    For idx As Int32 = 0 To ent.NumControlPoints - 1
+                        ent.SetControlPointAt(idx, PntLst(idx))
                     Next
                 End Using
                 ScleFlg = True

@@ -212,7 +212,7 @@ Public Module Vertex3dList
             If VtxLst.Item(I).Bulge Then
                 Dim BegPnt As Point3d = VtxLst.Item(I + 0).Point
                 Dim EndPnt As Point3d = VtxLst.Item(I + 1).Point
-                NwPnt.Add(BegPnt)
+                If Not NwPnt.Contains(BegPnt) Then NwPnt.Add(BegPnt)
                 Using CX As New ExtCurveX(BegPnt, EndPnt, VtxLst.Item(I).Bulge)
                     Using CA As New CircularArc3d(CX.BegPnt, CX.ArcMid, CX.EndPnt)
                         For Each Pnt As Point3d In ExtCircularArc.Points(CA, MidOrd)

@@ -33,6 +33,9 @@ Namespace DotNetSuppTests
             Assert.Equal(3.0, GenExtents.Center(PntExt).X, 9)
             Assert.True(GenExtents.Encloses(PntExt, New PointX(0, 5, 1)))
             Assert.False(GenExtents.Encloses(PntExt, New PointX(9, 5, 1)))
+            ' Boxes that cross like a plus sign overlap, though neither has a corner inside the other.
+            Assert.True(GenExtents.Overlaps(New GenExtents.Extents(New PointX(0, 4), New PointX(10, 6)), New GenExtents.Extents(New PointX(4, 0), New PointX(6, 10))))
+            Assert.False(GenExtents.Overlaps(New GenExtents.Extents(New PointX(0, 4), New PointX(10, 6)), New GenExtents.Extents(New PointX(4, 7), New PointX(6, 10))))
             ' Azimuths and areas.
             Assert.Equal(45.0, GenMath.AzimuthX(New PointX(0, 0), New PointX(1, 1)), 9)
             Assert.Equal(90.0, GenMath.Math2Azimuth(0), 9)

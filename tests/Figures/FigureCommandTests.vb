@@ -381,6 +381,14 @@ Namespace Figures
         End Sub
 
         <Fact>
+        Public Sub FigRemArcKeepsTheVertexBetweenTwoArcsOnce()
+            ' Two semicircles joined end to end: each becomes three chords, and (10,0) between them is one vertex.
+            Dim Res As Run.Result = Run.Acad(Lines("ARC", "0,0", "5,5", "10,0", "ARC", "10,0", "15,-5", "20,0",
+                                                   "FigSegJoi", "ALL", "0.25", "Connect", "No", "FigRemArc", "ALL", "1", "LIST"))
+            Assert.Contains("{p=(7.5,4.33012701892219), b=0, sw=0, ew=0}; {p=(10,0), b=0, sw=0, ew=0}; {p=(12.5,-4.33012701892219), b=0, sw=0, ew=0}", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub FigResArcRestoresTheArcOfADensifiedFigure()
             ' FigRemArc turns the semicircle into 25 short chords after a long line; FigResArc fits the
             ' run back into one arc and keeps the figure's end.

@@ -68,6 +68,14 @@ Namespace Points
         End Sub
 
         <Fact>
+        Public Sub PntInqInvArcPutsThePointOfIntersectionWhereTheTangentsMeet()
+            ' A quarter circle of radius 100 about the origin: its tangents at (0,100) and (100,0) meet at (100,100).
+            Dim Res As Run.Result = Run.Acad(Lines("PntInqInv", "Arc", "0,0", "0,100", "100,0", ""))
+            Assert.Contains("ExtDis: 41.4213562373095", Res.Output)
+            Assert.Contains("PntInt: 100,100,0" & vbLf, Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub PntIntBrgAddsThePointWhereTwoDirectionsMeet()
             Dim Res As Run.Result = OnBase("PntIntBrg", "1", "0", "3", "90", "100", "IP")
             Assert.Contains("pos = (30,20,100) atts = [""5""; ""100.000000""; ""IP""]", PointList(Res.Output))
