@@ -263,8 +263,6 @@ Public Module ExtCircularArc
         Dim MidPnt As Point3d = CirArc.StartPoint.HalfWayTo(CirArc.EndPoint)
         Dim MidDir As Double = Azimuth(CirArc.Center, MidPnt)
 
-        Dim MidOrd As Double = CirArc.Radius * (1 - Math.Cos(CirArc.EndAngle * 0.5))
-
         Return PntPolar(CirArc.Center, MidDir, CirArc.Radius + ExternalDistance(CirArc), Double.MinValue)
 
     End Function

@@ -245,19 +245,7 @@ Public Module Surfaces
 
     Public Function ElevAtPoint(ChkPnt As Point3d, SurNam As String) As Double
         ElevAtPoint = -9999.0
-        If SurNam.Equals(CurNam) = False Then
-            Dim SurNamDic As Dictionary(Of String, String) = GetNameDict()
-            If SurNamDic.ContainsKey(SurNam) Then
-                Dim KeyNam As String = KeyName(SurNam)
-                If SurNamDic(SurNam) = "GRID" Then
-                    CurGrd.LoadGrid(KeyNam)
-                    CurTin = New TinSurface
-                ElseIf SurNamDic(SurNam) = "TIN" Then
-                    CurTin.LoadTin(KeyNam, False)
-                End If
-                CurNam = SurNam
-            End If
-        End If
+        CheckSetCurrent(SurNam)
 
         ' A valid cached TIN is used before the grid.
         If CurTin.IsValid Then
@@ -619,20 +607,7 @@ Public Module Surfaces
 
     Public Function Intersection(SurNam As String, PriPnt As Point3d, SecPnt As Point3d) As Point3d
         Intersection = New Point3d
-        If SurNam.Equals(CurNam) = False Then
-            Dim SurNamDic As Dictionary(Of String, String) = GetNameDict()
-            If SurNamDic.ContainsKey(SurNam) Then
-                Dim KeyNam As String = KeyName(SurNam)
-                If SurNamDic(SurNam) = "GRID" Then
-                    CurGrd.LoadGrid(KeyNam)
-                    CurTin = New TinSurface
-                ElseIf SurNamDic(SurNam) = "TIN" Then
-                    CurTin.LoadTin(KeyNam, False)
-                End If
-                CurNam = SurNam
-            End If
-
-        End If
+        CheckSetCurrent(SurNam)
 
         If CurTin.IsValid Then
             Return CurTin.Intersection(PriPnt, SecPnt)

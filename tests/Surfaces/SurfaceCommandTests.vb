@@ -699,14 +699,20 @@ Namespace Surfaces
             Assert.All(XmlSurface(Directory.GetFiles(Dir, "*-BOT.xml").Single, FacCnt), Sub(p) Assert.Equal(90.0, p(2)))
         End Sub
 
+        ''' <summary>Writes g5.asc in Dir, a 5 x 5 grid of points 1 apart (0..4 each way) at elevation 100, and returns its path.</summary>
+        Private Shared Function Grid5(Dir As String) As String
+            Dim Asc As String = Path.Combine(Dir, "g5.asc")
+            File.WriteAllLines(Asc, {"ncols 5", "nrows 5", "xllcorner -0.5", "yllcorner -0.5", "cellsize 1", "nodata_value -9999"}.Concat(Enumerable.Repeat("100 100 100 100 100", 5)))
+            Return Asc
+        End Function
+
         <Fact>
         Public Sub SurMasPtsThinsPointsInsideAThicknessOutline()
             ' A 5 x 5 grid of points 1 apart; the outline (thickness 2.5) holds the columns x = 2..4.
             ' Outside, spacing 0.5 keeps all 10; inside, a point needs 2.5 from every point kept
             ' before it: x = 2 and 3 lie within 2.5 of column 1, and column 4 keeps 2 of its 5.
             Dim Dir As String = Run.TempDir()
-            Dim Asc As String = Path.Combine(Dir, "g5.asc")
-            File.WriteAllLines(Asc, {"ncols 5", "nrows 5", "xllcorner -0.5", "yllcorner -0.5", "cellsize 1", "nodata_value -9999"}.Concat(Enumerable.Repeat("100 100 100 100 100", 5)))
+            Dim Asc As String = Grid5(Dir)
             Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SETVAR", "THICKNESS", "2.5", "PLINE", "1.5,-0.5", "4.5,-0.5", "4.5,4.5", "1.5,4.5", "C",
                 "SETVAR", "THICKNESS", "0", "SurMasPts", ">click TbrOpn", ">file " & Asc, ">check DisApp on", ">set DisTol 0.5", ">pick DisMod 2D",
                 ">click DisBds", "ALL", ">check OutTin on", ">set TinNam MT", ">click PrcTog", ">close"}), Dir)
@@ -721,8 +727,7 @@ Namespace Surfaces
             Run.ResetSettings("SurMasPts")
             Try
                 Dim Dir As String = Run.TempDir()
-                Dim Asc As String = Path.Combine(Dir, "g5.asc")
-                File.WriteAllLines(Asc, {"ncols 5", "nrows 5", "xllcorner -0.5", "yllcorner -0.5", "cellsize 1", "nodata_value -9999"}.Concat(Enumerable.Repeat("100 100 100 100 100", 5)))
+                Dim Asc As String = Grid5(Dir)
                 Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurMasPts", ">click TbrOpn", ">file " & Asc, ">check DisApp on", ">set DisTol 1.5", ">pick DisMod 2D",
                     ">pick DisRel Last", ">check OutTin on", ">set TinNam MT", ">click PrcTog", ">close"}), Dir)
                 Assert.Contains("DS> Creating TinSurface (15) Points", Res.Output)
