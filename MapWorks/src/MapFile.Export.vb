@@ -167,7 +167,9 @@ Partial Public Class MapFile
 
                             FilTxt.AppendLine(StrDup(2, vbTab) & "},'properties': {")
                             For Each Entry In Ext
-                                FilTxt.AppendLine(StrDup(3, vbTab) & "'" & Entry.Key & "': '" & Entry.Value & "'")
+                                ' Properties are comma-separated with no comma after the last one; a
+                                ' value's backslash, double quote and apostrophe are escaped.
+                                FilTxt.AppendLine(StrDup(3, vbTab) & "'" & Entry.Key & "': '" & Entry.Value.Replace("\", "\\").Replace("""", "\""").Replace("'", "\u0027") & "'" & IIf(Entry.Key <> Ext.Keys.Last, ",", ""))
                             Next
                             FilTxt.AppendLine(StrDup(2, vbTab) & "}")
 
@@ -187,9 +189,8 @@ Partial Public Class MapFile
                     FilTxt.AppendLine("]}")
 
                     Using SW As New StreamWriter(FilNam, False, Encoding.Default)
-                        ' Every single quote in the buffer becomes a double quote here, so an
-                        ' apostrophe in text or extended data is turned into a double quote in the
-                        ' output.
+                        ' Every single quote in the buffer becomes a double quote here; an
+                        ' apostrophe in a property value was escaped above and is kept.
                         SW.Write(FilTxt.ToString.Replace("'", """"))
                         SW.Close()
                         RC = True
@@ -296,7 +297,7 @@ Partial Public Class MapFile
                                         SW.WriteLine("      <extensions>")
                                         For Each Entry In Ext
                                             SW.Write("    <" & Entry.Key & ">")
-                                            SW.Write(Entry.Value)
+                                            SW.Write(System.Security.SecurityElement.Escape(Entry.Value))
                                             SW.WriteLine("</" & Entry.Key & ">")
                                         Next
                                         SW.WriteLine("      </extensions>")
@@ -516,7 +517,7 @@ Partial Public Class MapFile
 
                                 If Ext2.Count > 0 Then
                                     For Each Entry In Ext2
-                                        OsmTxt.AppendLine("  <tag k='" & Entry.Key & "' v='" & Entry.Value & "'/>")
+                                        OsmTxt.AppendLine("  <tag k='" & Entry.Key & "' v='" & System.Security.SecurityElement.Escape(Entry.Value) & "'/>")
                                     Next
                                 End If
 

@@ -381,6 +381,7 @@ Public Class MapFileGdb
                                 .StartInfo.Arguments = GenStrings.InQuotes(XMLTmp, """") & " " & GenStrings.InQuotes(FilFol.Text, """")
                                 .StartInfo.FileName = ExpFil
                                 .Start()
+                                .StandardOutput.ReadToEnd()
                                 .WaitForExit()
 
                             End With
@@ -612,6 +613,7 @@ Public Class MapFileGdb
                                 .StartInfo.Arguments = GenStrings.InQuotes(FilFol.Text, """") & " " & GenStrings.InQuotes(XMLTmp, """")
                                 .StartInfo.FileName = ImpFil
                                 .Start()
+                                .StandardOutput.ReadToEnd()
                                 .WaitForExit()
 
                             End With

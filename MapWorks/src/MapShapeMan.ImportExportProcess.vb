@@ -265,6 +265,7 @@ Partial Public Class MapShapeMan
                             End Select
 
                             If O.Count > 0 Then
+                                Dim SrcDat As New Dictionary(Of String, String)(Data)
                                 For Each ObjId As ObjectId In O
                                     Dim Ent As Entity = ObjId.GetObject(OpenMode.ForWrite)
                                     ' Colour index 256 is ByLayer, so the colour comes from the
@@ -277,7 +278,7 @@ Partial Public Class MapShapeMan
                                         ' replaced with that record's values; for example
                                         ' "Roads-[TYPE]" with TYPE "Main" gives "Roads-Main".
                                         If LayNam.Contains("[") AndAlso LayNam.Contains("]") Then
-                                            For Each Key As KeyValuePair(Of String, String) In Data
+                                            For Each Key As KeyValuePair(Of String, String) In SrcDat
                                                 LayNam = LayNam.Replace("[" & Key.Key & "]", Key.Value)
                                             Next
                                         End If
@@ -289,13 +290,13 @@ Partial Public Class MapShapeMan
                                         LayDic.Add(LayNam, LayId)
                                     End If
                                     Ent.LayerId = LayDic.Item(LayNam)
-                                    ' Data is rebuilt in place under translated key names, so
-                                    ' objects after the first in the same record see keys that are
-                                    ' already translated. NewDic.Add throws if two source keys
+                                    ' Data is rebuilt in place under translated key names from
+                                    ' the record's own keys (SrcDat), so every object of the record
+                                    ' gets the same keys. NewDic.Add throws if two source keys
                                     ' translate to the same name.
                                     If TrnDic.Count > 0 Then
                                         Dim NewDic As New Dictionary(Of String, String)
-                                        For Each Typ As KeyValuePair(Of String, String) In Data
+                                        For Each Typ As KeyValuePair(Of String, String) In SrcDat
                                             Dim Key As String = Typ.Key
                                             Dim Val As String = Typ.Value
                                             If TrnDic.ContainsKey(Key) Then Key = TrnDic.Item(Key)

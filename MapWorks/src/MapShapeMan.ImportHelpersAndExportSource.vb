@@ -135,8 +135,8 @@ Partial Public Class MapShapeMan
         For Each TmpSts As String In PrpLst
             Dim PrpKey As String = GenStrings.SplitFirst(TmpSts, ":").Trim
             Dim PrpVal As String = GenStrings.SplitLast(TmpSts, ":").Trim
-            ' Dictionary.Add throws if two entries have the same key.
-            RetDic.Add(PrpKey, PrpVal)
+            ' A later entry with the same key replaces the earlier one.
+            RetDic(PrpKey) = PrpVal
         Next
         Return RetDic
     End Function

@@ -235,9 +235,15 @@ Partial Public Class PntAddTraverse
 							' so a value that was all zeros ends up as an empty string.
 							Val = fld.Substring(7).TrimStart("0"c)
 
-							' IsPos guards the conversions below. On an empty Val, Mid would get a
-							' negative length and throw.
+							' IsPos is False for a value of all zeros, which takes the zero form below.
 							IsPos = NotAllZero(Val)
+							' Numeric words get back the leading zeros their decimals need, so "30" in word
+							' 21 reads ".0003" and "12" in word 81 reads ".012".
+							Select Case Recid
+								Case "21", "22" : Val = Val.PadLeft(5, "0"c)
+								Case "31", "81", "82", "84", "85", "87", "88" : Val = Val.PadLeft(3, "0"c)
+								Case "83", "86" : Val = Val.PadLeft(2, "0"c)
+							End Select
 							If Val.Length > 0 AndAlso fld.Substring(6, 1) = "-" Then Val = "-" & Val
 
 							Select Case Recid
@@ -264,7 +270,7 @@ Partial Public Class PntAddTraverse
 									SlpDst = If(IsPos, Mid(Val, 1, Len(Val) - 3) & "." & Strings.Right(Val, 3), "0.000")
 								Case "83", "86" 'Vertical Distance
 									' Two decimals. For example, "12345" becomes "123.45", while a
-									' value of one or two digits is prefixed with "0.".
+									' value of two digits is prefixed with "0.", so "05" becomes "0.05".
 									If Len(Val) > 2 Then
 										VrtDst = Mid(Val, 1, Len(Val) - 2) & "." & Strings.Right(Val, 2)
 									Else

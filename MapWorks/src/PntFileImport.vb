@@ -137,10 +137,10 @@ Public Class PntFileImport
     Private Sub GrpFil_CheckedChanged(sender As Object, e As EventArgs) Handles GrpFil.CheckedChanged
         GrpLst.Enabled = Not GrpFil.Checked
         GrpLst.BackColor = IIf(GrpFil.Checked, System.Drawing.SystemColors.Control, System.Drawing.SystemColors.Window)
-        GrpLst.SelectedIndex = IIf(GrpFil.Checked, -1, 0)
+        GrpLst.SelectedIndex = IIf(GrpFil.Checked OrElse GrpLst.Items.Count = 0, -1, 0)
         ' IsInit skips this while Load runs, because the check boxes are restored before the group
         ' and layer lists are filled, and Items.Item(0) would fail on an empty list.
-        If IsInit = False Then GrpLst.Text = If(GrpFil.Checked, "", GrpLst.Items.Item(0))
+        If IsInit = False Then GrpLst.Text = If(GrpFil.Checked OrElse GrpLst.Items.Count = 0, "", GrpLst.Items.Item(0))
     End Sub
     Private Sub LayFil_CheckedChanged(sender As Object, e As EventArgs) Handles LayFil.CheckedChanged
         LayLst.Enabled = Not LayFil.Checked

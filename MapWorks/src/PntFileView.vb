@@ -242,10 +242,10 @@ Public Class PntFileView
     Private Sub Preview(SrcNam As String)
         DatFrm.Text = "File Data [" & SrcNam & "]"
         Dim PntLst As List(Of SurveyPoint) = PntFileRead(SrcNam, "")
+        ResGrd.Rows.Clear()
         If PntLst.Count > 0 Then
             Dim PntNam As String
             Dim StrNor, StrEas, StrElv, StrDes As String
-            ResGrd.Rows.Clear()
             ResGrd.SuspendLayout()
             ' NumDec text must parse as an integer, or CInt throws.
             Dim PntFmt As String = CStr(FormatStr(CInt(NumDec.Text), UseCom.Checked))

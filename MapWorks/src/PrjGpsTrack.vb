@@ -249,6 +249,8 @@ Public Class PrjGpsTrack
                                                 ' surface value at that point.
                                                 If SurElv > -32000 Then
                                                     SurPnt.SetElevAbsolute(SurElv)
+                                                    SurGrd(2, Row).Value = SurPnt.Z
+                                                    SurGrd(3, Row).Value = CurPnt.Z - SurPnt.Z
                                                 End If
                                             End If
                                         Next

@@ -286,6 +286,8 @@ Public Class SecSampleSurface
     ''' </summary>
     Private Sub SerPik_Click(sender As Object, e As EventArgs) Handles SmpPik.Click
 
+        SupExtEditor.FormHide(SupExtEditor.ActEdt, Me, False)
+
         Dim EntOpt As New PromptEntityOptions(ControlChars.Lf & "DS> Select Alignment: ")
 
         EntOpt.SetRejectMessage(ControlChars.Lf & "DS> Selection Error !")
@@ -311,6 +313,8 @@ Public Class SecSampleSurface
             End Using
 
         End If
+
+        SupExtEditor.FormShow(SupExtEditor.ActEdt, Me, False)
 
     End Sub
 

@@ -175,11 +175,13 @@ Public Module SupExtEntity
             ' last kept point then drops the repeats. Example: (1,2,0),(1,2,0),(3,4,0) becomes
             ' (1,2,0),(3,4,0).
             DtmLst.Sort(AddressOf SupExtPoint3d.Point3dByXY)
-            Dim LstPnt As Point3d = DtmLst(0)
-            TmpLst.Add(LstPnt)
-            For Each OnePnt As Point3d In DtmLst
-                If Not OnePnt.Equals(LstPnt) Then TmpLst.Add(OnePnt) : LstPnt = OnePnt
-            Next
+            If DtmLst.Count > 0 Then
+                Dim LstPnt As Point3d = DtmLst(0)
+                TmpLst.Add(LstPnt)
+                For Each OnePnt As Point3d In DtmLst
+                    If Not OnePnt.Equals(LstPnt) Then TmpLst.Add(OnePnt) : LstPnt = OnePnt
+                Next
+            End If
             DtmLst = TmpLst
             ' Only under a debugger, each break point is also drawn as a DBPoint in the current
             ' space and committed with the rest.

@@ -181,7 +181,8 @@ Public Module SupExtFace
     Public Function SubDivide(FacObj As Face, Optional NumDiv As Integer = 100) As List(Of Face)
         SubDivide = New List(Of Face)
         Dim Pnts01 As New List(Of Point3d)
-        Dim Dist As Double = ExtMath.Distance(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2), False)
+        ' An edge with no plan length is measured in 3D, as PntOnLine then steps along Z.
+        Dim Dist As Double = ExtMath.Distance(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2), ExtMath.PntEqual(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2)))
         ' With NumDiv = 100 and an edge 50 long, DivLen is 0.5. That gives points at 0, 0.5 and so
         ' on up to 50, which is 101 points.
         Dim DivLen As Double = Dist / NumDiv
@@ -189,15 +190,15 @@ Public Module SupExtFace
         Do
             Pnts01.Add(ExtMath.PntOnLine(FacObj.GetVertexAt(1), FacObj.GetVertexAt(2), Len))
             Len += DivLen
-        Loop Until Len > Dist + (DivLen * 0.1)
+        Loop Until Pnts01.Count > NumDiv
         Dim Pnts03 As New List(Of Point3d)
-        Dist = ExtMath.Distance(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3), False)
+        Dist = ExtMath.Distance(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3), ExtMath.PntEqual(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3)))
         DivLen = Dist / NumDiv
         Len = 0
         Do
             Pnts03.Add(ExtMath.PntOnLine(FacObj.GetVertexAt(0), FacObj.GetVertexAt(3), Len))
             Len += DivLen
-        Loop Until Len > Dist + (DivLen * 0.1)
+        Loop Until Pnts03.Count > NumDiv
         ' VB bounds are inclusive, so this holds (NumDiv + 1) x (NumDiv + 1) grid points.
         Dim CrossPnts(NumDiv, NumDiv) As Object
         ' Each row joins matching points on edge 0–3 and edge 1–2.
@@ -205,7 +206,7 @@ Public Module SupExtFace
             For i As Integer = 0 To Pnts03.Count - 1
                 Dim pntA As Point3d = Pnts03(i)
                 Dim pntB As Point3d = Pnts01(i)
-                Dist = ExtMath.Distance(pntA, pntB, False)
+                Dist = ExtMath.Distance(pntA, pntB, ExtMath.PntEqual(pntA, pntB))
                 DivLen = Dist / NumDiv
                 Len = 0
                 Dim Indxs As Integer = 0
@@ -213,7 +214,7 @@ Public Module SupExtFace
                     CrossPnts(i, Indxs) = ExtMath.PntOnLine(pntA, pntB, Len)
                     Len += DivLen
                     Indxs += 1
-                Loop Until Len > Dist + (DivLen * 0.1)
+                Loop Until Indxs > NumDiv
             Next
         End If
         ' This makes NumDiv squared new faces, 10,000 by default. They are not in the drawing, and

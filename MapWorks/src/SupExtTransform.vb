@@ -477,10 +477,13 @@ Public Module SupExtTransform
                 ScleFlg = True
             Case "AcDbSubDMesh"
                 Using subdobj As SubDMesh = ChkOid.GetObject(OpenMode.ForWrite)
-                    subdobj.Vertices.Clear()
+                    ' Vertices hands out a copy, so the moved points are written back with the
+                    ' mesh's own faces and smoothing level.
+                    Dim MshPts As Point3dCollection = subdobj.Vertices
                     For idx As Int32 = 0 To PntLst.Count - 1
-                        subdobj.Vertices(idx) = PntLst(idx)
+                        MshPts(idx) = PntLst(idx)
                     Next
+                    subdobj.SetSubDMesh(MshPts, subdobj.FaceArray, subdobj.SmoothLevel)
                 End Using
             Case "AcDbText"
                 Using txtobj As DBText = ChkOid.GetObject(OpenMode.ForWrite)

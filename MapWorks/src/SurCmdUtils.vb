@@ -574,7 +574,7 @@ Public Module SurCmdUtils
                             Dim SpaRes As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(FltObj)
                             If SpaRes.Status = PromptStatus.OK Then
                                 For Each FacOid As ObjectId In SpaRes.Value.GetObjectIds
-                                    Dim CurFac As Face = CType(Tr.GetObject(FacOid, OpenMode.ForRead), Face)
+                                    Dim CurFac As Face = CType(Tr.GetObject(FacOid, OpenMode.ForWrite), Face)
                                     For ItmInc As Short = 0 To 3 : CurFac.MakeEdgeVisibleAt(ItmInc) : Next
                                 Next
                             End If
@@ -587,7 +587,7 @@ Public Module SurCmdUtils
                             Dim SpaRes As PromptSelectionResult = SupExtEditor.ActEdt.SelectAll(FltObj)
                             If SpaRes.Status = PromptStatus.OK Then
                                 For Each FacOid As ObjectId In SpaRes.Value.GetObjectIds
-                                    Dim CurFac As Face = CType(Tr.GetObject(FacOid, OpenMode.ForRead), Face)
+                                    Dim CurFac As Face = CType(Tr.GetObject(FacOid, OpenMode.ForWrite), Face)
                                     For ItmInc As Short = 0 To 3 : CurFac.MakeEdgeInvisibleAt(ItmInc) : Next
                                 Next
                             End If

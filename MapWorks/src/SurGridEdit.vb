@@ -265,8 +265,14 @@ Public Class SurGridEdit
     Private Sub WrkGrd_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles WrkGrd.CellEndEdit
         WrkGrd.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = Color.Red
         ' The edited value is stored in the mirrored data row, matching the order used when the
-        ' grid was filled.
-        SurDat(SurObj.RowCount - e.RowIndex - 1, e.ColumnIndex) = CDbl(WrkGrd.Item(e.ColumnIndex, e.RowIndex).Value)
+        ' grid was filled. A cleared cell, or text that is no number, is left blank and holds the
+        ' null value, as a blank cell is saved.
+        If IsNumeric(WrkGrd.Item(e.ColumnIndex, e.RowIndex).Value) Then
+            SurDat(SurObj.RowCount - e.RowIndex - 1, e.ColumnIndex) = CDbl(WrkGrd.Item(e.ColumnIndex, e.RowIndex).Value)
+        Else
+            WrkGrd.Item(e.ColumnIndex, e.RowIndex).Value = ""
+            SurDat(SurObj.RowCount - e.RowIndex - 1, e.ColumnIndex) = SurObj.NullValue
+        End If
     End Sub
 
     Private Sub WrkGrd_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles WrkGrd.CellEnter

@@ -353,10 +353,10 @@ Public Class SurMultiProc
 									Case "/" : NewEle /= FacVal
 									Case "^" : NewEle = NewEle ^ FacVal
 								End Select
+								MinVal = Math.Min(MinVal, NewEle)
+								MaxVal = Math.Max(MaxVal, NewEle)
 							End If
 							GrdEle(RowNum, ColNum) = NewEle
-							MinVal = Math.Min(MinVal, NewEle)
-							MaxVal = Math.Max(MaxVal, NewEle)
 						Next
 					Next
 					NewHdr.ElvMin = MinVal

@@ -431,8 +431,8 @@ Public Module Surfaces
 
                     If SurNamDic.ContainsKey(ObjNam) Then
                         Dim NewKey As String = DotNetSupp.GenDateTime.DateTimeKey
-                        ObjKey = ObjKey.Replace(ObjNam, NewKey)
-                        MwkRcd.Key = ObjKey
+                        ObjKey = ObjKey.Replace("[" & ObjNam & "]", "[" & NewKey & "]")
+                        MwkDic.SetName(MwkRcd.Key.ToString, ObjKey)
                         ' From here on the duplicate appears in the returned map under the
                         ' generated key, so every name in the result is unique ignoring case.
                         ObjNam = NewKey

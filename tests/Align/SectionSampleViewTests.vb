@@ -58,6 +58,14 @@ Namespace Align
         End Sub
 
         <Fact>
+        Public Sub SecSmpSurStepsAsideWhileTheSeriesIsPicked()
+            ' The dialog is gone while the section (handle 33, series RD-001-EG) is picked, and back after.
+            Dim Res As Run.Result = Acad(Samples, {"SecSmpSur", ">click Accept", "SecSmpSur", ">click SmpPik", ">show SerNam", "33", ">show SerNam", ">close"})
+            Assert.Contains("no dialog is open for: >show SerNam", Res.Output)
+            Assert.Contains("[dialog] SerNam = RD-001-EG", Res.Output)
+        End Sub
+
+        <Fact>
         Public Sub SecLabOptLabelsTheHighestPointOfEachView()
             Dim Dwg As String = Path.Combine(Run.TempDir(), "lab.dwg")
             Acad(Samples, Views, {"SecLabOpt", "W 900,900 1100,1200", "maXimum", "SAVEAS", Dwg})

@@ -93,13 +93,17 @@ Namespace Maps
         <Fact>
         Public Sub MapFilExpAndMapFilImpRoundTripGeoJsonGmlMifAndFlt()
             Dim Dir As String = Run.TempDir()
+            ' A line with two properties, holding an apostrophe and an ampersand, read in from GeoJSON to be written out again.
+            File.WriteAllText(Path.Combine(Dir, "lot.geojson"), "{""type"":""FeatureCollection"",""features"":[{""type"":""Feature"",""properties"":{""NAME"":""O'Neil"",""OWNER"":""Smith & Sons""}," &
+                              """geometry"":{""type"":""LineString"",""coordinates"":[[-123,45.2],[-123.001,45.201]]}}]}")
             Dim Lines As New List(Of String) From {"PrjDwgSys", ">set SysNam UTM84-10N", ">click Accept",
-                "PLINE", "500000,5000000", "500100,5000050", "500200,5000000", "", "POINT", "500010,5000010"}
-            For Each Ext As String In {"geojson", "gml", "mif", "flt"}
+                "PLINE", "500000,5000000", "500100,5000050", "500200,5000000", "", "POINT", "500010,5000010",
+                "MapFilImp", ">click TbrOpn", ">file " & Path.Combine(Dir, "lot.geojson"), ">cell PrcGrd 0 2 LL84", ">click Accept"}
+            For Each Ext As String In {"geojson", "gml", "mif", "flt", "osm", "gpx"}
                 Lines.AddRange({"MapFilExp", ">check OptOth on", ">set TarFil " & Path.Combine(Dir, "f_" & Ext & "." & Ext), ">click ObjSel", "ALL", ">click Accept"})
             Next
             Lines.AddRange({"ERASE", "ALL", "MapFilImp"})
-            For Each Ext As String In {"geojson", "gml", "mif", "flt"}
+            For Each Ext As String In {"geojson", "gml", "mif", "flt", "osm"}
                 Lines.AddRange({">click TbrOpn", ">file " & Path.Combine(Dir, "f_" & Ext & "." & Ext)})
             Next
             ' GeoJSON's row is read as latitude and longitude (LL84) into the drawing's system.
@@ -107,6 +111,11 @@ Namespace Maps
             Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Lines), Dir)
             Assert.Contains("[-122.99", File.ReadAllText(Path.Combine(Dir, "f_geojson.geojson")))
             Assert.Contains("layer f_geojson", Res.Output)
+            ' The GeoJSON and OpenStreetMap files bring the line's two properties back.
+            Assert.Equal(2, Res.Output.Split({"(1000,NAME¦O'Neil) (1000,OWNER¦Smith & Sons)"}, StringSplitOptions.None).Length - 1)
+            Dim Gpx As New Xml.XmlDocument
+            Gpx.Load(Path.Combine(Dir, "f_gpx.gpx"))
+            Assert.Equal("Smith & Sons", Gpx.SelectSingleNode("//OWNER").InnerText)
             Assert.Matches("pos = \(5000(09\.99|10[,.])[0-9]*,5000010[0-9.]*,0\)", Res.Output)
             Assert.Contains("layer f_gml_LineStrings", Res.Output)
             Assert.Contains("layer f_mif", Res.Output)
@@ -295,10 +304,27 @@ Namespace Maps
         <Fact>
         Public Sub MapShpManImportsEveryShapefileOfAFolder()
             Dim Dir As String = Run.TempDir()
+            ' A road of two parts whose fields OLDLAYER and LAYER each fill a Layer mapping; LAYER is translated to KIND.
+            Parcels.ShapeData.Write(Path.Combine(Dir, "roads"), 3, {New Double() {0, 0, 30, 5}}, {("OLDLAYER", "C"c, 8), ("LAYER", "C"c, 8)}, {New String() {"Old", "Main"}})
+            ' Its .shp is written again as one record of two parts, (0,0)-(10,0) and (20,0)-(30,5).
+            Using Bw As New BinaryWriter(File.Create(Path.Combine(Dir, "roads.shp")))
+                Dim Big = Sub(V As Integer) Bw.Write(BitConverter.GetBytes(V).Reverse.ToArray)
+                Big(9994) : For I As Integer = 1 To 5 : Big(0) : Next : Big(112) : Bw.Write(1000) : Bw.Write(3)
+                For Each V As Double In {0, 0, 30, 5, 0, 0, 0, 0} : Bw.Write(V) : Next
+                Big(1) : Big(58) : Bw.Write(3)
+                For Each V As Double In {0, 0, 30, 5} : Bw.Write(V) : Next
+                Bw.Write(2) : Bw.Write(4) : Bw.Write(0) : Bw.Write(2)
+                For Each V As Double In {0, 0, 10, 0, 20, 0, 30, 5} : Bw.Write(V) : Next
+            End Using
             Dim Res As Run.Result = Run.Acad(Script(Drawing().Concat({"MapFilExp", ">check OptShp on", ">set ShpPth " & Dir, ">set ShpBas site", ">click ObjSel", "ALL", ">click Accept",
                                                                        "ERASE", "ALL",
                                                                        "MapShpMan", ">set ImpFol " & Path.Combine(Dir, "none"), ">click ImpFil", ">click OK",
-                                                                       ">set ImpFol " & Dir, ">click ImpFil", ">click ImpPrc", "LIST"}).ToArray))
+                                                                       ">set ImpFol " & Dir, ">click ImpFil", ">pick ImpGrd roads",
+                                                                       ">pick TabCon #3", ">click TrnAdd", ">cell TrnGrd 0 0 LAYER", ">cell TrnGrd 0 1 KIND", ">pick TabCon #0",
+                                                                       ">click ImpPrc", "LIST"}).ToArray))
+            ' Both parts of the road go to the layer LAYER names, and keep its value as KIND.
+            Assert.Equal(2, Res.Output.Split({"layer Main"}, StringSplitOptions.None).Length - 1)
+            Assert.Equal(2, Res.Output.Split({"(1000,KIND¦Main)"}, StringSplitOptions.None).Length - 1)
             Assert.Contains("Designated Import Folder Does Not Exist", Res.Output)
             Assert.Contains("closed = True", Res.Output)
             Assert.Contains("area = 100", Res.Output)

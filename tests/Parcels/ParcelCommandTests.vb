@@ -20,6 +20,10 @@ Namespace Parcels
             Assert.Contains("ep = (50,50,0)", Res.Output)
             Assert.Contains("sp = (50,50,0)", Res.Output)
             Assert.Contains("radius = 10", Res.Output)
+            ' Two copies of one line cross nowhere: the copy is dropped and the run goes on.
+            Res = Run.Acad(Lines("LINE", "0,0", "100,0", "", "LINE", "0,0", "100,0", "", "ParBrkAll", "ALL", "LIST"))
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Contains("DS> Total of (1) Objects Remain", Res.Output)
         End Sub
 
         <Fact>

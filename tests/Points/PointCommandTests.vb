@@ -189,6 +189,9 @@ Namespace Points
         Public Sub PntEdtRotTurnsTheSymbols()
             Dim Res As Run.Result = OnBase("PntEdtRot", "Absolute", "ALL", "30")
             Assert.Equal(4, Res.Output.Split(New String() {"rot = 0.52359878"}, StringSplitOptions.None).Length - 1)
+            ' Cancelling the Relative angle leaves point 1 as it was, though a line at 45 degrees runs through it.
+            Dim Cnc As Run.Result = OnBase("LINE", "0,10", "20,30", "", "PntEdtRot", "Relative", "ALL", "*CANCEL*")
+            Assert.DoesNotContain("rot = 0.78539816", Cnc.Output)
         End Sub
 
         <Fact>

@@ -59,6 +59,11 @@ Namespace Points
             Assert.Contains("DS> Groups: pts (101-102)", Res.Output)
             Assert.Contains("pos = (2000,1000,50) atts = [""101""; ""50.000000""; ""IP""]", PointList(Res.Output))
             Assert.Contains("pos = (2010,1010,51) atts = [""102""; ""51.000000""; ""CP""]", PointList(Res.Output))
+            ' In a drawing with no group yet, By File Name can be turned off again.
+            Dim NoGrp As Run.Result = Run.Acad(Lines("PntFilImp", ">click TbrOpn", ">file " & Csv, ">pick FilFormatComBox P,N,E,Z,D",
+                                                     ">check GrpFil on", ">check GrpFil off", ">click Accept", "PntInqLst", "ALL"), Dir)
+            Assert.DoesNotContain("[dialog] error", NoGrp.Output)
+            Assert.Contains("102  1,010.0000  2,010.0000  51.0000  CP", NoGrp.Output)
         End Sub
 
         <Fact>
@@ -217,11 +222,16 @@ Namespace Points
             CsvFile(Dir)
             File.WriteAllText(Path.Combine(Dir, "b.txt"), "201,1000,2000,50,IP" & vbLf & "202,1010,2010,51,CP" & vbLf)
             File.WriteAllText(Path.Combine(Dir, "notes.doc"), "x")
+            File.WriteAllText(Path.Combine(Dir, "empty.txt"), "")
             Dim OutFil As String = Path.Combine(Dir, "vue.csv")
             Dim Res As Run.Result = Run.Acad(Lines("PntFilVue", ">pick FilLst pts.csv", ">pick FilLst b.txt", ">click FilLst",
-                                                   ">click TbrSav", ">file " & OutFil, ">pick FilLst notes.doc", ">close"), Dir)
+                                                   ">click TbrSav", ">file " & OutFil, ">pick FilLst notes.doc",
+                                                   ">pick FilLst empty.txt", ">click FilLst", ">show DatFrm", ">show ResGrd", ">close"), Dir)
             Assert.DoesNotContain("has no row pts.csv", Res.Output)
             Assert.Contains("has no row notes.doc", Res.Output)
+            ' A file with no points shows none, not the points of the file shown before it.
+            Assert.Contains("empty.txt] (0) Points", Res.Output)
+            Assert.DoesNotContain("[dialog] ResGrd #0", Res.Output)
             Assert.Equal({"201,""1,000.000"",""2,000.000"",50.000,IP", "202,""1,010.000"",""2,010.000"",51.000,CP"},
                          File.ReadAllLines(OutFil).Skip(1))
         End Sub
@@ -396,10 +406,15 @@ Namespace Points
             File.WriteAllText(Prj, String.Join(vbCrLf, "AC OS", "PN 1", "YC 1000", "XC 2000", "ZC 50", "AC SS", "PN 2", "YC 1010", "XC 2010",
                                                "ZC 51") & vbCrLf)
             Dim Drd As String = Path.Combine(Dir, "job.drd")
-            Run.Acad(Lines("PntAddTrv", ">click TbrOpn", ">file " & Prj, ">click TbrSav", ">file " & Drd, ">close"), Dir)
+            ' A GSI shot with heights of 0, a horizontal angle of .0003 and small or negative coordinates and elevations.
+            Dim Gsi As String = Path.Combine(Dir, "job.gsi")
+            File.WriteAllText(Gsi, "110001+00000101 21.324+00000030 81..00-00000012 82..00+00000012 83..00-00000005 87..10+00000000 88..10+00000000 " & vbLf)
+            Dim Res As Run.Result = Run.Acad(Lines("PntAddTrv", ">click TbrOpn", ">file " & Prj, ">click TbrSav", ">file " & Drd,
+                                                   ">click TbrOpn", ">file " & Gsi, ">show WrkGrd", ">close"), Dir)
             Dim Rows As String() = File.ReadAllLines(Drd)
             Assert.Equal("2", Rows(1))
             Assert.Contains(Rows, Function(Row) Row.Contains("1010"))
+            Assert.Contains("[dialog] WrkGrd #0 = True | 101 | SS | AR |  | .0003 |  |  | 0.000 | 0.000 | 101 | .012 | -.012 | -.05 |", Res.Output)
         End Sub
 
         <Fact>

@@ -76,6 +76,12 @@ Namespace Projections
             Assert.Contains("sp = (-123,41.99999999", Res.Output)
             Assert.Contains("ep = (-122.50000000", Res.Output)
             Assert.Contains("pos = (-123,41.99999999", Res.Output)
+            ' A mesh's vertices move too (the pyramid drawn as a subdivision mesh).
+            Dim Dir As String = Run.TempDir()
+            Res = Run.Acad(Lines(Utm10) & vbLf & String.Join(vbLf, Surfaces.SurfaceCommandTests.Pyramid.Concat({"SurFilExp", ">set FolNam " & Dir,
+                ">pick TinFmt MapWorks Surface Tin (*.mst)", ">pick TinLst EG", ">click Accept", "SurPltAll", ">click FilSel", ">file " & Path.Combine(Dir, "EG.mst"),
+                ">check DrwSdm on", ">click Accept", "PrjObjTrn", ">set SrcTxt UTM84-10N", ">set TarTxt LL84", ">check EndNon on", ">click ObjSel", "ALL", ">click Accept", "LIST"})), Dir)
+            Assert.Contains("v = [(-127.48874", Res.Output)
         End Sub
 
         <Fact>
@@ -268,11 +274,14 @@ Namespace Projections
 
         <Fact>
         Public Sub PrjGpsTrkFollowsTheReceiverAndLgpHandsItsFixToAPointPrompt()
-            ' The receiver moves between lat 42 and 42.001 at lon -123, 100 m up: (500000, 4649776.2248 or about 111 m north, 100) on UTM84-10N.
+            ' The receiver moves between lat 42 and 42.001 at lon -123, 100 m up: (500000, 4649776.2248 or about 111 m north, 100) on UTM84-10N,
+            ' over a flat surface at 10.
             Dim Res As Run.Result = GpsRun({New Double() {42, -123, 100}, New Double() {42.001, -123, 100}},
+                                           "POINT", "499900,4649700,10", "POINT", "500100,4649700,10", "POINT", "500100,4650000,10",
+                                           "POINT", "499900,4650000,10", "SurQuiMak", "ALL", "Standard",
                                            "POINT", "'LGP", "1,1", "PrjGpsTrk", ">pick ComLst PORT", ">pick BauRat 4800",
-                                           ">click MrkTog", ">click TrkTog", ">click GpsAct", ">click TrkBeg", "DELAY", "2500",
-                                           ">set MrkNam 7", ">set MrkDes GPS SHOT", ">click MrkPos", ">set TrkNam ROUTE", ">click TrkEnd",
+                                           ">click MrkTog", ">click TrkTog", ">click SurTog", ">click GpsAct", ">click TrkBeg", "DELAY", "2500",
+                                           ">show SurGrd", ">set MrkNam 7", ">set MrkDes GPS SHOT", ">click MrkPos", ">set TrkNam ROUTE", ">click TrkEnd",
                                            "POINT", "'LGP", "LIST")
             ' Before the receiver is read there is no fix: 'LGP sends nothing and the prompt takes the next line.
             Assert.Contains("pos = (1,1,0)", Res.Output)
@@ -282,6 +291,8 @@ Namespace Projections
             Assert.Contains("text = 7", Res.Output)
             Assert.Contains("notes = GPS SHOT", Res.Output)
             Assert.Contains("(1000,NAME¦ROUTE)", Res.Output)
+            ' The surface's elevation under the fix and the height above it.
+            Assert.Matches("\[dialog\] SurGrd #0 = True \| \S+ \| 10\.0 \| 90\.0", Res.Output)
         End Sub
 
         ''' <summary>Runs Utm10, then the lines, with the tracker's toggles off and a receiver sending the fixes (lat, lon, alt) in

@@ -437,6 +437,10 @@ Namespace Surfaces
             ' Restore rebuilt the four faces from the shared edges.
             Assert.Equal(4, Text.RegularExpressions.Regex.Matches(Res.Output.Substring(Restored), "(?m)^3DFACE ").Count)
             Assert.Contains("p = [(5,5,107); (0,0,102); (10,0,102); (5,5,107)]", Res.Output)
+            ' Each face, whose last corner repeats its first, splits into four beside the four faces.
+            Res = Run.Acad(String.Join(vbLf, Faces(Dir).Concat({"SurFacCmd", "subdiVide", "W -1,-1 11,11", "2", "LIST"})), Dir)
+            Assert.Equal(0, Res.ExitCode)
+            Assert.Equal(20, Text.RegularExpressions.Regex.Matches(Res.Output, "(?m)^3DFACE ").Count)
         End Sub
 
         <Fact>
@@ -465,6 +469,11 @@ Namespace Surfaces
             Dim Lines As String() = File.ReadAllLines(Out)
             Assert.Equal("70 8 9", Lines(6))
             Assert.Equal("1 2 3", Lines(7))
+            ' Text that is no number, typed in a blank (no-data) cell, leaves it blank.
+            File.WriteAllLines(Src, {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 5", "nodata_value -9999", "7 -9999 9", "1 2 3"})
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, {"SurGrdEdt", ">click FilLod", ">file " & Src, ">cell WrkGrd 0 1 abc", ">click FilSav", ">file " & Path.Combine(Dir, "typed.asc"), ">close"}), Dir)
+            Assert.DoesNotContain("[dialog] error", Res.Output)
+            Assert.Equal({"7 -9999 9", "1 2 3"}, File.ReadAllLines(Path.Combine(Dir, "typed.asc")).Skip(6).ToArray)
         End Sub
 
         <Fact>
@@ -537,6 +546,15 @@ Namespace Surfaces
             Assert.Equal(5, Avg.Count)
             Assert.Equal(110.0, Avg.Max(Function(p) p(2)))
             Assert.Equal(105.0, Avg.Min(Function(p) p(2)))
+            ' A grid with a no-data cell raised by 10: its lowest elevation is 1 + 10.
+            File.WriteAllLines(Path.Combine(Dir, "gd.asc"), {"ncols 3", "nrows 2", "xllcorner 0", "yllcorner 0", "cellsize 5", "nodata_value -9999", "7 -9999 9", "1 2 3"})
+            Dim Csv As String = Path.Combine(Dir, "report.csv")
+            Run.Acad(String.Join(vbLf, {"SurFilImp", ">file " & Path.Combine(Dir, "gd.asc"),
+                "SurMulPrc", ">pick SurLst gd", ">pick FacOpt + (Add)", ">set FacVal 10", ">set NewNam GU", ">click Accept",
+                "SurDatRep", ">click TbrSav", ">file " & Csv, ">close"}), Dir)
+            Dim Head As List(Of String) = Fields(File.ReadLines(Csv).First)
+            Dim Raised As List(Of String) = File.ReadLines(Csv).Select(Function(L) Fields(L)).First(Function(F) F(0) = "GU")
+            Assert.Equal("11.00", Raised(Head.IndexOf("MinElevation")))
         End Sub
 
         <Fact>

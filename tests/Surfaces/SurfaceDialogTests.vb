@@ -28,6 +28,12 @@ Namespace Surfaces
                 ">pick FacOpt + (Add)", ">set FacVal 10", ">set NewNam UP", ">click Accept", "SurMulPrc", ">pick SurLst UP", ">close"})))
             Assert.DoesNotContain("No Surfaces Selected", Res.Output)
             Assert.DoesNotContain("no item", Res.Output)
+            ' A grid "eg" beside the TIN "EG" is renamed in the drawing once, not again at the next list.
+            Dim Dir As String = Run.TempDir()
+            IO.File.WriteAllLines(IO.Path.Combine(Dir, "eg.asc"), {"ncols 2", "nrows 1", "xllcorner 0", "yllcorner 0", "cellsize 5", "nodata_value -9999", "1 2"})
+            Res = Run.Acad(String.Join(vbLf, SurfaceCommandTests.Pyramid.Concat({"SurFilImp", ">file " & IO.Path.Combine(Dir, "eg.asc"),
+                "SurMulPrc", ">close", "SurMulPrc", ">close"})), Dir)
+            Assert.Equal(1, Text.RegularExpressions.Regex.Matches(Res.Output, "were renamed").Count)
         End Sub
 
         <Fact>
