@@ -168,8 +168,8 @@ Partial Public Class MapFile
                             FilTxt.AppendLine(StrDup(2, vbTab) & "},'properties': {")
                             For Each Entry In Ext
                                 ' Properties are comma-separated with no comma after the last one; a
-                                ' value's backslash, double quote and apostrophe are escaped.
-                                FilTxt.AppendLine(StrDup(3, vbTab) & "'" & Entry.Key & "': '" & Entry.Value.Replace("\", "\\").Replace("""", "\""").Replace("'", "\u0027") & "'" & IIf(Entry.Key <> Ext.Keys.Last, ",", ""))
+                                ' value is escaped as a JSON string, its apostrophes as \u0027.
+                                FilTxt.AppendLine(StrDup(3, vbTab) & "'" & Entry.Key & "': '" & System.Web.HttpUtility.JavaScriptStringEncode(Entry.Value) & "'" & IIf(Entry.Key <> Ext.Keys.Last, ",", ""))
                             Next
                             FilTxt.AppendLine(StrDup(2, vbTab) & "}")
 
