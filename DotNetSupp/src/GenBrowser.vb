@@ -268,7 +268,8 @@ Public Module GenBrowser
                             colSty.Add("Italic," & begPos.ToString & "," & begLgt.ToString)
                     End Select
                 Else
-                    strTxt &= strItm
+                    ' Entities such as &nbsp; are decoded, so offsets count the characters shown.
+                    strTxt &= System.Net.WebUtility.HtmlDecode(strItm)
                 End If
             Next
 

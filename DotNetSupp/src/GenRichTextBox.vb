@@ -393,8 +393,8 @@ Public Function SetHtml(ByRef RtfBox As RichTextBox, ByVal HtmTxt As String) As 
               SetTyp.Add("Italic," & ItlPos.ToString & "," & EndPos.ToString)
           End Select
         Else
-          ' this is a string, add it
-          TmpStr &= SetStr
+          ' this is a string, add it with its entities (&nbsp;, &amp;...) decoded
+          TmpStr &= System.Net.WebUtility.HtmlDecode(SetStr)
         End If
       Next
       ' Add html string to RTB control's Text

@@ -208,9 +208,9 @@ Public Sub Parking()
                             ' The count is the number of whole steps in the row. A 100 row with
                             ' 90° stalls of width 9 gives 11 stalls, or 22 for a double row.
                             Dim StaCnt As Integer = CInt(Math.Floor(RowLen / RowAdj))
-                            ' The area is row length times stall width: 100 × 9 = 900, or 1800 for
-                            ' a double row.
-                            Dim StaArea = RowLen * StaWid
+                            ' The area is row length times stall depth, the stall length across the
+                            ' row: 100 × 18 = 1800 for 90° stalls, or 3600 for a double row.
+                            Dim StaArea = RowLen * StaLen * Math.Sin(GenMath.Deg2Rad(StaAng))
                             If Result.StringResult = "Double" Then
                                 StaCnt *= 2
                                 StaArea *= 2

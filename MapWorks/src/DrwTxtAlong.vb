@@ -34,7 +34,7 @@ Public NotInheritable Class DrwTxtAlong
                     ' Opened for write because a picked text block is reused and its XData is
                     ' replaced.
                     Dim IniBrf As Entity = ObjPtRes.ObjectId.GetObject(OpenMode.ForWrite)
-                    If TypeOf IniBrf Is BlockReference Then
+                    If TypeOf IniBrf Is BlockReference AndAlso IniBrf.GetXDataForApplication("DSMW_UPDATE") IsNot Nothing Then
                         Dim XdaArr As Array = IniBrf.GetXDataForApplication("DSMW_UPDATE").AsArray
                         Dim Namd As String = CType(XdaArr(1), TypedValue).Value
                         ObjFrm.TxtStr.Text = CType(XdaArr(2), TypedValue).Value
@@ -65,7 +65,7 @@ Public NotInheritable Class DrwTxtAlong
                     End If
                     ObjFrm.ShowDialog()
                     If ObjFrm.DialogResult = DialogResult.OK Then
-                        If TypeOf IniBrf Is BlockReference Then
+                        If TypeOf IniBrf Is BlockReference AndAlso IniBrf.GetXDataForApplication("DSMW_UPDATE") IsNot Nothing Then
                             TxtRef = IniBrf
                         Else
                             Dim InsPnt As Point3d = ObjPtRes.PickedPoint

@@ -106,10 +106,10 @@ Public Class PrjDwgSysSet
             If OptDlg.ShowDialog() = DialogResult.OK Then
                 Dim DwgCod As String = ""
                 Dim DwgPth As String = OptDlg.FileName
-                ' The drawing is read without a default database or document; NoShare makes the
-                ' read fail if the file is locked elsewhere.
+                ' The drawing is read without a default database or document; AllShare lets it be
+                ' read while it is open elsewhere, the current drawing included.
                 Using Datbse As New Database(False, True)
-                    Datbse.ReadDwgFile(DwgPth, FileOpenMode.OpenForReadAndWriteNoShare, True, "")
+                    Datbse.ReadDwgFile(DwgPth, FileOpenMode.OpenForReadAndAllShare, True, "")
                     ' CloseInput loads the whole file so it is released before the transaction
                     ' starts.
                     Datbse.CloseInput(True)

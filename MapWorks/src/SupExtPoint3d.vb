@@ -686,7 +686,7 @@ Namespace Global.MapWorks
         Dim SrtDct As New SortedDictionary(Of Double, Point3d)
         ' ToPolyline removes a closing duplicate from ChkLst itself.
         Using ConCrv As Polyline = CType(ToPolyline(ChkLst), Polyline)
-          For Each PrcPnt In SupExtTransform.GetPoints(ConCrv.ObjectId)
+          For Each PrcPnt In SupExtPolyline.EndPoints(ConCrv)
             ' Keyed by distance along the polyline, so the original vertices and the added points
             ' merge in path order. Vertices go in first, so an added point at the same distance is
             ' dropped.

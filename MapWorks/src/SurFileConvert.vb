@@ -65,7 +65,7 @@ Public Class SurFileConvert
                     xTin.SaveFile(TarFil.Text, TinOpt)
                   Case "CSV"
                     StaLbl.Text = "Writing the data to the export file." : GenSystem.DoEvents()
-                    xTin.SaveFile(TarFil.Text, TinOpt)
+                    SupExtPoint3d.Save(xTin.Points, TarFil.Text)
                 End Select
                 xTin = Nothing
                 Me.Close()

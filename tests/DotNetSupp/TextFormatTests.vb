@@ -60,6 +60,9 @@ Namespace DotNetSuppTests
             Dim RtfBox As New System.Windows.Forms.RichTextBox()
             Assert.True(GenRichTextBox.SetHtml(RtfBox, "Bearing <b>N 45 E</b> where a < b"))
             Assert.Equal("Bearing N 45 E where a < b", RtfBox.Text)
+            ' A saved report page, whose cells pad their text with &nbsp;, loads as the characters the entities stand for.
+            Assert.True(GenRichTextBox.SetHtml(RtfBox, "<html><body><table><tr><td valign='top'><font face='Arial' size='2'>&nbsp;PIPE &lt;6in&gt; &amp; VALVE&nbsp;</font></td></tr></table></body></html>"))
+            Assert.Equal(ChrW(160) & "PIPE <6in> & VALVE" & ChrW(160), RtfBox.Text)
             RtfBox.Dispose()
         End Sub
 

@@ -197,13 +197,13 @@ Namespace Figures
 
         <Fact>
         Public Sub DrwPrkGeoDrawsARowOfStallsAndReportsThem()
-            ' A 100 row of 9-wide stalls: 11 stalls, area 900; an unknown option is asked again.
+            ' A 100 row of 9-wide, 18-long stalls: 11 stalls, area 100 x 18 = 1800; an unknown option is asked again.
             Dim Res As Run.Result = Run.Acad(Lines("DrwPrkGeo", "Params", ">set StaAng 90", ">set StaLen 18", ">set StaWid 9", ">set StrWid 0", ">click Accept",
                                                    "Foo", "Single", "10,10", "110,10", "Report", "ALL", "List", "*CANCEL*", "LIST"))
             Assert.Contains("Invalid option keyword.", Res.Output)
-            Assert.Matches("11\s+Single\s+18.0\s+9.0\s+900.000", Res.Output)
+            Assert.Matches("11\s+Single\s+18.0\s+9.0\s+1800.000", Res.Output)
             Assert.Matches("block \*U\d+\s+pos = \(10,10,0\)", Res.Output)
-            Assert.Contains("xdata = (1001,DSMW_XDATA) (1000,Stalls¦11) (1000,Style¦Single) (1000,Length¦18.0) (1000,Width¦9.0) (1000,Area¦900.000)", Res.Output)
+            Assert.Contains("xdata = (1001,DSMW_XDATA) (1000,Stalls¦11) (1000,Style¦Single) (1000,Length¦18.0) (1000,Width¦9.0) (1000,Area¦1800.000)", Res.Output)
         End Sub
 
         <Fact>
@@ -219,6 +219,13 @@ Namespace Figures
             Assert.Matches("pos=\{Geometry.Point3d x=d0 y=d1.25 z=d0\}[^\n]*\n[^\n]*\n\s*text=s""A""", Txt.Replace(vbCr, ""))
             Assert.Matches("pos=\{Geometry.Point3d x=d10.125 y=d1.25 z=d0\}[^\n]*\n[^\n]*\n\s*text=s""C""", Txt.Replace(vbCr, ""))
             Assert.Equal(3, Text.RegularExpressions.Regex.Matches(Txt, "DatabaseServices.DBText").Count)
+            ' A plain block (26, no text-along data) picked on the line is left as it is; the text goes into a new block at the pick.
+            Dim Dot As String = IO.Path.Combine(Dir, "dot.dwg")
+            Res = Run.Acad(Lines("CIRCLE", "0,5", "1", "SAVEAS", Dot, "ERASE", "ALL", "LINE", "10,10", "110,10", "", "INSERT", Dot, "20,10", "1", "0",
+                                 "DrwTxtAlo", "26@20,10", ">set TxtStr AB C", ">set TxtHgt 5", ">click Accept", "LIST", "SAVEAS", Dwg), Dir)
+            Assert.Matches("block dot\s+pos = \(20,10,0\)\s+rot = 0\s+scale = \(1,1,1\)\s+normal = \(0,0,1\)\s+atts = \[\]\s+INSERT  handle \w+  layer 0  block \*U\d+\s+pos = \(20,10,0\)", Res.Output)
+            Assert.Contains("(1000,TAO) (1000,AB C) (1070,1) (1040,0.125) (1040,5)", Res.Output)
+            Assert.Equal(3, Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(Dwg), "DatabaseServices.DBText").Count)
         End Sub
 
         <Fact>
@@ -337,6 +344,8 @@ Namespace Figures
                 Dim Res As Run.Result = Run.Acad(Lines("DrwPrkGeo", "Params", ">set StaAng 60", ">set StaLen 18", ">set StaWid 9", ">set StrWid 0", ">click Accept",
                                                        "Single", "10,10", "110,10", "*CANCEL*", "LIST"))
                 Assert.Contains("(1000,Stalls¦9) ", Res.Output)
+                ' The row is as deep as the 18 stalls reach across it at 60 degrees: 100 × 18 × sin 60.
+                Assert.Contains("(1000,Area¦1558.846)", Res.Output)
             Finally
                 Run.ResetSettings("DrwPrkGeo")
             End Try

@@ -347,6 +347,13 @@ Namespace Figures
             Assert.Contains("DS> New Elevation <2.5>: 7.25", Res.Output)
             Assert.Contains("verts = [(0,0,1); (10,0,7.25); (20,0,3)]", Res.Output)
             Assert.DoesNotContain("MTEXT  handle", Res.Output)
+            ' An ordinary MText (26, a leader's note) picked first is refused and the next pick (2A, the middle vertex's tag) still edits.
+            Res = Run.Acad(Lines("3DPOLY", "0,0,1", "10,0,2.5", "20,0,3", "", "LEADER", "30,10", "40,20", "", "Note", "FigVtxTag", "22", "26", "2A", "7.25", "", "LIST"))
+            Assert.Contains("DS> Selected Mtext Is Not A Tag !!!", Res.Output)
+            Assert.Contains("DS> New Elevation <2.5>: 7.25", Res.Output)
+            Assert.Contains("verts = [(0,0,1); (10,0,7.25); (20,0,3)]", Res.Output)
+            Assert.Equal(1, Res.Output.Split({"MTEXT  handle"}, StringSplitOptions.None).Length - 1)
+            Assert.Contains("MTEXT  handle 26  layer 0  text ""Note""", Res.Output)
         End Sub
 
         <Fact>

@@ -52,7 +52,7 @@ Namespace ProjectTests
             Dim DwgFil As String = Path.Combine(Run.TempDir(), "system.dwg")
             Db.SaveAs(DwgFil, [Enum].Parse(VerTyp, "Current"))
             Dim Copy = Activator.CreateInstance(Db.GetType(), False, True)
-            Copy.ReadDwgFile(DwgFil, [Enum].Parse(ModTyp, "OpenForReadAndWriteNoShare"), True, "")
+            Copy.ReadDwgFile(DwgFil, [Enum].Parse(ModTyp, "OpenForReadAndAllShare"), True, "")
             Dim Trn = Copy.TransactionManager.StartTransaction()
             Assert.Equal("UTM84-56S", CStr(Prj("GetDatabaseSys", Copy)))
             Trn.Commit()

@@ -12,7 +12,7 @@ Namespace Projections
             Dim Dir As String = Run.TempDir()
             Dim Csv As String = Path.Combine(Dir, "harvest.csv")
             Run.Acad(Run.Lines("PrjDwgSys", ">set SysNam UTM84-10N", ">click Accept", "LINE", "500000,5000000", "500100,5000100", "",
-                "SAVEAS", Path.Combine(Dir, "site.dwg"), "PrjExtOpt", "Set", ">file " & Path.Combine(Dir, "site.dwg"), "UTM84-11N",
+                "SAVEAS", Path.Combine(Dir, "site.dwg"), "SAVEAS", Path.Combine(Dir, "open.dwg"), "PrjExtOpt", "Set", ">file " & Path.Combine(Dir, "site.dwg"), "UTM84-11N",
                 "PrjDwgHar", ">check OptFol on", ">set FolNam " & Dir, ">check TarCsv on", ">check TarRun off", ">set TarFil " & Csv, ">click Accept"), Dir)
             Assert.Contains("""UTM84-11N"",5000000,500000,", File.ReadAllText(Csv))
         End Sub

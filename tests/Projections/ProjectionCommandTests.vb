@@ -343,6 +343,7 @@ Namespace Projections
             File.WriteAllText(Prj, "PROJCS[""WGS_1984_UTM_Zone_10N"",GEOGCS[""GCS_WGS_1984"",DATUM[""D_WGS_1984"",SPHEROID[""WGS_1984"",6378137.0,298.257223563]]," &
                               "PRIMEM[""Greenwich"",0.0],UNIT[""Degree"",0.0174532925199433]],PROJECTION[""Transverse_Mercator""],PARAMETER[""False_Easting"",500000.0]," &
                               "PARAMETER[""False_Northing"",0.0],PARAMETER[""Central_Meridian"",-123.0],PARAMETER[""Scale_Factor"",0.9996],PARAMETER[""Latitude_Of_Origin"",0.0],UNIT[""Meter"",1.0]]")
+            ' SAVEAS leaves z11.dwg the drawing open in the editor: DwgSel reads the current, saved drawing from its file.
             Dim Res As Run.Result = Run.Acad(Lines("PrjDwgSys", ">set SysNam UTM84-11N", ">click Accept", "SAVEAS", Dwg,
                                                    "PrjDwgSys", ">set SysNam LL84", ">click Accept",
                                                    "PrjDwgSys", ">click DwgSel", ">file " & Dwg, ">click Accept",

@@ -584,6 +584,16 @@ Namespace Surfaces
             Assert.Matches("elev = 101\.5\s", Res.Output)
             Assert.Matches("(?s)\{p=\(5[.0-9]*,0\), [^\n]*\n  closed = True\n  plinegen = True\n  elev = 102\s", Res.Output)
             Assert.DoesNotMatch("elev = 102\.5\s", Res.Output)
+            ' Densifying the final outline before its spill checks still ends at the notch.
+            Run.ResetSettings("SurPndSpl")
+            Try
+                Res = Run.Acad(String.Join(vbLf, Pts.SelectMany(Function(p) {"POINT", p}).Concat({
+                    "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check StoEmb on", ">set EmbNam PD", ">click Accept",
+                    "SurPndSpl", "Densify", "1", "4,4", "6,6", "", ""})))
+                Assert.Contains("DS> Final Elevation: 102.00", Res.Output)
+            Finally
+                Run.ResetSettings("SurPndSpl")
+            End Try
         End Sub
 
         <Fact>
@@ -598,12 +608,17 @@ Namespace Surfaces
         Public Sub SurFilCvtConvertsATinFileToAGridFile()
             Dim Dir As String = Run.TempDir()
             Dim Asc As String = Path.Combine(Dir, "eg.asc")
+            Dim Pts As String = Path.Combine(Dir, "eg.txt")
             Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Pyramid.Concat({"SurFilExp", ">set FolNam " & Dir, ">pick TinFmt MapWorks Surface Tin (*.mst)",
                 ">pick TinLst EG", ">click Accept",
                 "SurFilCvt", ">pick TabCon Single", ">click SrcTin", ">set SrcFil " & Path.Combine(Dir, "EG.mst"), ">click TarGrd", ">set TarFil " & Asc,
                 ">set TarSiz 5", ">click Accept",
+                "SurFilCvt", ">pick TabCon Single", ">click SrcTin", ">set SrcFil " & Path.Combine(Dir, "EG.mst"), ">click TarCsv", ">set TarFil " & Pts,
+                ">click Accept",
                 "SurFilCvt", ">pick TabCon Single", ">set SrcFil ", ">click Accept", ">click OK", ">close"})), Dir)
             Assert.Equal("100 100 100", File.ReadAllLines(Asc)(6))
+            ' The CSV target gives the TIN's points, one X,Y,Z line each, whatever the file's extension.
+            Assert.Equal({"0,0,100", "10,0,100", "10,10,100", "0,10,100", "5,5,105"}.OrderBy(Function(L) L), File.ReadAllLines(Pts).OrderBy(Function(L) L))
             Assert.Contains("Source File Not Specified", Res.Output)
         End Sub
 

@@ -24,7 +24,18 @@ namespace Autodesk.AutoCAD.DatabaseServices
             fileName = Path.GetFullPath(fileName); this.fileName = fileName;
         }
         public void ReadDwgFile(string fileName, FileShare shareOption, bool allowCPConversion, string password) => Read(fileName);
-        public void ReadDwgFile(string fileName, FileOpenMode mode, bool allowCPConversion, string password) => Read(fileName);
+        // Read and write with no sharing fails while the file is open elsewhere, as the drawing of an open document is:
+        // the editor holds its file open.
+        public void ReadDwgFile(string fileName, FileOpenMode mode, bool allowCPConversion, string password)
+        {
+            if (mode == FileOpenMode.OpenForReadAndWriteNoShare && File.Exists(fileName))
+            {
+                var full = Path.GetFullPath(fileName);
+                foreach (ApplicationServices.Document d in ApplicationServices.Core.Application.DocumentManager)
+                    if (string.Equals(d.Database.Filename, full, StringComparison.OrdinalIgnoreCase)) throw Err.E(ErrorStatus.FileSharingViolation);
+            }
+            Read(fileName);
+        }
         public void DxfIn(string fileName, string logFilename) { if (!string.IsNullOrEmpty(logFilename)) File.WriteAllText(logFilename, ""); Read(fileName); }
         void Read(string fileName)
         {

@@ -103,7 +103,7 @@ namespace Autodesk.AutoCAD.Runtime
         DegenerateGeometry, InvalidAxis, PointNotOnEntity, InvalidOffset, NonPlanarEntity, CannotExplodeEntity, StringTooLong,
         UndefinedLineType, InvalidTextStyle, InvalidDimStyle, InvalidLayer, UserBreak, UserAbort, NotImplemented, InvalidContext,
         FileNotFound, FileAccessErr, FileSystemErr, InvalidFileExtension, AlreadyActive, InvalidParameter, InvalidObjectId,
-        LockViolation, DwgNotRecoverable, CannotScaleNonUniformly, LayerGroupCodeMissing, InvalidPlotInfo, Inactive
+        LockViolation, DwgNotRecoverable, CannotScaleNonUniformly, LayerGroupCodeMissing, InvalidPlotInfo, Inactive, FileSharingViolation
     }
 }
 
