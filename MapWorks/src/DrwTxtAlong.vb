@@ -34,8 +34,11 @@ Public NotInheritable Class DrwTxtAlong
                     ' Opened for write because a picked text block is reused and its XData is
                     ' replaced.
                     Dim IniBrf As Entity = ObjPtRes.ObjectId.GetObject(OpenMode.ForWrite)
-                    If TypeOf IniBrf Is BlockReference AndAlso IniBrf.GetXDataForApplication("DSMW_UPDATE") IsNot Nothing Then
-                        Dim XdaArr As Array = IniBrf.GetXDataForApplication("DSMW_UPDATE").AsArray
+                    ' Only a block carrying this command's XData is a text block; any other pick
+                    ' starts a new one.
+                    Dim IniXda As ResultBuffer = IniBrf.GetXDataForApplication("DSMW_UPDATE")
+                    If TypeOf IniBrf Is BlockReference AndAlso IniXda IsNot Nothing Then
+                        Dim XdaArr As Array = IniXda.AsArray
                         Dim Namd As String = CType(XdaArr(1), TypedValue).Value
                         ObjFrm.TxtStr.Text = CType(XdaArr(2), TypedValue).Value
                         ' XData layout: 1 tag, 2 string, 3 position stored as combo index plus
@@ -65,7 +68,7 @@ Public NotInheritable Class DrwTxtAlong
                     End If
                     ObjFrm.ShowDialog()
                     If ObjFrm.DialogResult = DialogResult.OK Then
-                        If TypeOf IniBrf Is BlockReference AndAlso IniBrf.GetXDataForApplication("DSMW_UPDATE") IsNot Nothing Then
+                        If TypeOf IniBrf Is BlockReference AndAlso IniXda IsNot Nothing Then
                             TxtRef = IniBrf
                         Else
                             Dim InsPnt As Point3d = ObjPtRes.PickedPoint

@@ -576,9 +576,9 @@ Namespace Surfaces
         Public Sub SurPndSplFillsTheDepressionUpToItsSpillPoint()
             ' A bowl: low point 100 at the centre, rim 104 but for the notch (5,0) at 102.
             Dim Pts As String() = {"0,0,104", "10,0,104", "10,10,104", "0,10,104", "5,0,102", "10,5,104", "5,10,104", "0,5,104", "5,5,100"}
-            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Pts.SelectMany(Function(p) {"POINT", p}).Concat({
-                "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check StoEmb on", ">set EmbNam PD", ">click Accept",
-                "SurPndSpl", "4,4", "6,6", "", "", "LIST"})))
+            Dim Bowl As IEnumerable(Of String) = Pts.SelectMany(Function(p) {"POINT", p}).Concat({
+                "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check StoEmb on", ">set EmbNam PD", ">click Accept"})
+            Dim Res As Run.Result = Run.Acad(String.Join(vbLf, Bowl.Concat({"SurPndSpl", "4,4", "6,6", "", "", "LIST"})))
             Assert.Contains("DS> Lowest Point (5.00,5.00,100.00) Shown ...", Res.Output)
             ' The pond outlines rise by the 0.5 interval until the one through the notch.
             Assert.Matches("elev = 101\.5\s", Res.Output)
@@ -587,9 +587,7 @@ Namespace Surfaces
             ' Densifying the final outline before its spill checks still ends at the notch.
             Run.ResetSettings("SurPndSpl")
             Try
-                Res = Run.Acad(String.Join(vbLf, Pts.SelectMany(Function(p) {"POINT", p}).Concat({
-                    "SurTinMak", ">check IgnZer on", ">click SrcSel", "ALL", ">check StoEmb on", ">set EmbNam PD", ">click Accept",
-                    "SurPndSpl", "Densify", "1", "4,4", "6,6", "", ""})))
+                Res = Run.Acad(String.Join(vbLf, Bowl.Concat({"SurPndSpl", "Densify", "1", "4,4", "6,6", "", ""})))
                 Assert.Contains("DS> Final Elevation: 102.00", Res.Output)
             Finally
                 Run.ResetSettings("SurPndSpl")
